@@ -1,0 +1,52 @@
+Imports System.ComponentModel
+
+Public Class Everify
+    Dim ok As Boolean = False
+    Private Sub Everify_Load(sender As Object, e As EventArgs) Handles Me.Load
+        Me.Focus()
+        ' MainForm stays disabled until verification succeeds.
+        My.Forms.MainForm.Enabled = False
+        If hash <> "" Then
+            Me.Text = "?v=" + hash
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' While ok is False, every close is cancelled unless the user answers Yes. Then
+    ''' setting_firstAuthLayer is saved as False before the app restarts.
+    ''' </summary>
+    Private Sub Everify_Closing(ByVal sender As System.Object, ByVal e As CancelEventArgs) Handles Me.Closing
+        If ok = False Then
+            e.Cancel = True
+            If System.Windows.Forms.MessageBox.Show("인증이 완료되지 않았습니다. 그래도 창을 닫으시겠습니까?", "정보", System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.Yes Then
+                e.Cancel = False
+                Dim SettingsJSON As Newtonsoft.Json.Linq.JObject
+                SettingsJSON = FileUtils.LoadConfig()
+                CType(SettingsJSON(rootSetting), Newtonsoft.Json.Linq.JObject)(setting_firstAuthLayer) = False
+                FileUtils.TryWriteFile(Windows.Forms.Application.StartupPath + appSettingFile, SettingsJSON.ToString, True)
+                Windows.Forms.Application.Restart()
+            End If
+        End If
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Dim getver As New Net.WebClient
+        getver.Headers.Add(Net.HttpRequestHeader.UserAgent, userAgent)
+        getver.Headers.Add(Net.HttpRequestHeader.Referer, acript)
+        Dim verifystring = getver.DownloadString(updatecheck & splitKey & accountKey + ".cc&hash=" & TextBox1.Text)
+        ' Only an exact "Success" reply unlocks MainForm. Any other text keeps the dialog open.
+        If verifystring = "Success" Then
+            My.Forms.MainForm.Enabled = True
+            ' ok must be set before Me.Close, or the Closing handler would cancel this close and
+            ' ask the user to confirm.
+            ok = True
+            MsgBox("인증 성공")
+            authHash = ""
+            My.Forms.MainForm.Label9.Text = "내 정보"
+            Me.Close()
+        Else
+            MsgBox("인증 실패", MsgBoxStyle.Information)
+        End If
+
+    End Sub
+End Class

@@ -1,0 +1,52 @@
+Partial Class front
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ajz As System.Windows.Forms.TextBox
+    Friend WithEvents aka As System.Windows.Forms.Panel
+    Friend WithEvents akb As System.Windows.Forms.Label
+    Friend WithEvents akc As System.Windows.Forms.Panel
+    Friend WithEvents akd As System.Windows.Forms.PictureBox
+    Friend WithEvents ake As System.Windows.Forms.Label
+    Friend WithEvents akf As System.Windows.Forms.Label
+    Friend WithEvents akg As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents akh As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents aki As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents akj As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents akk As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents akl As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents akm As System.Windows.Forms.Panel
+    Friend WithEvents akn As System.Windows.Forms.PictureBox
+    Friend WithEvents ako As System.Windows.Forms.Label
+    Friend WithEvents akp As System.Windows.Forms.ProgressBar
+    Friend WithEvents akq As System.Windows.Forms.Button
+    Friend WithEvents akr As System.Windows.Forms.Panel
+    Friend WithEvents aks As System.Windows.Forms.Panel
+    Friend WithEvents akt As System.Windows.Forms.PictureBox
+    Friend WithEvents aku As System.Windows.Forms.Panel
+    Friend WithEvents akv As System.Windows.Forms.Label
+    Friend WithEvents akw As System.Windows.Forms.Label
+    Friend WithEvents akx As System.Windows.Forms.Label
+    Friend WithEvents aky As System.Windows.Forms.Panel
+    Friend WithEvents akz As System.Windows.Forms.Label
+    Friend WithEvents ala As System.Windows.Forms.Label
+    Friend WithEvents alb As System.Windows.Forms.Label
+    Friend WithEvents alc As System.Windows.Forms.Label
+    Friend WithEvents ald As System.Windows.Forms.Label
+    Friend WithEvents ale As System.Windows.Forms.Label
+    Friend WithEvents alf As System.Windows.Forms.Panel
+    Friend WithEvents alg As System.Windows.Forms.NumericUpDown
+    Friend WithEvents alh As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ali As System.Windows.Forms.NumericUpDown
+    Friend WithEvents alj As System.Windows.Forms.NumericUpDown
+    Friend WithEvents alk As System.Windows.Forms.NumericUpDown
+    Friend WithEvents all As System.Windows.Forms.NumericUpDown
+    Friend WithEvents alm As System.Windows.Forms.Label
+    Friend WithEvents aln As System.Windows.Forms.Label
+    Friend WithEvents alo As System.Windows.Forms.Timer
+    Friend WithEvents alp As System.Windows.Forms.Timer
+    Friend WithEvents alq As System.Windows.Forms.Panel
+    Friend WithEvents alr As System.Windows.Forms.Panel
+    Friend WithEvents als As System.Windows.Forms.ToolTip
+    Friend WithEvents alt As System.Windows.Forms.PictureBox
+    Friend WithEvents alu As System.Windows.Forms.LinkLabel
+End Class

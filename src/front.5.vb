@@ -1,0 +1,421 @@
+Imports System.ComponentModel
+Imports System.Threading
+Imports Newtonsoft.Json.Linq
+
+Partial Public Class front
+    Inherits System.Windows.Forms.Form
+
+    Dim ane() As Object
+    Dim anj As Integer
+
+    Dim ank(,) As String
+    Dim anl As Boolean
+    Dim anm As Boolean
+    Dim ano As String
+    Dim anp As String
+    Dim anq As Boolean
+    Dim anr As Boolean
+    Dim anv As Boolean
+    Dim anw As String
+    Dim anx As Long
+    Dim aob As Integer
+    Dim aoc As Integer
+
+
+    Private Sub OpenExe(ByVal aa As System.Object, ByVal ab As System.EventArgs)
+        ' The button caption works as the state: the error caption opens the report, the resting
+        ' caption stops or resumes the merge, and any other caption starts a new download.
+        If A1.Text = U2Err Then
+            Dim json1 As JObject = JObject.Parse(System.IO.File.ReadAllText(Application.StartupPath & U2ErrReport))
+            ' Runs UEErrOpen with the path taken from the report file appended to it. A report
+            ' without those two tokens throws here.
+            Shell(UEErrOpen & json1.SelectToken(U2ErrResult).SelectToken(U2ErrTextPath).ToString, AppWinStyle.NormalFocus)
+            Exit Sub
+        ElseIf A1.Text = RestingBtnT Then
+            g3.Enabled = False
+            A2.Value = 0
+            ' Set before the scan, so MergeStart stays only when no matching process is found and
+            ' killed.
+            A1.Text = MergeStart
+            ' A negative entry for the current slot means row 1 + entry of ank holds process ids.
+            ' For example, -1 reads row 0. A non-negative entry resumes through aou instead.
+            If ane(n.p - 1) < 0 Then
+                For i = 0 To CInt(MergeMaxHighLevel)
+                    Dim kkkk As Object = ank(1 + ane(n.p - 1), i)
+                    If IsNumeric(kkkk) Then
+                        Dim pro = Diagnostics.Process.GetProcesses
+                        For Each p As Object In pro
+                            ' Both the process name and the id must match. The first match is
+                            ' killed, and the handler returns at once.
+                            If CallByName(p, ProcNameKey, CallType.Get) = MergeProcName And CallByName(p, ProcIdKey, CallType.Get) = kkkk Then
+                                A1.Text = MergeStop
+                                n.l(n.p - 1).Text = DownloadStop
+                                CallByName(p, ProcKillKey, CallType.Method)
+                                Exit Sub
+                            End If
+                        Next
+                    End If
+                Next
+                ' Nothing was running, so the handler returns without calling aou.
+                Exit Sub
+            End If
+            aou(ane(n.p - 1), 0)
+            Exit Sub
+        End If
+
+        ' This is read outside the Try below, so a missing or unparsable settings file is not sent
+        ' to form k.
+        Dim json As JObject = JObject.Parse(System.IO.File.ReadAllText(Application.StartupPath & CommonConfigPath))
+        Try
+            ' Any failed check or any parse error shows form k and stops. A download starts only
+            ' when all the date checks pass.
+            If json.SelectToken(UpdN).SelectToken(UpdNVersion).ToString = LetestVersion Then
+                My.Forms.k.Show()
+                Exit Sub
+            Else
+                Dim ss = DateDiff(DateInterval.Day, Date.Parse(json.SelectToken(UpdStart).SelectToken(UpdStartDate).ToString), Date.Parse(DateTime.Now.ToString(DateFormat)))
+                Console.WriteLine(ss)
+                ' DateDiff gives today minus the end date. With an end date of the 10th and today
+                ' the 12th, ee is 2, so form k is shown.
+                Dim ee = DateDiff(DateInterval.Day, Date.Parse(json.SelectToken(UpdEnd).SelectToken(UpdEndDate).ToString), Date.Parse(DateTime.Now.ToString(CheckFormat)))
+                If ee > 0 Then
+                    My.Forms.k.Show()
+                    Exit Sub
+                End If
+                ' More than Canreads days since the read date blocks the start. Exactly Canreads
+                ' days still passes.
+                If DateDiff(DateInterval.Day, Date.Parse(json.SelectToken(UpdRead).SelectToken(UpdReadDate).ToString), Date.Parse(DateTime.Now.ToString(ReadFormat))) > Canreads Then
+                    My.Forms.k.Show()
+                    Exit Sub
+                End If
+            End If
+        Catch ex As Exception
+            Console.WriteLine(IsUpdCodeErr)
+            My.Forms.k.Show()
+            Exit Sub
+        End Try
+
+        ' InStr returns 0 when the text is not found, so this branch runs only when ano contains
+        ' DummyFileDirectory.
+        If InStr(ano, DummyFileDirectory) Then
+            Dim pla As Boolean = True
+            Dim subs As String = anp
+            ' Cleared before aoy and n.axw run, so the check below sees only a value set during
+            ' this click.
+            anm = False
+            Dim videocode As Integer = aoy(ano)
+            Dim sub_lang_num As String = n.axw(K2.Text)
+            Dim linkname As String = ano
+            Dim codenumm As Integer = anj
+
+            If anl Then
+                MsgBox(DummyMsg, CType(DummyMsgStyle, MsgBoxStyle), DummyErr)
+                Exit Sub
+            End If
+
+            Dim teng_s As Boolean = anm
+            ' Only the first videocode columns of row codenumm are searched for Sub_file.
+            For i As Integer = 0 To videocode - 1
+                If ank(codenumm, i) = Sub_file Then
+                    teng_s = True
+                    Exit For
+                End If
+            Next
+
+            If anm And teng_s Then
+                If MessageBox.Show(MultiDummyMsg, MultiDummyMsgT, MessageBoxButtons.YesNo, CType(MultiDummyIcon, MessageBoxIcon)) = System.Windows.Forms.DialogResult.Yes Then
+                    Dim XDoc As JObject = JObject.Parse(System.IO.File.ReadAllText(Application.StartupPath & NotTengFile))
+                    Dim XEl As JObject = XDoc.Item(IMsgLev)
+                    XEl.Item(IMsg) = IMsgData
+                    XEl.Item(LGetMsg) = GetMsg
+                    XEl.Item(LGetMsgLB) = False
+                    ' The edited document is written to IMsgPath, not back to NotTengFile.
+                    System.IO.File.WriteAllText(Application.StartupPath & IMsgPath, XDoc.ToString)
+
+                    My.Forms.g.Show()
+
+                    Exit Sub
+                Else
+                    MsgBox(CancellMsg, CType(CancellStyle, MsgBoxStyle), MsgBoxErr)
+                End If
+            End If
+
+            Dim teng_flile As String = json.SelectToken(SubsConfigKey).SelectToken(SubsConfigPath).ToString
+            ' n.axy(ano) must contain FileBox. Without it, InStr gives 0 and Mid gets a length of
+            ' -1, which throws.
+            Dim subs_filename As String = Mid(n.axy(ano), 1, InStr(n.axy(ano), FileBox) - 1)
+
+            A1.Text = ESExport
+
+            ' The timestamp suffix keeps each run's output folder separate, down to the resolution
+            ' of dirformat.
+            Dim ts As String = DateTime.Now.ToString(dirformat)
+
+            If subs = ESExportF Then
+                teng_flile = json.SelectToken(TagJobject).SelectToken(CnfPath).ToString & ESExportF_2 & subs_filename & ESExportF_3 & ts
+
+                If Not IO.Directory.Exists(teng_flile) Then
+                    IO.Directory.CreateDirectory(teng_flile)
+                End If
+            Else
+                teng_flile = json.SelectToken(TagJobjectSub).SelectToken(TagPath).ToString & ESExportF_Under_1 & subs_filename & ESExportF_Under_2 & n.axx(subs) & ESExportF_Under_3 & ts
+                If Not IO.Directory.Exists(teng_flile) Then
+                    IO.Directory.CreateDirectory(teng_flile)
+                End If
+            End If
+
+            Z(n.p, K2.Text, -1, Subs_1)
+            Dim tnc As Integer = n.p - 1
+            ' The slot index is copied into aoc and into the job, so later changes to n.p do not
+            ' redirect this download.
+            aoc = tnc
+            E2.Visible = False
+            k3.Visible = True
+            I3.Visible = False
+            A3.Visible = False
+            d()
+            Me.OnClientSizeChanged(EventArgs.Empty)
+            Dim wowowowowlolol As New aaq With {.apy = ts, .apz = linkname, .aqa = tnc, .aqb = json, .aqc = teng_flile, .aqd = sub_lang_num, .aqe = CStr(codenumm), .aqf = videocode, .aqg = False}
+            n.o(tnc).RunWorkerAsync(wowowowowlolol)
+        Else
+            If n.axy(ano) = DirKey Then
+                A2.Maximum = CInt(Box1)
+                A1.Text = GetDirectory
+                g3.Enabled = True
+                Dim nso As String = ano
+                Dim ccr As Integer = n.p
+                aox(nso, K2.Text, False)
+
+                Dim hi As New aaq
+                hi.apz = nso
+                hi.aqa = ccr
+                Try
+                    ' S is removed first, so only dirgetvoid runs on this worker. Failures are
+                    ' swallowed so that the layout updates below still run.
+                    RemoveHandler n.o(ccr).DoWork, AddressOf S
+                    AddHandler n.o(ccr).DoWork, AddressOf dirgetvoid
+                    n.o(ccr).RunWorkerAsync(hi)
+                Catch ex As Exception
+
+                End Try
+                E2.Visible = False
+                I3.Visible = False
+                A3.Visible = False
+                d()
+                Me.OnClientSizeChanged(EventArgs.Empty)
+            Else
+                If anv Then
+                    aow(n.axw(K2.Text), anw, PlayAllMode)
+                    E2.Visible = False
+                    k3.Visible = True
+                    I3.Visible = False
+                    A3.Visible = False
+                    d()
+                    Me.OnClientSizeChanged(EventArgs.Empty)
+                Else
+                    If Y2.Visible = True Then
+                        Dim teng_ds As Long = 0
+                        Dim N2 As Long = CLng((__nda4ea2a5506f2693eae190d9.Value - StartHourBox.Value) * TimeUnitH + (__n535fa30d7e25dd8a49f15367.Value - __nbbb965ab0c80d6538cf2184b.Value) * TimeUnitM + __n0b8efa5a3bf104413a725c6f.Value - __n44cb730c420480a0477b505a.Value)
+                        ' If the range length equals anx, or anq is set, the duplicate path runs.
+                        ' Otherwise the length is passed to aot.
+                        If N2 = anx Or anq Then
+                            If Not n.axy(ano) = DupexError Then
+                                A2.Maximum = CInt(MaxError)
+                                A1.Text = UndefinedError
+                                Dim dupUrl As String = ano
+                                Try
+                                    Dim kk As Integer = n.p
+                                    aox(ano, K2.Text, False)
+                                    A1.Text = DupDoneText
+                                    n.l(kk).Text = DupDoneBtn
+                                    n.k(kk).Text = DupDoneBtn2
+                                    n.i(kk).Value = n.i(kk).Maximum
+                                Catch ex As Exception
+
+                                End Try
+                                ' A2 is filled only if ano did not change while aox ran.
+                                If dupUrl = ano Then
+                                    A2.Value = A2.Maximum
+                                End If
+                                Exit Sub
+                            End If
+                        Else
+                            teng_ds = N2
+                        End If
+
+                        Dim uurl As String = ano
+                        Dim uds As String = anp
+                        Dim bsn As String = K2.Text
+                        Dim ulast As Boolean = anr
+                        Dim ucur As Integer = n.p
+                        Dim ujsonne As String = aot(ano, teng_ds, bsn, VideoKind, -1)
+                        ' aot's unknown result aborts before any folder is created.
+                        If ujsonne = UnknownVideoData Then Exit Sub
+                        Dim dse_2 As String = Mid(n.axy(ano), 1, InStr(n.axy(ano), FileBoxV) - 1)
+
+                        Dim un As Integer = 0
+
+                        Dim nup As String
+
+                        ' The value must parse as a number. This line is outside the Try, so a bad
+                        ' value throws out of the handler.
+                        If CDbl(json.SelectToken(CopyedFile).SelectToken(CopyedFileValue).ToString) = MainClickNum Then
+                            nup = ujsonne & NoAdds
+
+                        Else
+                            ' The index stored in the settings must be inside the list's Items, or
+                            ' this throws.
+                            nup = ujsonne & My.Forms.i.__nb4944c6ff08dc6f43da2e9c8.Items(CInt(json.SelectToken(BasePathKey).SelectToken(BasePathIndex).ToString)).ToString
+
+                        End If
+
+                        Dim nwf As String = json.SelectToken(XtagJ).SelectToken(BPath).ToString
+
+                        Try
+                            ' If n.p is unchanged since before aot, no new slot was added. In that
+                            ' case only the existing-file check runs.
+                            If ucur = n.p Then
+                                If IO.File.Exists(nwf & ExistSep & nup) Then
+                                    MsgBox(ExistMsg1 & nwf & ExistMsg2)
+                                    Diagnostics.Process.Start(nwf)
+                                Else
+                                    MsgBox(NotExistMsg)
+                                End If
+                                Exit Sub
+                            End If
+                            ' The newest slot is the last index of n.i. If this fails, un stays 0.
+                            un = n.i.Length - 1
+                        Catch ex As Exception
+                            Console.WriteLine(NowProcessError)
+                        End Try
+
+                        ' The end time must be after the start time. A negative result, or one
+                        ' beyond the Integer range, throws when converted or assigned.
+                        A2.Maximum = CInt(aob * (__nda4ea2a5506f2693eae190d9.Value * TimeUnitH2 + __n535fa30d7e25dd8a49f15367.Value * TimeUnitM2 + __n0b8efa5a3bf104413a725c6f.Value - (StartHourBox.Value * TimeUnitH3 + __nbbb965ab0c80d6538cf2184b.Value * TimeUnitM3 + __n44cb730c420480a0477b505a.Value)))
+                        n.i(un).Maximum = A2.Maximum
+                        A1.Text = VideoLoading
+
+                        If uds = ProcessingType Then
+                            nwf = json.SelectToken(Tag_1_J).SelectToken(BSPaths).ToString & BSPath_1 & dse_2
+
+                            If Not IO.Directory.Exists(nwf) Then
+                                IO.Directory.CreateDirectory(nwf)
+                            End If
+                        Else
+                            nwf = json.SelectToken(Tag_2_J).SelectToken(MBaseMPath).ToString & Mbsp_1 & dse_2 & Mbsp_2 & n.axx(uds)
+                            If Not IO.Directory.Exists(nwf) Then
+                                IO.Directory.CreateDirectory(nwf)
+                            End If
+                        End If
+
+                        Dim hi As New aaq With {.apy = ujsonne, .apz = uurl, .aqa = un, .aqb = json, .aqc = nwf, .aqd = nup, .aqe = bsn, .aqf = 0, .aqg = ulast}
+                        n.o(un).RunWorkerAsync(hi)
+                    Else
+                        If anq Then
+                            A2.Maximum = CInt(DupliMax)
+                            A1.Text = Downloading
+                            aox(ano, K2.Text, False)
+                            g3.Enabled = True
+                            Exit Sub
+                        End If
+                        Dim uds As String = anp
+                        Dim bsn = K2.Text
+                        Dim uurl = ano
+                        Dim ulast As Boolean = anr
+                        Dim sel As Integer = S3.SelectedIndex
+
+                        Dim ujsonne As String
+
+                        ' Index 2 fetches M4a starting at FirstGetNum. Every other index,
+                        ' including -1 for no selection, fetches Wav from 0.
+                        Select Case sel
+                            Case 2
+                                ujsonne = aot(uurl, FirstGetNum, bsn, M4a, -1)
+                            Case Else
+                                ujsonne = aot(uurl, 0, bsn, Wav, -1)
+                        End Select
+
+                        If ujsonne = UnknownAudioData Then Exit Sub
+
+
+                        Dim dse_2 As String = Mid(n.axy(ano), 1, InStr(n.axy(ano), FileBoxA) - 1)
+
+                        Dim un As Integer = 0
+                        Try
+                            un = n.i.Length - 1
+                        Catch ex As Exception
+                            Console.WriteLine(NowProcessErrorA)
+                            ' This is always true inside the Catch, because the assignment never
+                            ' completed, so any failure returns.
+                            If un = 0 Then
+                                Exit Sub
+                            End If
+                        End Try
+
+
+                        Dim nup As String
+                        If CDbl(json.SelectToken(CopyedFileA).SelectToken(CopyedFileValueA).ToString) = MainClickNumA Then
+                            nup = ujsonne & NoAddsA
+
+                        Else
+                            nup = ujsonne & My.Forms.i.__nb4944c6ff08dc6f43da2e9c8.Items(CInt(json.SelectToken(BasePathKeyA).SelectToken(BasePathIndexA).ToString)).ToString
+
+                        End If
+                        g3.Enabled = True
+                        A1.Text = Loading
+
+                        Dim nwf As String = json.SelectToken(M4_1_J).SelectToken(M4_1_2_J).ToString
+
+                        If uds = ProcessingTypeA Then
+                            nwf = json.SelectToken(M4_2_J).SelectToken(M4_2_2_J).ToString & M4_2_Path & dse_2
+
+                            If Not IO.Directory.Exists(nwf) Then
+                                IO.Directory.CreateDirectory(nwf)
+                            End If
+                        Else
+                            nwf = json.SelectToken(M4_3_J).SelectToken(M4_3_2_J).ToString & M4_3_Path & dse_2 & M4_3_Path2 & n.axx(uds)
+
+                            If Not IO.Directory.Exists(nwf) Then
+                                IO.Directory.CreateDirectory(nwf)
+                            End If
+                        End If
+
+                        Dim hi As New aaq With {.apy = ujsonne, .apz = uurl, .aqa = un, .aqb = json, .aqc = nwf, .aqd = nup, .aqe = bsn, .aqf = sel, .aqg = ulast}
+
+                        n.o(un).RunWorkerAsync(hi)
+                    End If
+                End If
+            End If
+        End If
+    End Sub
+
+    Private Sub dirgetvoid(ByVal aa As Object, ByVal ab As DoWorkEventArgs)
+        ' This setting is global for the whole process. It lets this worker thread set the control
+        ' texts below.
+        Control.CheckForIllegalCrossThreadCalls = False
+        Dim hi As aaq = CType(ab.Argument, aaq)
+
+        Dim kmax As String = hi.apz
+        Dim nym As Integer = hi.aqa
+        Try
+            ' The loop polls until the process whose id is stored for this slot exits. If that
+            ' process is already gone, GetProcessById throws, and the wait ends straight away.
+            Do Until Diagnostics.Process.GetProcessById(CInt(ane(nym))).HasExited
+                Application.DoEvents()
+                Thread.Sleep(WaitBeMs)
+            Loop
+        Catch ex As Exception
+
+        End Try
+        A1.Text = DirGetEnd
+        n.l(nym).Text = DirGetEndBtn
+        n.k(nym).Text = DirGetEndBtn2
+        n.i(nym).Value = n.i(nym).Maximum
+        ' A2 is filled only if the form still shows the URL this job started with.
+        If kmax = ano Then
+            A2.Value = A2.Maximum
+        End If
+        n.o(nym).Dispose()
+
+    End Sub
+End Class

@@ -1,0 +1,111 @@
+Imports System.IO
+Imports System.Threading
+Imports Newtonsoft.Json.Linq
+
+Partial Public Class front
+    Inherits System.Windows.Forms.Form
+
+    Private Async Sub StartDownloadProcess(itemName As String, sourceUrl As String, extraOption As String)
+        Dim downloader = New Process
+        downloader.StartInfo.FileName = Application.StartupPath & Global.p.Qd1
+
+        Dim selectedName As String = ano
+
+        A2().Value = 0
+
+        Dim settings As JObject = JObject.Parse(File.ReadAllText(Application.StartupPath & Global.p.Rd1))
+
+        If CDbl(settings.SelectToken(Global.p.Sd1).SelectToken(Global.p.Td1).ToString()) = Global.p.Ud1 Then
+            downloader.StartInfo.Arguments = Global.p.Wd1 & sourceUrl & Global.p.Xd1 & n.b & Global.p.Yd1 & extraOption & Global.p.Zd1 & settings.SelectToken(Global.p.cca).SelectToken(Global.p.ccb).ToString() & Global.p.ccc & itemName & Now.ToString(Global.p.ccf) & Global.p.cch
+        Else
+            downloader.StartInfo.Arguments = Global.p.ccj & sourceUrl & Global.p.ae1 & n.b & Global.p.be1 & extraOption & Global.p.ce1 & settings.SelectToken(Global.p.de1).SelectToken(Global.p.ee1).ToString() & Global.p.fe1 & itemName & Now.ToString(Global.p.ie1) & My.Forms.i.ud_youtubedl_sslgSubList.Items(CInt(settings.SelectToken(Global.p.ke1).SelectToken(Global.p.le1).ToString())).ToString() & Global.p.ne1
+        End If
+
+        Console.WriteLine(downloader.StartInfo.Arguments)
+
+        downloader.StartInfo.CreateNoWindow = True
+        downloader.StartInfo.UseShellExecute = False
+        downloader.StartInfo.RedirectStandardError = True
+        downloader.StartInfo.RedirectStandardOutput = True
+        downloader.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+        Dim processCount As Integer = Process.GetProcessesByName(Global.p.oe1).Count
+        downloader.Start()
+        Dim reader = New StreamReader(downloader.StandardError.BaseStream)
+        Dim durationFound As Boolean = False
+        Dim startCount As Integer = processCount
+        Dim attempts As Integer = 0
+        While processCount < startCount + 1
+            processCount = Process.GetProcessesByName(Global.p.pe1).Count
+            Application.DoEvents()
+
+            If processCount = startCount + 1 Then
+                Exit While
+            Else
+                Thread.Sleep(Global.p.qe1)
+            End If
+            If processCount = startCount + 1 Then
+                Exit While
+            Else
+                Thread.Sleep(Global.p.re1)
+            End If
+            If processCount = startCount + 1 Then
+                Exit While
+            Else
+                Thread.Sleep(Global.p.se1)
+            End If
+            If processCount = startCount + 1 Then
+                Exit While
+            Else
+                Thread.Sleep(Global.p.te1)
+            End If
+            If processCount = startCount + 1 Then
+                Exit While
+            Else
+                Thread.Sleep(Global.p.ue1)
+            End If
+            attempts += 1
+
+            If attempts > Global.p.ve1 Then
+
+                Exit While
+            End If
+        End While
+        If processCount = startCount + 1 Then
+
+            Z(n.p, itemName, downloader.Id, Global.p.we1)
+            Dim rowIndex As Integer = n.p - 1
+            If Y2().Visible = False Then
+                n.m(rowIndex).Enabled = False
+            End If
+            n.k(rowIndex).Text = Global.p.xe1
+            Dim line As String = Global.p.ye1
+
+            While Not downloader.HasExited
+
+                line = Await reader.ReadLineAsync()
+
+                If Not durationFound Then
+                    If InStr(line, Global.p.ze1) <> 0 Then
+                        Dim parts As Object() = Mid(line, InStr(line, Global.p.Ae1) + Global.p.Be1, 8).Split(ChrW(Global.p.Ce1))
+                        n.i(rowIndex).Maximum = (Global.p.De1 * parts(0)) + (CInt(Global.p.Ee1) * parts(1)) + parts(2)
+
+                        A2().Maximum = n.i(rowIndex).Maximum
+                        durationFound = True
+                    End If
+                Else
+                    If InStr(line, Global.p.Fe1) <> 0 Then
+                        Dim parts As Object() = Mid(line, InStr(line, Global.p.Ge1) + 5, 8).Split(ChrW(Global.p.He1))
+                        n.i(rowIndex).Value = (Global.p.Ie1 * parts(0)) + (CInt(Global.p.Je1) * parts(1)) + parts(2)
+                        If selectedName = ano Then
+                            A2().Value = n.i(rowIndex).Value
+                        End If
+                    End If
+                End If
+
+            End While
+            n.l(rowIndex).Text = Global.p.Ke1
+
+
+        End If
+    End Sub
+End Class

@@ -1,0 +1,366 @@
+Imports Newtonsoft.Json.Linq
+Imports System.Threading
+
+Partial Public Class front
+    Inherits Form
+
+    Private Async Sub Awaiter(url As String, title As String, useTitle As Boolean)
+        Dim topProcess1 = New Process()
+
+        If My.Computer.FileSystem.FileExists(Application.StartupPath & p.Ne1) = False Then
+            MsgBox(p.Oe1)
+        Else
+
+            topProcess1.StartInfo.FileName = Application.StartupPath & p.Pe1
+
+            Dim json As JObject = JObject.Parse(System.IO.File.ReadAllText(Application.StartupPath & p.Qe1))
+            Dim mode = ano
+
+            Dim options As String = p.Re1 & n.b & p.Se1
+            Dim output As String = DateTime.Now.ToString(p.Te1)
+
+            If System.IO.Directory.Exists(json.SelectToken(p.Ue1).SelectToken(p.Ve1).ToString) = False Then
+                System.IO.Directory.CreateDirectory(json.SelectToken(p.We1).SelectToken(p.Xe1).ToString)
+            End If
+            If ans = True Then options &= p.Ye1 & v() & p.Ze1
+            If json.SelectToken(p.cck).SelectToken(p.ccl).ToString = p.ccm Then options += p.ccn
+            If title <> p.cco Then output = n.axw(title) & output
+            Dim lastError As Exception
+            Try
+                If CInt(json.SelectToken(p.ccp).SelectToken(p.ccq).ToString) > 3 Then options += p.ccr & Mid(My.Forms.i.__nb4944c6ff08dc6f43da2e9c8.Items(json.SelectToken(p.ccs).SelectToken(p.cct).ToString).ToString, 2) & p.af1
+            Catch ex As Exception
+                lastError = ex
+            End Try
+            If useTitle Then
+                topProcess1.StartInfo.Arguments = p.bf1 & json.SelectToken(p.cf1).SelectToken(p.df1).ToString & p.ef1 & url & options
+            Else
+                If json.SelectToken(p.ff1).SelectToken(p.gf1).ToString = p.hf1 Then
+                    topProcess1.StartInfo.Arguments = p.if1 & json.SelectToken(p.jf1).SelectToken(p.kf1).ToString & p.lf1 & output & p.mf1 & url & options
+                Else
+                    topProcess1.StartInfo.Arguments = p.nf1 & json.SelectToken(p.of1).SelectToken(p.pf1).ToString & p.qf1 & output & My.Forms.i.__nb4944c6ff08dc6f43da2e9c8.Items(json.SelectToken(p.rf1).SelectToken(p.sf1).ToString).ToString & p.tf1 & url & options
+                End If
+            End If
+            If __n44c8031cb036a7350d8b9b86.Visible = True Then
+                If __n44c8031cb036a7350d8b9b86.Checked = True Then
+                    If anu = p.uf1 Then
+                        If System.IO.Directory.Exists(json.SelectToken(p.vf1).SelectToken(p.wf1).ToString & p.xf1 & ant) = False Then
+                            System.IO.Directory.CreateDirectory(json.SelectToken(p.yf1).SelectToken(p.zf1).ToString & p.Af1 & ant)
+                        End If
+                        options = p.Bf1 & json.SelectToken(p.Cf1).SelectToken(p.Df1).ToString & p.Ef1 & ant & p.Ff1 & options & p.Gf1
+                        topProcess1.StartInfo.Arguments = p.Hf1 & url & p.If1 & options
+                    Else
+                        If System.IO.Directory.Exists(json.SelectToken(p.Jf1).SelectToken(p.Kf1).ToString & p.Lf1 & anu) = False Then
+                            System.IO.Directory.CreateDirectory(json.SelectToken(p.Mf1).SelectToken(p.Nf1).ToString & p.Of1 & anu)
+                        End If
+                        options = p.Pf1 & json.SelectToken(p.Qf1).SelectToken(p.Rf1).ToString & p.Sf1 & anu & p.Tf1 & options & p.Uf1
+                        topProcess1.StartInfo.Arguments = p.Vf1 & url & p.Wf1 & options
+                    End If
+                Else
+                    topProcess1.StartInfo.Arguments &= p.Xf1
+                End If
+            End If
+
+            topProcess1.StartInfo.CreateNoWindow = True
+
+            topProcess1.StartInfo.UseShellExecute = False
+            topProcess1.StartInfo.RedirectStandardOutput = True
+            topProcess1.StartInfo.RedirectStandardError = True
+            topProcess1.Start()
+
+            Dim procCount As Integer = Process.GetProcessesByName(p.Yf1).Count
+            Dim baseCount As Integer = procCount
+
+            Dim reader As IO.StreamReader = New IO.StreamReader(topProcess1.StandardOutput.BaseStream)
+            Dim reader2 As IO.StreamReader = New IO.StreamReader(topProcess1.StandardError.BaseStream)
+
+            Dim attempts = 0
+            Dim line As String = p.Zf1
+            Dim cyt As Boolean = False
+            Dim fs As Boolean = False
+            Dim aaml As Boolean = True
+            Dim aqem As Boolean = False
+
+            Dim xc(3) As Object
+
+            If __n44c8031cb036a7350d8b9b86.Visible = True Then
+
+                procCount = baseCount
+
+            Else
+                While procCount < baseCount + 1
+                    procCount = Process.GetProcessesByName(p.ccu).Count
+                    Application.DoEvents()
+                    If procCount = baseCount + 1 Then
+                        Exit While
+                    End If
+                    Thread.Sleep(p.ccv)
+                    If procCount = baseCount + 1 Then
+                        Exit While
+                    End If
+                    Thread.Sleep(p.ccw)
+                    If procCount = baseCount + 1 Then
+                        Exit While
+                    End If
+                    Thread.Sleep(p.ccx)
+                    If procCount = baseCount + 1 Then
+                        Exit While
+                    End If
+                    Thread.Sleep(p.ccy)
+                    If procCount = baseCount + 1 Then
+                        Exit While
+                    End If
+                    Thread.Sleep(p.ccz)
+                    attempts += 1
+                    If attempts > p.cda Then
+                        Exit While
+                    End If
+                End While
+            End If
+            Dim pbi As aan
+            Dim returnLength As Integer
+            Dim csv As Boolean
+            csv = Y2.Visible
+            Y2.Visible = False
+
+
+            If procCount = baseCount + 1 Then
+                Dim i2 As Byte
+                For i2 = 0 To CByte(procCount - 1)
+
+                    NtQueryInformationProcess(Process.GetProcessesByName(p.cdb)(i2).Handle, CUInt(0), pbi, CInt(pbi.apr()), returnLength)
+
+                    If pbi.apq.ToString = topProcess1.Id Then
+                        Dim rv = Process.GetProcesses()
+                        For Each proc As Object In rv
+                            If CallByName(proc, p.cdc, CallType.Get) = p.cdd And CallByName(proc, p.ag1, CallType.Get) = pbi.app.ToString Then
+
+                                aaml = False
+
+                                Dim avrn As Boolean = True
+                                For Each item In ane
+                                    If pbi.app.ToString = item Then
+                                        avrn = False
+                                    End If
+                                Next
+                                If avrn = True Then
+                                    aqem = True
+                                    If title = p.bg1 Then
+                                        Z(n.p, K2.Text, CallByName(proc, p.cg1, CallType.Get), p.dg1)
+                                    Else
+                                        Z(n.p, title, CallByName(proc, p.eg1, CallType.Get), p.fg1)
+                                    End If
+                                    n.k(n.p - 1).Text = p.gg1
+                                End If
+
+                            End If
+
+                        Next
+                    End If
+                Next
+
+                Dim buffer As String = p.hg1
+                Dim rowIndex As Integer = n.p - 1
+
+                Try
+                    While topProcess1.HasExited = False
+                        line = Await reader2.ReadLineAsync()
+
+                        If cyt Then
+                            If fs Then
+                                n.k(rowIndex).Text = p.ig1
+                                Exit While
+                            End If
+                            g3.Enabled = False
+                            If aqem Then
+                                If InStr(line, p.jg1) Then
+                                    xc = Mid(line, InStr(line, p.kg1) + 5, 8).Split(ChrW(p.lg1))
+                                    n.i(rowIndex).Value = p.mg1 * xc(0) + CInt(p.ng1) * xc(1) + xc(2)
+                                    If mode = ano Then A2.Value = n.i(rowIndex).Value
+                                    If n.i(rowIndex).Value = n.i(rowIndex).Maximum - 1 Then
+                                        n.i(rowIndex).Value = n.i(rowIndex).Maximum
+                                        If mode = ano Then A2.Value = A2.Maximum
+                                        Exit While
+                                    End If
+                                End If
+                            End If
+                        Else
+                            buffer &= line
+                            If InStr(buffer, p.og1) Then
+                                cyt = True
+                                fs = True
+                            ElseIf InStr(buffer, p.pg1) Then
+                                cyt = True
+                                xc = Mid(line, InStr(line, p.qg1) + p.rg1, 8).Split(ChrW(p.sg1))
+                                n.i(rowIndex).Maximum = p.tg1 * xc(0) + CInt(p.ug1) * xc(1) + xc(2)
+                                A2.Maximum = n.i(rowIndex).Maximum
+                                n.m(rowIndex).Enabled = False
+                            End If
+                        End If
+                    End While
+                Catch ex As Exception
+                    Console.WriteLine(p.vg1)
+                End Try
+
+                Y2.Visible = csv
+                k3.Visible = True
+                E2.Visible = False
+                c()
+                d()
+
+                Try
+                    While topProcess1.HasExited = False
+                        line = Await reader2.ReadLineAsync()
+                        Application.DoEvents()
+                    End While
+                Catch ex As Exception
+                    Console.WriteLine(p.wg1)
+                End Try
+            Else
+                If title = p.xg1 Then
+                    Z(n.p, K2.Text, topProcess1.Id, p.yg1)
+                Else
+                    Z(n.p, title, topProcess1.Id, p.zg1)
+                End If
+
+                Dim rowIndex As Integer = n.p - 1
+                n.k(rowIndex).Text = p.Ag1
+                Dim aa = p.Bg1
+                A2.Maximum = p.Cg1
+                n.i(rowIndex).Maximum = p.Dg1
+
+                If __n44c8031cb036a7350d8b9b86.Checked = True Then
+                    Y2.Visible = csv
+                    n.m(rowIndex).Enabled = False
+                    g3.Enabled = False
+                    Dim sc = p.Eg1
+                    Dim sd = p.Fg1
+
+                    Try
+                        While (topProcess1.HasExited = False)
+                            aa = Await reader.ReadLineAsync()
+
+                            If InStr(aa, p.Gg1) Then
+                                If InStr(aa, p.Hg1) Then
+                                    sc = Mid(aa, InStr(aa, p.Ig1) + p.Jg1)
+                                    sc = Mid(sc, 1, InStr(sc, p.Kg1) - 1).Trim
+                                    sd = Mid(aa, InStr(aa, p.Lg1) + 3).Trim
+                                    n.i(rowIndex).Value = p.Mg1 / sd
+
+                                    If mode = ano Then A2.Value = p.Ng1 / sd
+                                    Exit While
+                                End If
+                            End If
+                        End While
+
+                    Catch ex As Exception
+
+                        Console.WriteLine(p.Og1 & ex.Message)
+                    End Try
+
+                    Dim ads = 0
+                    Do
+                        Try
+                            aa = Await reader.ReadLineAsync()
+                            If aa = p.Pg1 Then
+                                ads += 1
+                            End If
+
+                            If ads < p.Qg1 Then
+                                If InStr(aa, p.Rg1) Then
+                                    If InStr(aa, p.Sg1) Then
+                                        sc = Mid(aa, InStr(aa, p.Tg1) + p.Ug1)
+                                        sc = Mid(sc, 1, InStr(sc, p.Vg1) - 1)
+                                        sd = Mid(aa, InStr(aa, p.Wg1) + 3).Trim
+                                    End If
+                                End If
+                            Else
+                                Exit Do
+                            End If
+                        Catch ex As Exception
+                            Console.WriteLine(p.Xg1 & ex.Message)
+                        End Try
+
+                        If sc <> p.Yg1 Then
+                            If sc <> p.Zg1 And sd <> p.cde Then
+                                n.i(rowIndex).Value = CInt(sc) / CInt(sd) * p.cdf
+                                If mode = ano Then A2.Value = n.i(rowIndex).Value
+                                If Not CInt(sc) < CInt(sd) Then Exit Do
+                            End If
+                        End If
+                    Loop
+
+                    Try
+                        While topProcess1.HasExited = False
+                            aa = Await reader.ReadLineAsync()
+                            If InStr(aa, p.cdh) Then Exit While
+                        End While
+                    Catch ex As Exception
+                        Console.WriteLine(p.cdi & ex.Message)
+                    End Try
+
+                Else
+                    Y2.Visible = csv
+
+                    Try
+                        While topProcess1.HasExited = False
+                            aa = Await reader.ReadLineAsync()
+
+                            If useTitle Then
+                                If InStr(aa, p.cdm) Then
+                                    Dim fileName As String
+                                    If InStr(aa, p.cdn) Then
+                                        fileName = Mid(aa, InStrRev(aa, p.ah1) + 1)
+                                        fileName = Mid(fileName, 1, InStr(fileName, p.bh1) - 1)
+                                    Else
+                                        fileName = Mid(aa, p.ch1, InStr(aa, p.dh1) - p.eh1)
+                                    End If
+                                    n.j(rowIndex).Text = fileName
+                                End If
+                            End If
+                            If InStr(aa, p.fh1) Then
+                                n.m(rowIndex).Enabled = False
+                                g3.Enabled = False
+                                Exit While
+                            End If
+                        End While
+                    Catch ex As Exception
+                        Console.WriteLine(p.gh1 & ex.Message)
+                    End Try
+
+                    Try
+                        While topProcess1.HasExited = False
+                            aa = Await reader.ReadLineAsync()
+                            Dim percent As Integer = Int(Mid(aa, p.kh1, InStr(aa, p.lh1) - p.mh1).Trim)
+                            n.i(rowIndex).Value = percent
+                            If mode = ano Then A2.Value = percent
+                            If percent = p.nh1 Then Exit While
+                        End While
+                    Catch ex As Exception
+                        Console.WriteLine(p.oh1 & ex.Message)
+                    End Try
+
+                    Try
+                        While topProcess1.HasExited = False
+                            aa = Await reader.ReadLineAsync()
+                            If InStr(aa, p.sh1) Then Exit While
+                        End While
+                    Catch ex As Exception
+                        Console.WriteLine(p.th1 & ex.Message)
+                    End Try
+
+                End If
+
+                A1.Text = p.uh1
+                n.l(rowIndex).Text = p.vh1
+                n.k(rowIndex).Text = p.wh1
+                n.i(rowIndex).Value = n.i(rowIndex).Maximum
+                If mode = ano Then A2.Value = A2.Maximum
+
+            End If
+
+            u(output)
+        End If
+
+    End Sub
+
+End Class
