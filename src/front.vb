@@ -78,7 +78,7 @@ Partial Public Class front
     ''' Process group 0 signals every process on the attached console, including this one.
     ''' </summary>
     <DllImport("kernel32.dll")>
-    Private Shared Function GenerateConsoleCtrlEvent(ByVal ctrlEvent As CtrlType, ByVal processGroupId As UInteger) As Boolean
+    Private Shared Function GenerateConsoleCtrlEvent(ByVal ctrlEvent As CtrlTypes, ByVal processGroupId As UInteger) As Boolean
     End Function
 
     Public Sub New()

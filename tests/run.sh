@@ -1,0 +1,13 @@
+#!/usr/bin/env bash
+# Builds the program and its tests, runs the tests under mono and Xvfb, and ends with "N passed, N failed".
+set -o pipefail
+cd "$(dirname "$0")/.." || exit 1
+dotnet build tests/down.Tests/down.Tests.vbproj -nologo -v q || exit 1
+runner="$(dotnet nuget locals global-packages -l | sed 's/^[^:]*: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+export MONO_IOMAP=all
+xvfb-run -a mono "$runner" tests/down.Tests/bin/Debug/net48/down.Tests.dll -noshadow | tee /tmp/down-tests.log
+rc=$?
+summary=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*' /tmp/down-tests.log | tail -1)
+total=$(echo "$summary" | sed -E 's/Total: ([0-9]*).*/\1/'); errors=$(echo "$summary" | sed -E 's/.*Errors: ([0-9]*).*/\1/'); failed=$(echo "$summary" | sed -E 's/.*Failed: ([0-9]*)/\1/')
+echo "$(( ${total:-0} - ${failed:-0} )) passed, $(( ${failed:-0} + ${errors:-0} )) failed"
+[ -n "$summary" ] && [ "$rc" -eq 0 ]
