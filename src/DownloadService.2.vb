@@ -88,7 +88,7 @@ Partial Module DownloadService
 
         End Try
         Dim i3 As Integer = RuntimeState.cfq
-        My.Forms.d.f1(i3, path, 0L, MessageTexts.fam)
+        My.Forms.d.AddDownload(i3, path, 0L, MessageTexts.fam)
         Try
             ' With no segments this is -1; any exception from setting it is ignored.
             RuntimeState.cfk(i3).Maximum = url1s.Count - 1
@@ -399,7 +399,7 @@ Partial Module DownloadService
             flv1 = wc.DownloadString(url)
         Catch ex As Exception
             RecordEventAsync(AppConstants.cdk, MessageTexts.rO2, False, MessageTexts.sO2)
-            My.Forms.d.c(name, url, type, String.Format(MessageTexts.tO2, flv), False, chks, cook, ref, exts, MessageTexts.uO2)
+            My.Forms.d.QueueEntry(name, url, type, String.Format(MessageTexts.tO2, flv), False, chks, cook, ref, exts, MessageTexts.uO2)
             Return 2
 
         End Try
@@ -409,19 +409,20 @@ Partial Module DownloadService
                 StartFailureReport(name, url, type, flv, flv1, chks, cook, ref, exts)
             Else
                 MsgBox(MessageTexts.yO2, CType(MessageTexts.zO2, MsgBoxStyle), MessageTexts.AO2)
-                My.Forms.d.c(name, url, type, flv, False, chks, cook, ref, exts, MessageTexts.BO2)
+                My.Forms.d.QueueEntry(name, url, type, flv, False, chks, cook, ref, exts, MessageTexts.BO2)
             End If
             Return 1
         End If
 
         RecordEventAsync(AppConstants.cdk, String.Format(MessageTexts.CO2, chks, name), False, MessageTexts.DO2)
-        My.Forms.d.c(name, url, type, flv, False, chks, cook, ref, exts, MessageTexts.EO2)
+        My.Forms.d.QueueEntry(name, url, type, flv, False, chks, cook, ref, exts, MessageTexts.EO2)
 
         Return 0
 
 
     End Function
 
+    <Runtime.CompilerServices.Extension()>
     Public Sub OpenLink(ByVal s As String)
         Try
             If s.Trim = MessageTexts.FO2 Then

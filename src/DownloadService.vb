@@ -286,18 +286,18 @@ Partial Module DownloadService
                         ' Either limit shows the warning. For example, 50 GB free of 1000 GB gives
                         ' a ratio of 0.05.
                         If driver.AvailableFreeSpace <= MessageTexts.AL2 OrElse CDbl(driver.AvailableFreeSpace / driver.TotalSize) <= MessageTexts.BL2 Then
-                            My.MyForms.GetFormInstances().d().c6().Visible = True
+                            My.MyForms.GetFormInstances().d().HistoryNoteLabel.Visible = True
 
                         Else
-                            My.MyForms.GetFormInstances().d().c6().Visible = False
+                            My.MyForms.GetFormInstances().d().HistoryNoteLabel.Visible = False
 
                         End If
                         ' Checked after the space test, so a format match shows the label and sets
                         ' its text whatever the free space.
                         If driver.DriveFormat = MessageTexts.CL2 Then
-                            My.MyForms.GetFormInstances().d().c6().Visible = True
+                            My.MyForms.GetFormInstances().d().HistoryNoteLabel.Visible = True
 
-                            My.MyForms.GetFormInstances().d().c6().Text = MessageTexts.DL2
+                            My.MyForms.GetFormInstances().d().HistoryNoteLabel.Text = MessageTexts.DL2
 
                         End If
 
@@ -655,5 +655,88 @@ Partial Module DownloadService
         End If
 
     End Function
+
+    ''' <summary>
+    ''' The event log: appends the event to the log file beside the program while the settings
+    ''' turn logging on (SaveLogKey; DebugLogKey adds the events flagged for a report). Fire and
+    ''' forget: it reads the settings file itself and never throws.
+    ''' </summary>
+    <Runtime.CompilerServices.Extension()>
+    Public Sub RecordEventAsync(category As String, message As String, report As Boolean, detail As String)
+        Try
+            Dim settings As JToken = JObject.Parse(System.IO.File.ReadAllText(Application.StartupPath + AppConstants.f3))(AppConstants.SettingKey)
+            If CBool(settings(AppConstants.SaveLogKey)) OrElse (report AndAlso CBool(settings(AppConstants.DebugLogKey))) Then
+                FileUtils.WriteTextWithTimeout(Application.StartupPath & AppConstants.DownloaderLogPath, String.Join(vbTab, Now.ToString("s"), category, detail, message) & vbCrLf, True)
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' GETs the text at url; a failure throws to the caller.
+    ''' </summary>
+    Public Function StartQ(url As String) As String
+        Using client As New WebHelpers.ExtendedWebClient With {.Encoding = System.Text.Encoding.UTF8}
+            client.Headers.Add(HttpRequestHeader.UserAgent, AppConstants.UserAgent)
+            Return client.DownloadString(url)
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Logs the error for a report and, when show is set, tells the user. Returns True once handled.
+    ''' </summary>
+    Public Function ShowError(ex As Exception, title As String, text As String, show As Boolean) As Boolean
+        RecordEventAsync(title, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None), True, text)
+        If show Then MsgBox(text & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, title)
+        Return True
+    End Function
+
+    Private Sub m(ex As Exception, message As String, title As String, show As Boolean)
+        ShowError(ex, title, message, show)
+    End Sub
+
+    Private Sub z(message As String)
+        MsgBox(message, MsgBoxStyle.Exclamation)
+    End Sub
+
+    ''' <summary>
+    ''' Hands a task back to the service: after delay ms its id joins PendingItems.
+    ''' </summary>
+    Public Async Sub RunAfterDelay(taskId As String, delay As Integer)
+        Await Task.Delay(delay)
+        PendingItems.Add(taskId)
+        RecordEventAsync(NameOf(RunAfterDelay), taskId, False, CStr(delay))
+    End Sub
+
+    ''' <summary>
+    ''' Downloads the playlist's segments one after another into outPath, moving row slot's
+    ''' progress bar, on a worker thread.
+    ''' </summary>
+    Public Sub StartUpdate(slot As Integer, outPath As String, segmentUrls As ArrayList)
+        Task.Run(
+            Sub()
+                Try
+                    Using output As New System.IO.FileStream(outPath, System.IO.FileMode.Create), client As New WebHelpers.ExtendedWebClient
+                        For index = 0 To segmentUrls.Count - 1
+                            Dim data = client.DownloadData(CStr(segmentUrls(index)))
+                            output.Write(data, 0, data.Length)
+                            Dim bar = RuntimeState.cfk(slot)
+                            bar.BeginInvoke(Sub() bar.Value = Math.Min(index, bar.Maximum))
+                        Next
+                    End Using
+                Catch ex As Exception
+                    RecordEventAsync(NameOf(StartUpdate), JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None), True, outPath)
+                End Try
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Reports a page that refused the download (the page text goes to the log for a report)
+    ''' and queues the entry as CheckDownloadStatus does after its message.
+    ''' </summary>
+    Public Sub StartFailureReport(name As String, url As String, type As String, flv As String, pageText As String, chks As String, cook As String, ref As String, exts As String)
+        RecordEventAsync(AppConstants.cdk, pageText, True, name)
+        My.Forms.d.QueueEntry(name, url, type, flv, False, chks, cook, ref, exts, MessageTexts.BO2)
+    End Sub
 
 End Module

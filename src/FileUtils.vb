@@ -41,6 +41,7 @@ Module FileUtils
         Return config
     End Function
 
+    <Runtime.CompilerServices.Extension()>
     Public Sub EnsureDirectory(ByVal path As String, Optional ByVal showMessage As Boolean = True, Optional ByVal reportUnknown As Boolean = True)
         Dim methodName As String = MessageTexts.co2
         Try
@@ -245,6 +246,7 @@ Module FileUtils
     ''' Returns True after a full write and False after a handled failure. Some failures end the
     ''' process instead of returning.
     ''' </summary>
+    <Runtime.CompilerServices.Extension()>
     Function TryWriteFile(ByVal filePath As String, ByVal content As String, Optional ByVal showMessage As Boolean = True) As Boolean
         Dim methodName As String = MessageTexts.Up2
         Try

@@ -1,0 +1,34 @@
+Namespace My
+    Partial Friend Module MyProject
+        ' The forms the code reaches under other names.
+        Partial Friend Class MyForms
+            ' The main window.
+            Public ReadOnly Property d As front
+                Get
+                    Return front
+                End Get
+            End Property
+
+            ' The notice shown before the program ends.
+            Public ReadOnly Property e As Closeinfo
+                Get
+                    Return Closeinfo
+                End Get
+            End Property
+            Public ReadOnly Property bwa As Closeinfo
+                Get
+                    Return Closeinfo
+                End Get
+            End Property
+            Public ReadOnly Property ResetForm As Closeinfo
+                Get
+                    Return Closeinfo
+                End Get
+            End Property
+
+            Public Shared Function GetFormInstances() As MyForms
+                Return Forms
+            End Function
+        End Class
+    End Module
+End Namespace
