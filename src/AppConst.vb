@@ -37,8 +37,8 @@ Public NotInheritable Class AppConst
     Public Const InitialTextE As String = NameOf(InitialTextE)
     Public Const InitialTextF As String = NameOf(InitialTextF)
     Public Const InitialTextG As String = NameOf(InitialTextG)
-    Public Const IntValuesLength As Integer = 0
-    Public Const TextTableRows As Integer = 0
-    Public Const TextTableColumns As Integer = 0
-    Public Const InitialNumberD As Integer = 0
+    Public Const IntValuesLength As Integer = 8
+    Public Const TextTableRows As Integer = 8
+    Public Const TextTableColumns As Integer = 64
+    Public Const InitialNumberD As Integer = 1
 End Class

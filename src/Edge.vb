@@ -297,9 +297,9 @@ Partial Class Edge
     ''' </summary>
     Private Sub Edge_Load(sender As Object, e As EventArgs) Handles Me.Load
         If RuntimeState.ForbidDownloadLog = False Then
-            My.Forms.Downloader2.CheckTimer.Enabled = False
-            My.Forms.Downloader2.ScheduleTimer.Enabled = False
-            My.Forms.Downloader2.WebMonitorListBoxTimer.Enabled = False
+            My.Forms.d.g3.Enabled = False
+            My.Forms.d.Timer4.Enabled = False
+            My.Forms.d.Timer5.Enabled = False
         End If
         LastLoadTime = DownloadService.UnixSecondsNow()
     End Sub
@@ -333,7 +333,7 @@ Partial Class Edge
         ' If LastProc was never set, the error is caught and closing goes on.
         Try
             If LastProc.HasExited Then
-                My.Forms.Downloader2.Get_Active_Process(LastProc)
+                My.Forms.d.ProcessInput(LastProc.Id)
             End If
         Catch ex As Exception
         End Try
@@ -362,7 +362,7 @@ Partial Class Edge
         ' Only the latest operation is kept. A new download replaces the reference, and the
         ' progress handler is attached to the new one.
         CurrDownOperation = e.DownloadOperation
-        AddHandler CurrDownOperation.BytesReceivedChanged, AddressOf CurrDownOperation_BytesReceivedChanged
+        AddHandler CurrDownOperation.BytesReceivedChanged, AddressOf CoreWebView2_DownloadStarting2
     End Sub
 
     Private Sub CoreWebView2_DownloadStarting2(ByVal sender As Object, ByVal e As CoreWebView2DownloadStartingEventArgs)
@@ -423,4 +423,43 @@ Partial Class Edge
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Starts the browser for TaskName (again after a failed start); the completion handler then
+    ''' attaches the page handlers, and the page opens.
+    ''' </summary>
+    Public Async Sub RetryInitializationAsync()
+        Try
+            Await WebView21.EnsureCoreWebView2Async(Await CoreWebView2Environment.CreateAsync(Nothing, Nothing, New CoreWebView2EnvironmentOptions()))
+            If WebView21.CoreWebView2 IsNot Nothing Then
+                OpacityTimer.Enabled = True
+                ScheduleTimer.Enabled = MonitorMemory
+                WebView21.CoreWebView2.Navigate(TaskName)
+            End If
+        Catch ex As Exception
+            DownloadService.RecordEventAsync(AppConstants.r, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None), True, TaskName)
+            CloseTimer2.Enabled = True
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The window joins the open browser windows when its handle exists.
+    ''' </summary>
+    Private Sub Edge_HandleCreated(sender As Object, e As EventArgs) Handles Me.HandleCreated
+        WindowHandle = Me.Handle
+        RuntimeState.activeWindowHandles.Add(WindowHandle)
+    End Sub
+
+    ''' <summary>
+    ''' Each request the page makes is kept in History.
+    ''' </summary>
+    Private Sub CoreWebView2_WebResourceRequested(sender As Object, e As CoreWebView2WebResourceRequestedEventArgs)
+        History.Add(e.Request.Uri)
+    End Sub
+
+    ''' <summary>
+    ''' A response means the page is alive: the reload interval starts again.
+    ''' </summary>
+    Private Sub CoreWebView2_WebResourceResponseReceived(sender As Object, e As CoreWebView2WebResourceResponseReceivedEventArgs)
+        LastLoadTime = DownloadService.UnixSecondsNow()
+    End Sub
 End Class

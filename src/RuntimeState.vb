@@ -106,12 +106,33 @@ Public NotInheritable Class RuntimeState
     ' The identifier entered at sign-up.
     Public Shared cfe As String
     ' Download rows: progress bars, row controls, next free slot.
-    Public Shared cfk(0) As ProgressBar
-    Public Shared cfo(0) As Control
-    Public Shared cfq As Integer
-    Public Shared DownloadCount As Integer
-    Public Shared DownloadStates(0) As Control
-    Public Shared DownloadGrids(0) As Control
+    ' Download rows: the main window's rows (n), with each row's pulsing timer in cfo.
+    Public Shared cfo(-1) As Timer
+    Public Shared ReadOnly Property cfk As ProgressBar()
+        Get
+            Return Global.down.n.i
+        End Get
+    End Property
+    Public Shared ReadOnly Property cfq As Integer
+        Get
+            Return Global.down.n.p
+        End Get
+    End Property
+    Public Shared ReadOnly Property DownloadCount As Integer
+        Get
+            Return Global.down.n.p
+        End Get
+    End Property
+    Public Shared ReadOnly Property DownloadStates As Label()
+        Get
+            Return Global.down.n.l
+        End Get
+    End Property
+    Public Shared ReadOnly Property DownloadGrids As Panel()
+        Get
+            Return Global.down.n.h
+        End Get
+    End Property
 
     Public Shared autostart As Boolean
     Public Shared ForbidDownloadLog As Boolean

@@ -4,7 +4,6 @@ Imports Newtonsoft.Json.Linq
 Partial Public Class front
     Inherits Form
 
-    Dim downloadIds() As Object, addressHints() As String, slotUsed() As Integer, currentSlot As Integer, slotLines(,) As String, slotsFull, engineBusy As Boolean
 
     '로그인 및 해당 컨텐츠 다운로드 온라인 실행
     Public Function StartDownload(address As String, Optional offset As Long = 0, Optional title As String = "", Optional tag As String = "", Optional slot As Integer = -1) As String
@@ -18,14 +17,14 @@ Partial Public Class front
         Dim firstSetting As String = settings.SelectToken(p.Tw).SelectToken(p.Uw)
         Dim options As String = p.Vw
         If offset = 0 Then
-            If n.axn = p.Ww Or n.axn = p.Xw Or n.axn = p.Yw Or modeSelector.SelectedIndex = 1 Then
+            If n.axn = p.Ww Or n.axn = p.Xw Or n.axn = p.Yw Or QualityComboBox.SelectedIndex = 1 Then
                 options = p.Zw
                 If n.axn = p.blm Or n.axn = p.bln Or n.axn = p.blo Then
                     My.Forms.acf.Show()
                     My.Forms.acf.G.Left = p.blp
                     My.Forms.acf.Width = p.blq
                     My.Forms.acf.C.Interval = p.blr
-                    My.Forms.acf.__ne7f6c011776e8db7cd330b54.Text = p.bls
+                    My.Forms.acf.MessageLabel.Text = p.bls
                 End If
             End If
         Else
@@ -33,18 +32,18 @@ Partial Public Class front
                 ' An offset below p.blu is passed through ham. From p.blu upward, no time value is
                 ' added.
                 If offset < p.blu Then
-                    If optionsPanel.Visible Then options = p.blv & optionValue1.Value & p.ax & optionValue2.Value & p.bx & optionValue3.Value & p.cx & ham(offset) Else options = p.dx & ham(offset)
+                    If Y2.Visible Then options = p.blv & RangeNumericUpDown1.Value & p.ax & RangeNumericUpDown2.Value & p.bx & RangeNumericUpDown3.Value & p.cx & ham(offset) Else options = p.dx & ham(offset)
                 Else
-                    If optionsPanel.Visible Then options = p.ex & optionValue1.Value & p.fx & optionValue2.Value & p.gx & optionValue3.Value & p.hx Else options = p.ix
+                    If Y2.Visible Then options = p.ex & RangeNumericUpDown1.Value & p.fx & RangeNumericUpDown2.Value & p.gx & RangeNumericUpDown3.Value & p.hx Else options = p.ix
                 End If
             Else
-                If optionsPanel.Visible Then options = p.jx & optionValue1.Value & p.kx & optionValue2.Value & p.lx & optionValue3.Value & p.mx & ham(offset) Else options = p.nx & ham(offset)
+                If Y2.Visible Then options = p.jx & RangeNumericUpDown1.Value & p.kx & RangeNumericUpDown2.Value & p.lx & RangeNumericUpDown3.Value & p.mx & ham(offset) Else options = p.nx & ham(offset)
             End If
         End If
         ' The settings values are added only when the address contains p.ox and the settings flag
         ' is True. The second value goes through m.axk first.
         If InStr(address, p.ox) Then
-            If settings.SelectToken(p.px).SelectToken(p.qx) = True Then options &= p.rx & settings.SelectToken(p.sx).SelectToken(p.tx).ToString & p.ux & m.axk(settings.SelectToken(p.vx).SelectToken(p.wx).ToString, p.xx) & p.yx
+            If CBool(settings.SelectToken(p.px).SelectToken(p.qx)) Then options &= p.rx & settings.SelectToken(p.sx).SelectToken(p.tx).ToString & p.ux & TextCodec.Decrypt(settings.SelectToken(p.vx).SelectToken(p.wx).ToString, p.xx) & p.yx
         End If
         Dim startTime As String = DateTime.Now.ToString(p.zx)
         Dim secondSetting As String = settings.SelectToken(p.Ax).SelectToken(p.Bx).ToString
@@ -53,7 +52,7 @@ Partial Public Class front
         Else
             ' This layout adds an item from form i's list, chosen by an index held in settings.
             ' CInt throws if that value is not numeric.
-            engine.StartInfo.Arguments = QuoteArgument(address) & p.Qx & firstSetting & p.Rx & secondSetting & p.Sx & startTime & My.Forms.i.__nb4944c6ff08dc6f43da2e9c8.Items(CInt(settings.SelectToken(p.Tx).SelectToken(p.Ux).ToString)).ToString & p.Vx & options & p.Yx & n.b & p.blx
+            engine.StartInfo.Arguments = QuoteArgument(address) & p.Qx & firstSetting & p.Rx & secondSetting & p.Sx & startTime & My.Forms.i.ts.Items(CInt(settings.SelectToken(p.Tx).SelectToken(p.Ux).ToString)).ToString & p.Vx & options & p.Yx & n.b & p.blx
         End If
         engine.StartInfo.CreateNoWindow = True
         ' Redirecting output requires UseShellExecute to be False. Otherwise Start throws.
@@ -122,7 +121,7 @@ Partial Public Class front
             If slot <> -1 Then downloadIds(slot) = 0
             Dim processCount As Object = Enumerable.Count(Process.GetProcessesByName(p.Ay))
             If processCount Then
-                Dim info = New ProcessBasicInformation
+                Dim info = New ProcessBasicInfo
                 Dim returnLength As UInteger
                 Dim processIndex As Byte
                 For processIndex = 0 To processCount - 1
@@ -142,7 +141,7 @@ Partial Public Class front
                             ' slot -1 means a new download entry. Otherwise the child PID replaces
                             ' the PID in the given slot.
                             If slot = -1 Then
-                                If title = p.Cy Then AddDownload(n.p, titleBox.Text, info.UniqueProcessId.ToString, tag) Else AddDownload(n.p, title, info.UniqueProcessId.ToString, tag)
+                                If title = p.Cy Then AddDownload(n.p, K2.Text, info.UniqueProcessId.ToString, tag) Else AddDownload(n.p, title, info.UniqueProcessId.ToString, tag)
                             Else
                                 downloadIds(slot) = info.UniqueProcessId.ToString
                             End If
@@ -150,10 +149,10 @@ Partial Public Class front
                     End If
                 Next
             End If
-            Me.inputPanel.Visible = False
-            downloadPanel.Visible = True
-            searchPanel.Visible = False
-            settingsPanel.Visible = False
+            Me.OptionsPanel.Visible = False
+            SamplePanel.Visible = True
+            HistoryPanel.Visible = False
+            ListPanel.Visible = False
             ' ArrangePanels sizes only visible panels, so it runs after the visibility switch.
             Me.ArrangePanels()
             OnClientSizeChanged(EventArgs.Empty)
@@ -167,7 +166,7 @@ Partial Public Class front
     ''' A non-zero pid stops that one process. pid 0 with mode 0 stops every PID in downloadIds. Any
     ''' other mode does nothing.
     ''' </summary>
-    Private Sub ProcessInput(Optional pid As Object = 0, Optional mode As Object = 0)
+    Friend Sub ProcessInput(Optional pid As Object = 0, Optional mode As Object = 0)
         If Not pid = 0 Then
             Dim ad As System.Diagnostics.Process
             For Each ad In System.Diagnostics.Process.GetProcesses
@@ -175,25 +174,25 @@ Partial Public Class front
                     If ad.ProcessName = p.Dy Then
                         ad.Kill()
                     ElseIf ad.ProcessName = p.Ey Then
-                        SendChildProcess(ad)
+                        SendCtrlC(ad)
                         Try
                             ' The loop ends when the handle count reaches zero, or when
                             ' GetProcessById throws because the process is gone. The Catch is
                             ' therefore a normal way out.
                             While Not Process.GetProcessById(pid).HandleCount = 0
                                 Threading.Thread.Sleep(p.Fy)
-                                SendChildProcess(ad)
+                                SendCtrlC(ad)
                                 Application.DoEvents()
                             End While
                         Catch ex As Exception
                             Console.WriteLine(p.Gy)
                         End Try
                     ElseIf ad.ProcessName = p.Hy Then
-                        SendChildProcess(ad)
+                        SendCtrlC(ad)
                         Try
                             While Not Process.GetProcessById(pid).HandleCount = 0
                                 Threading.Thread.Sleep(p.Iy)
-                                SendChildProcess(ad)
+                                SendCtrlC(ad)
                                 Application.DoEvents()
                             End While
                         Catch ex As Exception
@@ -219,22 +218,22 @@ Partial Public Class front
                                     If ad.ProcessName = p.Ky Then
                                         ad.Kill()
                                     ElseIf ad.ProcessName = p.Ly Then
-                                        SendChildProcess(ad)
+                                        SendCtrlC(ad)
                                         Try
                                             While Not Process.GetProcessById(element).HandleCount = 0
                                                 Threading.Thread.Sleep(p.My)
-                                                SendChildProcess(ad)
+                                                SendCtrlC(ad)
                                                 Application.DoEvents()
                                             End While
                                         Catch exx As Exception
                                             Console.WriteLine(p.Ny)
                                         End Try
                                     ElseIf ad.ProcessName = p.Oy Then
-                                        SendChildProcess(ad)
+                                        SendCtrlC(ad)
                                         Try
                                             While Not Process.GetProcessById(element).HandleCount = 0
                                                 Threading.Thread.Sleep(p.Py)
-                                                SendChildProcess(ad)
+                                                SendCtrlC(ad)
                                                 Application.DoEvents()
                                             End While
                                         Catch ex As Exception
@@ -268,7 +267,7 @@ Partial Public Class front
         engine.StartInfo.FileName = Application.StartupPath & p.Vy
         Dim settings As JObject = JObject.Parse(File.ReadAllText(Application.StartupPath & p.Wy))
         Dim options As String = p.Xy & n.b & p.Yy
-        If settings.SelectToken(p.Zy).SelectToken(p.bmg) = True Then options &= p.bmh & settings.SelectToken(p.bmi).SelectToken(p.bmj).ToString & p.bmk & m.axk(settings.SelectToken(p.bml).SelectToken(p.bmm).ToString, p.bmn) & p.bmo
+        If CBool(settings.SelectToken(p.Zy).SelectToken(p.bmg)) Then options &= p.bmh & settings.SelectToken(p.bmi).SelectToken(p.bmj).ToString & p.bmk & TextCodec.Decrypt(settings.SelectToken(p.bml).SelectToken(p.bmm).ToString, p.bmn) & p.bmo
         engine.StartInfo.Arguments = p.bmp & QuoteArgument(address) & options
         engine.StartInfo.CreateNoWindow = True
         engine.StartInfo.UseShellExecute = False
@@ -373,24 +372,23 @@ Partial Public Class front
         ' see Nothing.
         ReDim downloadIds(0)
         downloadIds(0) = 0
-        toolTip.SetToolTip(Me.closeBox, p.uz)
-        toolTip.SetToolTip(Me.settingsButton, p.vz)
+        ToolTip1.SetToolTip(Me.ImagePictureBox, p.vz)
         ' When n.axm equals p.wz, the account entries are removed and the mode is fixed to index 1
         ' with the selector disabled.
         If n.axm = p.wz Then
             My.Forms.ach.Controls.Remove(My.Forms.ach)
             My.Forms.ach.Dispose()
-            accountMenu.Items.Remove(logoutMenuItem)
-            accountMenu.Items.Remove(hiddenMenuItem)
-            accountMenu.Items.Remove(accountMenuItem)
-            modeSelector.SelectedIndex = 1
-            modeSelector.Enabled = False
+            MainContextMenu.Items.Remove(ExitMenuItem)
+            MainContextMenu.Items.Remove(UpdateMenuItem)
+            MainContextMenu.Items.Remove(InfoMenuItem)
+            QualityComboBox.SelectedIndex = 1
+            QualityComboBox.Enabled = False
         Else
-            userLabel.Text = n.axm
-            siteLabel.Text = n.axn
-            accountMenu.Items.Remove(loginMenuItem)
-            accountMenu.Items.Remove(hiddenMenuItem)
-            modeSelector.SelectedIndex = 0
+            TitleLabel.Text = n.axm
+            VersionLabel.Text = n.axn
+            MainContextMenu.Items.Remove(VersionMenuItem)
+            MainContextMenu.Items.Remove(UpdateMenuItem)
+            QualityComboBox.SelectedIndex = 0
         End If
         If n.axo = 6 Or n.axo = 7 Then
             My.Forms.ach.Controls.Remove(My.Forms.ach)
@@ -407,51 +405,45 @@ Partial Public Class front
     End Sub
 
     Private Sub ArrangeLayout()
-        titleBar.Width = Me.Width
-        titleBarLine.Width = Me.Width
-        closeBox.Left = Me.Width - p.xz
-        maximizeBox.Left = closeBox.Left - p.yz
-        minimizeBox.Left = maximizeBox.Left - p.zz
-        contentPanel.Width = Me.Width - p.Az
-        contentPanel.Height = Me.Height - p.Bz
-        sidePanel.Height = contentPanel.Height
-        settingsButton.Left = Me.Width - p.Cz
-        addressBox.Width = Me.Width - p.Dz
-        addressUnderline.Width = addressBox.Width
-        siteLabel.Left = userLabel.Left + userLabel.Width
-        accountArrow.Left = siteLabel.Left + siteLabel.Width + p.Ez
-        searchPanel.Width = Me.Width - searchPanel.Left - p.Fz
-        searchPanel.Height = Me.Height - searchPanel.Top - p.Gz
-        sideBar.Height = Me.Height - sideBar.Top
+        TopPanel.Width = Me.Width
+        StatusPanel.Width = Me.Width
+        ImagePictureBox.Left = Me.Width - p.Cz
+        InfoTextBox.Width = Me.Width - p.Dz
+        StatusLinePanel.Width = InfoTextBox.Width
+        VersionLabel.Left = TitleLabel.Left + TitleLabel.Width
+        IconPictureBox.Left = VersionLabel.Left + VersionLabel.Width + p.Ez
+        HistoryPanel.Width = Me.Width - HistoryPanel.Left - p.Fz
+        HistoryPanel.Height = Me.Height - HistoryPanel.Top - p.Gz
+        SideMenuPanel.Height = Me.Height - SideMenuPanel.Top
     End Sub
     Private Sub ArrangePanels()
-        If inputPanel.Visible Then
-            inputPanel.Width = Me.Width - inputPanel.Left - p.Hz
-            inputBottomPanel.Width = inputPanel.Width
-            inputPanel.Height = Me.Height - inputPanel.Top - p.Iz
-            inputBottomPanel.Top = inputPanel.Height - inputBottomPanel.Height
-            inputButton.Left = inputBottomPanel.Width - p.Jz
-            inputTextBox.Width = inputButton.Left - p.Kz
-            previewBox.Width = inputPanel.Width - p.Lz
-            previewInfoPanel.Width = inputPanel.Width
-            inputCloseButton.Left = inputPanel.Width - p.Mz
+        If OptionsPanel.Visible Then
+            OptionsPanel.Width = Me.Width - OptionsPanel.Left - p.Hz
+            ProgressPanel.Width = OptionsPanel.Width
+            OptionsPanel.Height = Me.Height - OptionsPanel.Top - p.Iz
+            ProgressPanel.Top = OptionsPanel.Height - ProgressPanel.Height
+            A1.Left = ProgressPanel.Width - p.Jz
+            A2.Width = A1.Left - p.Kz
+            G2.Width = OptionsPanel.Width - p.Lz
+            QualityPanel.Width = OptionsPanel.Width
+            SavePanel.Left = OptionsPanel.Width - p.Mz
             ' Height follows width by the ratio p.Nz / p.Oz, keeping the preview's proportions
             ' when resized.
-            previewBox.Height = previewBox.Width * p.Nz / p.Oz
-            previewInfoPanel.Top = previewBox.Top + previewBox.Height
+            G2.Height = G2.Width * p.Nz / p.Oz
+            QualityPanel.Top = G2.Top + G2.Height
         End If
-        If downloadPanel.Visible Then
-            downloadPanel.Width = Me.Width - downloadPanel.Left - p.Pz
-            downloadPanel.Height = Me.Height - downloadPanel.Top - p.Qz
-            downloadPanelButton.Left = downloadPanel.Width - p.Rz
+        If SamplePanel.Visible Then
+            SamplePanel.Width = Me.Width - SamplePanel.Left - p.Pz
+            SamplePanel.Height = Me.Height - SamplePanel.Top - p.Qz
+            SampleCheckBox.Left = SamplePanel.Width - p.Rz
             If Not n.h Is Nothing Then
                 For itemIndex = 0 To n.p - 1
                     ' Each item is resized in its own Try, so one failure does not stop the
                     ' remaining items.
                     Try
-                        n.h(itemIndex).Width = downloadPanel.Width - p.Sz
-                        n.k(itemIndex).Width = downloadPanel.Width - p.Tz
-                        n.i(itemIndex).Width = downloadPanel.Width - p.Uz
+                        n.h(itemIndex).Width = SamplePanel.Width - p.Sz
+                        n.k(itemIndex).Width = SamplePanel.Width - p.Tz
+                        n.i(itemIndex).Width = SamplePanel.Width - p.Uz
                         n.l(itemIndex).Left = n.i(itemIndex).Width + p.Vz
                     Catch ex As Exception
                         Console.WriteLine(p.Wz)
@@ -459,21 +451,21 @@ Partial Public Class front
                 Next
             End If
         End If
-        If settingsPanel.Visible Then
-            settingsPanel.Width = Me.Width - settingsPanel.Left - p.Xz
-            settingsPanel.Height = Me.Height - settingsPanel.Top - p.Yz
+        If ListPanel.Visible Then
+            ListPanel.Width = Me.Width - ListPanel.Left - p.Xz
+            ListPanel.Height = Me.Height - ListPanel.Top - p.Yz
         End If
     End Sub
     Private Sub Label75_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If addressBox.Text = p.bmq Then ShowRandomHint()
+        If InfoTextBox.Text = p.bmq Then ShowRandomHint()
     End Sub
 
     Private Sub Label75_MouseLeave(ByVal sender As Object, ByVal e As EventArgs)
         For Each element In addressHints
             ' Only text equal to one of the hints is replaced, so anything the user typed is kept.
-            If addressBox.Text = element Then
-                addressBox.Text = p.Zz
-                addressBox.ForeColor = Color.White
+            If InfoTextBox.Text = element Then
+                InfoTextBox.Text = p.Zz
+                InfoTextBox.ForeColor = Color.White
             End If
         Next
     End Sub
@@ -482,25 +474,25 @@ Partial Public Class front
         Dim generator As Random = New Random()
         ' Random.Next excludes its upper bound, so the index stays inside addressHints. An empty
         ' array gives index 0 and throws.
-        addressBox.Text = addressHints(generator.Next(0, addressHints.Count))
-        addressBox.ForeColor = Color.DarkGray
+        InfoTextBox.Text = addressHints(generator.Next(0, addressHints.Count))
+        InfoTextBox.ForeColor = Color.DarkGray
     End Sub
 
     Private Sub PictureBox3_MouseClick(sender As Object, e As EventArgs)
-        accountPicture.Focus()
-        accountMenu.Show(MousePosition.X, MousePosition.Y)
+        MenuPictureBox.Focus()
+        MainContextMenu.Show(MousePosition.X, MousePosition.Y)
     End Sub
 
     Private Sub PictureBox2_MouseClick(sender As Object, e As EventArgs)
-        userLabel.Focus()
-        accountMenu.Show(MousePosition.X, MousePosition.Y)
+        TitleLabel.Focus()
+        MainContextMenu.Show(MousePosition.X, MousePosition.Y)
     End Sub
 
     Private Sub PictureBox4_MouseMove(sender As Object, e As MouseEventArgs)
-        Me.titleBar.Focus()
+        Me.TopPanel.Focus()
     End Sub
 
     Private Sub PictureBox5_MouseMove(sender As Object, e As MouseEventArgs)
-        titleBarLine.Focus()
+        StatusPanel.Focus()
     End Sub
 End Class

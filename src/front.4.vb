@@ -19,14 +19,14 @@ Partial Public Class front
         Dim isNewUrl As Boolean = True
         ' isNewUrl is False only when the box still holds the address handled last time.
         ' Repeat pastes then skip the outgoing requests guarded by it.
-        If ano = Me.urlBox.Text Then
+        If ano = Me.InfoTextBox.Text Then
             isNewUrl = False
         Else
-            ano = Me.urlBox.Text
+            ano = Me.InfoTextBox.Text
         End If
         ' ano is already updated when this check runs. An address found in ang still becomes
         ' the remembered address, but the handler stops silently.
-        For Each listItem As Object In ang
+        For Each listItem As Object In addressHints
             If listItem = ano Then
                 Exit Sub
             End If
@@ -38,15 +38,15 @@ Partial Public Class front
             ano = p.RA & ano
         End If
 
-        Me.k3.Visible = False
-        Me.A3.Visible = False
-        Me.I3.Visible = False
+        Me.SamplePanel.Visible = False
+        Me.ListPanel.Visible = False
+        Me.HistoryPanel.Visible = False
         ' Stays True if the first request block throws before its third call. The WebClient
         ' retry further down depends on that.
         Dim needsFallback As Boolean = True
         If InStr(ano, p.SA) Then
             ano = Replace(ano, p.TA, p.UA)
-            Me.urlBox.Text = ano
+            Me.InfoTextBox.Text = ano
         End If
 
         ' An empty site kind stops here with no message. k3, A3 and I3 are already hidden.
@@ -58,7 +58,7 @@ Partial Public Class front
                 ' whole address.
                 ano = p.ZA & Mid(ano, InStr(ano, p.bna) + p.bnb)
                 siteKind = p.bnc
-                Me.urlBox.Text = ano
+                Me.InfoTextBox.Text = ano
             Case p.WA
                 If InStr(ano, p.bnd) Then
                     ' Needs at least five pieces after splitting. This runs outside any Try,
@@ -69,17 +69,17 @@ Partial Public Class front
                     ano = p.bnh & Mid(ano, InStr(ano, p.bni) + p.bnj)
                     siteKind = p.aB
                 End If
-                Me.urlBox.Text = ano
+                Me.InfoTextBox.Text = ano
             Case p.XA
                 ' Skips 7 characters counted from the first character of p.cB.
                 ano = p.bB & Mid(ano, InStr(ano, p.cB) + 7)
                 siteKind = p.dB
-                Me.urlBox.Text = ano
+                Me.InfoTextBox.Text = ano
             Case p.YA
                 ' Element 0 always exists, so only the Mid start can fail here.
                 ano = p.eB & Mid(ano, InStr(ano, p.fB) + 8).Split(p.gB)(0)
                 siteKind = p.hB
-                Me.urlBox.Text = ano
+                Me.InfoTextBox.Text = ano
         End Select
         Me.Y2.Visible = False
 
@@ -110,12 +110,12 @@ Partial Public Class front
                 ' Takes the text after the last p.wB. Example: if p.wB last occurs at position
                 ' 12, the name starts at 13; if p.wB never occurs, the whole address is used.
                 Dim fileName As String = n.axw(Mid(ano, InStrRev(ano, p.wB) + 1))
-                aow(fileName, ano, p.xB)
-                Me.E2.Visible = False
-                Me.k3.Visible = True
-                Me.I3.Visible = False
-                Me.A3.Visible = False
-                d()
+                StartDownloadProcess(fileName, ano, p.xB)
+                Me.OptionsPanel.Visible = False
+                Me.SamplePanel.Visible = True
+                Me.HistoryPanel.Visible = False
+                Me.ListPanel.Visible = False
+                ArrangePanels()
                 ' Forces the layout to recalculate after the visibility changes.
                 Me.OnClientSizeChanged(EventArgs.Empty)
 
@@ -134,17 +134,17 @@ Partial Public Class front
             Me.Y2.Enabled = True
             anq = False
             ans = False
-            Me.c4.Visible = False
+            Me.NoticeLabel.Visible = False
             anr = False
             anv = False
-            Me.optionCheckBox.Visible = False
-            Me.optionCheckBox.Checked = False
+            Me.SaveCheckBox.Visible = False
+            Me.SaveCheckBox.Checked = False
             Me.i3.Enabled = False
 
-            Me.a3.Value = Decimal.Zero
-            Me.startMinutes.Value = Decimal.Zero
-            Me.startSeconds.Value = Decimal.Zero
-            Me.O2.Text = p.EB
+            Me.RangeNumericUpDown1.Value = Decimal.Zero
+            Me.RangeNumericUpDown2.Value = Decimal.Zero
+            Me.RangeNumericUpDown3.Value = Decimal.Zero
+            Me.SaveLabel2.Text = p.EB
             Me.g3.Enabled = False
 
             Me.K2.Text = p.FB
@@ -305,7 +305,7 @@ Partial Public Class front
                             aob = p.JD
                         End If
                         Me.Y2.Visible = True
-                        Me.I2.Visible = True
+                        Me.SavePanel.Visible = True
                     End If
                 Else
                     If InStr(ano, p.KD) Or InStr(ano, p.LD) Then
@@ -334,7 +334,7 @@ Partial Public Class front
 
                             Me.Y2.Visible = True
                             Me.Y2.Enabled = False
-                            Me.I2.Visible = True
+                            Me.SavePanel.Visible = True
                         End If
                     Else
                         If apiJson.SelectToken(p.bok).ToString = p.bol Then
@@ -352,12 +352,12 @@ Partial Public Class front
                                 ' DateDiff is positive when the second date is later than the
                                 ' first.
                                 ann = DateDiff(CType(p.tE, DateInterval), DateTime.Parse(apiJson.SelectToken(p.uE).SelectToken(p.vE).ToString), DateTime.Parse(apiJson.SelectToken(p.wE).SelectToken(p.xE).SelectToken(p.yE).ToString))
-                                Me.O2.Text = aoz(ann)
+                                Me.SaveLabel2.Text = ham(ann)
                                 Me.i3.Enabled = True
 
                                 aok = apiJson.SelectToken(p.zE).SelectToken(p.AE).SelectToken(p.BE).ToString
 
-                                Me.I2.Visible = True
+                                Me.SavePanel.Visible = True
                             End If
                         End If
                     End If
@@ -371,7 +371,7 @@ Partial Public Class front
                         clipId = Mid(clipId, 1, InStr(clipId, p.HE) - 1)
                         ' ant and the option box are set only when the clip id carried p.GE.
                         ant = Mid(ano, InStr(ano, p.IE) + 6)
-                        Me.optionCheckBox.Visible = True
+                        Me.SaveCheckBox.Visible = True
                     End If
 
                     CallByName(http, p.JE, CallType.Method, p.KE, p.LE & clipId)
@@ -474,7 +474,7 @@ Partial Public Class front
                                     ' comic branch compare with local Now instead.
                                     ann = DateDiff(CType(p.bpe, DateInterval), DateTime.Parse(CStr(CallByName(baseDate, p.bpf, CallType.Get, uploadText))), DateTime.UtcNow)
 
-                                    Me.O2.Text = aoz(ann)
+                                    Me.SaveLabel2.Text = ham(ann)
                                     Me.i3.Enabled = True
 
                                     ' anr is set on both this path and the Catch path below.
@@ -562,7 +562,7 @@ Partial Public Class front
                             End If
                             ans = True
                         End If
-                        Me.I2.Visible = True
+                        Me.SavePanel.Visible = True
                     End If
                 Else
                     MsgBox(p.LG)
@@ -681,8 +681,8 @@ Partial Public Class front
                             End If
                             Me.Y2.Visible = True
                             Me.Y2.Enabled = False
-                            Me.E2.Visible = True
-                            d()
+                            Me.OptionsPanel.Visible = True
+                            ArrangePanels()
                         Else
                             Me.K2.Text = n.axz(episodeJson.SelectToken(p.qI).SelectToken(p.rI).ToString)
                             If MessageBox.Show(p.sI, p.tI, MessageBoxButtons.YesNo, p.uI) = DialogResult.Yes Then
@@ -703,7 +703,7 @@ Partial Public Class front
                     ' RunWorkerAsync throws InvalidOperationException while i4 is still busy.
                     ' It is swallowed, so a repeated paste does not start a second run.
                     Try
-                        Me.i4.RunWorkerAsync()
+                        Me.BackgroundWorker1.RunWorkerAsync()
                     Catch ex As Exception
                     End Try
 
@@ -777,7 +777,7 @@ Partial Public Class front
                     Me.Y2.Visible = True
                     Me.Y2.Enabled = False
                 ElseIf InStr(ano, p.lJ) Then
-                    Me.c4.Visible = True
+                    Me.NoticeLabel.Visible = True
                     Dim contentId As String = Split(ano, p.mJ)(3)
                     ' When V1 returns True, nothing is requested.
                     If V1(contentId) Then
@@ -830,7 +830,7 @@ Partial Public Class front
                             Me.U2.Text = p.bqs
                             ' ann receives JSON text and is converted when aoz uses it.
                             ann = resultJson.SelectToken(p.bqt).SelectToken(p.bqu).ToString
-                            Me.O2.Text = aoz(ann)
+                            Me.SaveLabel2.Text = ham(ann)
                             Me.i3.Enabled = True
                         Else
                             ' Any other status with p.bK still fills the fields by scraping
@@ -880,7 +880,7 @@ Partial Public Class front
                                     token = Mid(response, InStr(response, p.HK) + p.IK, p.JK)
                                     token = Mid(token, 1, InStr(token, p.KK) - 1)
                                     ann = DateDiff(CType(p.LK, DateInterval), DateTime.Parse(token), DateTime.Now)
-                                    Me.O2.Text = aoz(ann)
+                                    Me.SaveLabel2.Text = ham(ann)
                                     Me.i3.Enabled = True
                                 Catch ex As Exception
                                 End Try
@@ -954,7 +954,7 @@ Partial Public Class front
                             token = Mid(response, InStr(response, p.rL) + p.sL, p.tL)
                             token = Mid(token, 1, InStr(token, p.uL) - 1)
                             ann = DateDiff(CType(p.vL, DateInterval), DateTime.Parse(token), DateTime.Now)
-                            Me.O2.Text = aoz(ann)
+                            Me.SaveLabel2.Text = ham(ann)
                             Me.i3.Enabled = True
                         Catch ex2 As Exception
                         End Try
@@ -1016,7 +1016,7 @@ Partial Public Class front
                 If InStr(ano, p.dM) Then
                     ' anu and the option box are set only for addresses containing p.dM.
                     anu = Mid(ano, InStr(ano, p.eM) + p.fM)
-                    Me.optionCheckBox.Visible = True
+                    Me.SaveCheckBox.Visible = True
                 End If
 
                 CallByName(http, p.gM, CallType.Method, p.hM, ano)
@@ -1078,7 +1078,7 @@ Partial Public Class front
                     segment = Mid(statusText, InStr(statusText, p.brx) + p.bry)
                     ' CInt throws on non-numeric text, which ends in the outer Catch.
                     ann = CInt(segment.Split(p.brz)(0))
-                    Me.O2.Text = aoz(ann)
+                    Me.SaveLabel2.Text = ham(ann)
                     Me.i3.Enabled = True
                     Me.Y2.Visible = False
                 Else
@@ -1181,11 +1181,11 @@ Partial Public Class front
                         Exit Sub
                     End If
                     If InStr(ano, p.NO) Then
-                        A()
+                        z()
                         Exit Sub
                     End If
                     If InStr(ano, p.OO) Then
-                        B()
+                        z()
                         Exit Sub
                     End If
                     MsgBox(p.PO)
@@ -1434,24 +1434,24 @@ Partial Public Class front
                     ' The slot is read once, so the job and the handler swap use the same
                     ' worker.
                     Dim slot As Integer = n.p
-                    aox(ano, p.MR, True)
+                    Awaiter(ano, p.MR, True)
                     Dim job As New aaq With {.apz = ano, .aqa = slot}
                     Try
                         ' Swaps the worker's DoWork from S to P before starting it.
                         ' RemoveHandler does nothing when S was not attached.
                         RemoveHandler n.o(slot).DoWork, AddressOf S
-                        AddHandler n.o(slot).DoWork, AddressOf P
+                        AddHandler n.o(slot).DoWork, AddressOf dirgetvoid
                         ' If the worker is busy, RunWorkerAsync throws and the Catch swallows
                         ' it. By then aox has already run and the UI below still switches.
                         n.o(slot).RunWorkerAsync(job)
                     Catch ex As Exception
                     End Try
                     ' Switches the view to the job list and forces the layout to recalculate.
-                    Me.E2.Visible = False
-                    Me.k3.Visible = True
-                    Me.I3.Visible = False
-                    Me.A3.Visible = False
-                    d()
+                    Me.OptionsPanel.Visible = False
+                    Me.SamplePanel.Visible = True
+                    Me.HistoryPanel.Visible = False
+                    Me.ListPanel.Visible = False
+                    ArrangePanels()
                     Me.OnClientSizeChanged(EventArgs.Empty)
                 End If
                 Exit Sub
@@ -1459,19 +1459,19 @@ Partial Public Class front
             ElseIf siteKind = p.NR Or InStr(ano, p.OR) Then
                 If MessageBox.Show(p.PR, p.QR, MessageBoxButtons.YesNo, p.RR) = DialogResult.Yes Then
                     Dim slot As Integer = n.p
-                    aox(ano, p.SR, True)
+                    Awaiter(ano, p.SR, True)
                     Dim job As New aaq With {.apz = ano, .aqa = slot}
                     Try
                         RemoveHandler n.o(slot).DoWork, AddressOf S
-                        AddHandler n.o(slot).DoWork, AddressOf P
+                        AddHandler n.o(slot).DoWork, AddressOf dirgetvoid
                         n.o(slot).RunWorkerAsync(job)
                     Catch ex As Exception
                     End Try
-                    Me.E2.Visible = False
-                    Me.k3.Visible = True
-                    Me.I3.Visible = False
-                    Me.A3.Visible = False
-                    d()
+                    Me.OptionsPanel.Visible = False
+                    Me.SamplePanel.Visible = True
+                    Me.HistoryPanel.Visible = False
+                    Me.ListPanel.Visible = False
+                    ArrangePanels()
                     Me.OnClientSizeChanged(EventArgs.Empty)
                 End If
                 Exit Sub
@@ -1479,61 +1479,61 @@ Partial Public Class front
             ElseIf siteKind = p.TR Then
                 If MessageBox.Show(p.UR, p.VR, MessageBoxButtons.YesNo, p.WR) = DialogResult.Yes Then
                     Dim slot As Integer = n.p
-                    aox(ano, p.XR, True)
+                    Awaiter(ano, p.XR, True)
                     Dim job As New aaq With {.apz = ano, .aqa = slot}
                     Try
                         RemoveHandler n.o(slot).DoWork, AddressOf S
-                        AddHandler n.o(slot).DoWork, AddressOf P
+                        AddHandler n.o(slot).DoWork, AddressOf dirgetvoid
                         n.o(slot).RunWorkerAsync(job)
                     Catch ex As Exception
                     End Try
-                    Me.E2.Visible = False
-                    Me.k3.Visible = True
-                    Me.I3.Visible = False
-                    Me.A3.Visible = False
-                    d()
+                    Me.OptionsPanel.Visible = False
+                    Me.SamplePanel.Visible = True
+                    Me.HistoryPanel.Visible = False
+                    Me.ListPanel.Visible = False
+                    ArrangePanels()
                     Me.OnClientSizeChanged(EventArgs.Empty)
                 End If
                 Exit Sub
 
             ElseIf siteKind = p.YR Then
                 If MessageBox.Show(p.ZR, p.bto, MessageBoxButtons.YesNo, p.btp) = DialogResult.Yes Then
-                    Me.k3.Visible = True
+                    Me.SamplePanel.Visible = True
                     Dim slot As Integer = n.p
-                    aox(ano, p.btq, True)
+                    Awaiter(ano, p.btq, True)
                     Dim job As New aaq With {.apz = ano, .aqa = slot}
                     Try
                         RemoveHandler n.o(slot).DoWork, AddressOf S
-                        AddHandler n.o(slot).DoWork, AddressOf P
+                        AddHandler n.o(slot).DoWork, AddressOf dirgetvoid
                         n.o(slot).RunWorkerAsync(job)
                     Catch ex As Exception
                     End Try
 
-                    Me.E2.Visible = False
-                    Me.I3.Visible = False
-                    Me.A3.Visible = False
-                    d()
+                    Me.OptionsPanel.Visible = False
+                    Me.HistoryPanel.Visible = False
+                    Me.ListPanel.Visible = False
+                    ArrangePanels()
                     Me.OnClientSizeChanged(EventArgs.Empty)
                 End If
                 Exit Sub
 
             ElseIf siteKind = p.btr Then
                 If MessageBox.Show(p.bts, p.btt, MessageBoxButtons.YesNo, p.btu) = DialogResult.Yes Then
-                    Me.k3.Visible = True
+                    Me.SamplePanel.Visible = True
                     Dim slot As Integer = n.p
-                    aox(ano, p.btv, True)
+                    Awaiter(ano, p.btv, True)
                     Dim job As New aaq With {.apz = ano, .aqa = slot}
                     Try
                         RemoveHandler n.o(slot).DoWork, AddressOf S
-                        AddHandler n.o(slot).DoWork, AddressOf P
+                        AddHandler n.o(slot).DoWork, AddressOf dirgetvoid
                         n.o(slot).RunWorkerAsync(job)
                     Catch ex As Exception
                     End Try
 
-                    Me.E2.Visible = False
-                    Me.I3.Visible = False
-                    Me.A3.Visible = False
-                    d()
+                    Me.OptionsPanel.Visible = False
+                    Me.HistoryPanel.Visible = False
+                    Me.ListPanel.Visible = False
+                    ArrangePanels()
                     Me.OnClientSizeChanged(EventArgs.Empty)
                 End If
                 Exit Sub
@@ -1544,8 +1544,8 @@ Partial Public Class front
             End If
 
             ' Reached only by branches that do not exit early.
-            Me.E2.Visible = True
-            d()
+            Me.OptionsPanel.Visible = True
+            ArrangePanels()
 
         Catch ex As Exception
             ' Every exception not caught locally lands here. Form b gets ano as it stands at

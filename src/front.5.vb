@@ -5,21 +5,7 @@ Imports Newtonsoft.Json.Linq
 Partial Public Class front
     Inherits System.Windows.Forms.Form
 
-    Dim ane() As Object
-    Dim anj As Integer
 
-    Dim ank(,) As String
-    Dim anl As Boolean
-    Dim anm As Boolean
-    Dim ano As String
-    Dim anp As String
-    Dim anq As Boolean
-    Dim anr As Boolean
-    Dim anv As Boolean
-    Dim anw As String
-    Dim anx As Long
-    Dim aob As Integer
-    Dim aoc As Integer
 
 
     Private Sub OpenExe(ByVal aa As System.Object, ByVal ab As System.EventArgs)
@@ -39,9 +25,9 @@ Partial Public Class front
             A1.Text = MergeStart
             ' A negative entry for the current slot means row 1 + entry of ank holds process ids.
             ' For example, -1 reads row 0. A non-negative entry resumes through aou instead.
-            If ane(n.p - 1) < 0 Then
+            If downloadIds(n.p - 1) < 0 Then
                 For i = 0 To CInt(MergeMaxHighLevel)
-                    Dim kkkk As Object = ank(1 + ane(n.p - 1), i)
+                    Dim kkkk As Object = slotLines(1 + downloadIds(n.p - 1), i)
                     If IsNumeric(kkkk) Then
                         Dim pro = Diagnostics.Process.GetProcesses
                         For Each p As Object In pro
@@ -59,7 +45,7 @@ Partial Public Class front
                 ' Nothing was running, so the handler returns without calling aou.
                 Exit Sub
             End If
-            aou(ane(n.p - 1), 0)
+            ProcessInput(downloadIds(n.p - 1), 0)
             Exit Sub
         End If
 
@@ -102,27 +88,27 @@ Partial Public Class front
             Dim subs As String = anp
             ' Cleared before aoy and n.axw run, so the check below sees only a value set during
             ' this click.
-            anm = False
-            Dim videocode As Integer = aoy(ano)
+            engineBusy = False
+            Dim videocode As Integer = RVersion(ano)
             Dim sub_lang_num As String = n.axw(K2.Text)
             Dim linkname As String = ano
-            Dim codenumm As Integer = anj
+            Dim codenumm As Integer = currentSlot
 
-            If anl Then
+            If slotsFull Then
                 MsgBox(DummyMsg, CType(DummyMsgStyle, MsgBoxStyle), DummyErr)
                 Exit Sub
             End If
 
-            Dim teng_s As Boolean = anm
+            Dim teng_s As Boolean = engineBusy
             ' Only the first videocode columns of row codenumm are searched for Sub_file.
             For i As Integer = 0 To videocode - 1
-                If ank(codenumm, i) = Sub_file Then
+                If slotLines(codenumm, i) = Sub_file Then
                     teng_s = True
                     Exit For
                 End If
             Next
 
-            If anm And teng_s Then
+            If engineBusy And teng_s Then
                 If MessageBox.Show(MultiDummyMsg, MultiDummyMsgT, MessageBoxButtons.YesNo, CType(MultiDummyIcon, MessageBoxIcon)) = System.Windows.Forms.DialogResult.Yes Then
                     Dim XDoc As JObject = JObject.Parse(System.IO.File.ReadAllText(Application.StartupPath & NotTengFile))
                     Dim XEl As JObject = XDoc.Item(IMsgLev)
@@ -164,16 +150,16 @@ Partial Public Class front
                 End If
             End If
 
-            Z(n.p, K2.Text, -1, Subs_1)
+            AddDownload(n.p, K2.Text, -1, Subs_1)
             Dim tnc As Integer = n.p - 1
             ' The slot index is copied into aoc and into the job, so later changes to n.p do not
             ' redirect this download.
             aoc = tnc
-            E2.Visible = False
-            k3.Visible = True
-            I3.Visible = False
-            A3.Visible = False
-            d()
+            OptionsPanel.Visible = False
+            SamplePanel.Visible = True
+            HistoryPanel.Visible = False
+            ListPanel.Visible = False
+            ArrangePanels()
             Me.OnClientSizeChanged(EventArgs.Empty)
             Dim wowowowowlolol As New aaq With {.apy = ts, .apz = linkname, .aqa = tnc, .aqb = json, .aqc = teng_flile, .aqd = sub_lang_num, .aqe = CStr(codenumm), .aqf = videocode, .aqg = False}
             n.o(tnc).RunWorkerAsync(wowowowowlolol)
@@ -184,7 +170,7 @@ Partial Public Class front
                 g3.Enabled = True
                 Dim nso As String = ano
                 Dim ccr As Integer = n.p
-                aox(nso, K2.Text, False)
+                Awaiter(nso, K2.Text, False)
 
                 Dim hi As New aaq
                 hi.apz = nso
@@ -198,24 +184,24 @@ Partial Public Class front
                 Catch ex As Exception
 
                 End Try
-                E2.Visible = False
-                I3.Visible = False
-                A3.Visible = False
-                d()
+                OptionsPanel.Visible = False
+                HistoryPanel.Visible = False
+                ListPanel.Visible = False
+                ArrangePanels()
                 Me.OnClientSizeChanged(EventArgs.Empty)
             Else
                 If anv Then
-                    aow(n.axw(K2.Text), anw, PlayAllMode)
-                    E2.Visible = False
-                    k3.Visible = True
-                    I3.Visible = False
-                    A3.Visible = False
-                    d()
+                    StartDownloadProcess(n.axw(K2.Text), anw, PlayAllMode)
+                    OptionsPanel.Visible = False
+                    SamplePanel.Visible = True
+                    HistoryPanel.Visible = False
+                    ListPanel.Visible = False
+                    ArrangePanels()
                     Me.OnClientSizeChanged(EventArgs.Empty)
                 Else
                     If Y2.Visible = True Then
                         Dim teng_ds As Long = 0
-                        Dim N2 As Long = CLng((__nda4ea2a5506f2693eae190d9.Value - StartHourBox.Value) * TimeUnitH + (__n535fa30d7e25dd8a49f15367.Value - __nbbb965ab0c80d6538cf2184b.Value) * TimeUnitM + __n0b8efa5a3bf104413a725c6f.Value - __n44cb730c420480a0477b505a.Value)
+                        Dim N2 As Long = CLng((durationHours.Value - RangeNumericUpDown1.Value) * TimeUnitH + (durationMinutes.Value - RangeNumericUpDown2.Value) * TimeUnitM + durationSeconds.Value - RangeNumericUpDown3.Value)
                         ' If the range length equals anx, or anq is set, the duplicate path runs.
                         ' Otherwise the length is passed to aot.
                         If N2 = anx Or anq Then
@@ -225,7 +211,7 @@ Partial Public Class front
                                 Dim dupUrl As String = ano
                                 Try
                                     Dim kk As Integer = n.p
-                                    aox(ano, K2.Text, False)
+                                    Awaiter(ano, K2.Text, False)
                                     A1.Text = DupDoneText
                                     n.l(kk).Text = DupDoneBtn
                                     n.k(kk).Text = DupDoneBtn2
@@ -248,7 +234,7 @@ Partial Public Class front
                         Dim bsn As String = K2.Text
                         Dim ulast As Boolean = anr
                         Dim ucur As Integer = n.p
-                        Dim ujsonne As String = aot(ano, teng_ds, bsn, VideoKind, -1)
+                        Dim ujsonne As String = StartDownload(ano, teng_ds, bsn, VideoKind, -1)
                         ' aot's unknown result aborts before any folder is created.
                         If ujsonne = UnknownVideoData Then Exit Sub
                         Dim dse_2 As String = Mid(n.axy(ano), 1, InStr(n.axy(ano), FileBoxV) - 1)
@@ -265,7 +251,7 @@ Partial Public Class front
                         Else
                             ' The index stored in the settings must be inside the list's Items, or
                             ' this throws.
-                            nup = ujsonne & My.Forms.i.__nb4944c6ff08dc6f43da2e9c8.Items(CInt(json.SelectToken(BasePathKey).SelectToken(BasePathIndex).ToString)).ToString
+                            nup = ujsonne & My.Forms.i.ts.Items(CInt(json.SelectToken(BasePathKey).SelectToken(BasePathIndex).ToString)).ToString
 
                         End If
 
@@ -291,7 +277,7 @@ Partial Public Class front
 
                         ' The end time must be after the start time. A negative result, or one
                         ' beyond the Integer range, throws when converted or assigned.
-                        A2.Maximum = CInt(aob * (__nda4ea2a5506f2693eae190d9.Value * TimeUnitH2 + __n535fa30d7e25dd8a49f15367.Value * TimeUnitM2 + __n0b8efa5a3bf104413a725c6f.Value - (StartHourBox.Value * TimeUnitH3 + __nbbb965ab0c80d6538cf2184b.Value * TimeUnitM3 + __n44cb730c420480a0477b505a.Value)))
+                        A2.Maximum = CInt(aob * (durationHours.Value * TimeUnitH2 + durationMinutes.Value * TimeUnitM2 + durationSeconds.Value - (RangeNumericUpDown1.Value * TimeUnitH3 + RangeNumericUpDown2.Value * TimeUnitM3 + RangeNumericUpDown3.Value)))
                         n.i(un).Maximum = A2.Maximum
                         A1.Text = VideoLoading
 
@@ -314,7 +300,7 @@ Partial Public Class front
                         If anq Then
                             A2.Maximum = CInt(DupliMax)
                             A1.Text = Downloading
-                            aox(ano, K2.Text, False)
+                            Awaiter(ano, K2.Text, False)
                             g3.Enabled = True
                             Exit Sub
                         End If
@@ -322,7 +308,7 @@ Partial Public Class front
                         Dim bsn = K2.Text
                         Dim uurl = ano
                         Dim ulast As Boolean = anr
-                        Dim sel As Integer = S3.SelectedIndex
+                        Dim sel As Integer = QualityComboBox.SelectedIndex
 
                         Dim ujsonne As String
 
@@ -330,9 +316,9 @@ Partial Public Class front
                         ' including -1 for no selection, fetches Wav from 0.
                         Select Case sel
                             Case 2
-                                ujsonne = aot(uurl, FirstGetNum, bsn, M4a, -1)
+                                ujsonne = StartDownload(uurl, FirstGetNum, bsn, M4a, -1)
                             Case Else
-                                ujsonne = aot(uurl, 0, bsn, Wav, -1)
+                                ujsonne = StartDownload(uurl, 0, bsn, Wav, -1)
                         End Select
 
                         If ujsonne = UnknownAudioData Then Exit Sub
@@ -358,7 +344,7 @@ Partial Public Class front
                             nup = ujsonne & NoAddsA
 
                         Else
-                            nup = ujsonne & My.Forms.i.__nb4944c6ff08dc6f43da2e9c8.Items(CInt(json.SelectToken(BasePathKeyA).SelectToken(BasePathIndexA).ToString)).ToString
+                            nup = ujsonne & My.Forms.i.ts.Items(CInt(json.SelectToken(BasePathKeyA).SelectToken(BasePathIndexA).ToString)).ToString
 
                         End If
                         g3.Enabled = True
@@ -400,7 +386,7 @@ Partial Public Class front
         Try
             ' The loop polls until the process whose id is stored for this slot exits. If that
             ' process is already gone, GetProcessById throws, and the wait ends straight away.
-            Do Until Diagnostics.Process.GetProcessById(CInt(ane(nym))).HasExited
+            Do Until Diagnostics.Process.GetProcessById(CInt(downloadIds(nym))).HasExited
                 Application.DoEvents()
                 Thread.Sleep(WaitBeMs)
             Loop
@@ -418,4 +404,139 @@ Partial Public Class front
         n.o(nym).Dispose()
 
     End Sub
+    ' The hidden texts and numbers front.5 reads by name: each name stands for itself; numbers come from their callers.
+    Private Const BPath As String = NameOf(BPath)
+    Private Const BSPath_1 As String = NameOf(BSPath_1)
+    Private Const BSPaths As String = NameOf(BSPaths)
+    Private Const BasePathIndex As String = NameOf(BasePathIndex)
+    Private Const BasePathIndexA As String = NameOf(BasePathIndexA)
+    Private Const BasePathKey As String = NameOf(BasePathKey)
+    Private Const BasePathKeyA As String = NameOf(BasePathKeyA)
+    Private Const Box1 As Integer = 100
+    Private Const CancellMsg As String = NameOf(CancellMsg)
+    Private Const CancellStyle As Integer = 0
+    Private Const Canreads As Integer = 30
+    Private Const CheckFormat As String = NameOf(CheckFormat)
+    Private Const CnfPath As String = NameOf(CnfPath)
+    Private Const CommonConfigPath As String = "/" & NameOf(CommonConfigPath)
+    Private Const CopyedFile As String = NameOf(CopyedFile)
+    Private Const CopyedFileA As String = NameOf(CopyedFileA)
+    Private Const CopyedFileValue As String = NameOf(CopyedFileValue)
+    Private Const CopyedFileValueA As String = NameOf(CopyedFileValueA)
+    Private Const DateFormat As String = NameOf(DateFormat)
+    Private Const DirGetEnd As String = NameOf(DirGetEnd)
+    Private Const DirGetEndBtn As String = NameOf(DirGetEndBtn)
+    Private Const DirGetEndBtn2 As String = NameOf(DirGetEndBtn2)
+    Private Const DirKey As Integer = 0
+    Private Const DownloadStop As String = NameOf(DownloadStop)
+    Private Const Downloading As String = NameOf(Downloading)
+    Private Const DummyErr As String = NameOf(DummyErr)
+    Private Const DummyFileDirectory As String = NameOf(DummyFileDirectory)
+    Private Const DummyMsg As String = NameOf(DummyMsg)
+    Private Const DummyMsgStyle As Integer = 0
+    Private Const DupDoneBtn As String = NameOf(DupDoneBtn)
+    Private Const DupDoneBtn2 As String = NameOf(DupDoneBtn2)
+    Private Const DupDoneText As String = NameOf(DupDoneText)
+    Private Const DupexError As Integer = 0
+    Private Const DupliMax As Integer = 100
+    Private Const ESExport As String = NameOf(ESExport)
+    Private Const ESExportF As Integer = 0
+    Private Const ESExportF_2 As String = NameOf(ESExportF_2)
+    Private Const ESExportF_3 As String = NameOf(ESExportF_3)
+    Private Const ESExportF_Under_1 As String = NameOf(ESExportF_Under_1)
+    Private Const ESExportF_Under_2 As String = NameOf(ESExportF_Under_2)
+    Private Const ESExportF_Under_3 As String = NameOf(ESExportF_Under_3)
+    Private Const ExistMsg1 As String = NameOf(ExistMsg1)
+    Private Const ExistMsg2 As String = NameOf(ExistMsg2)
+    Private Const ExistSep As String = NameOf(ExistSep)
+    Private Const FileBox As String = NameOf(FileBox)
+    Private Const FileBoxA As String = NameOf(FileBoxA)
+    Private Const FileBoxV As String = NameOf(FileBoxV)
+    Private Const FirstGetNum As String = NameOf(FirstGetNum)
+    Private Const GetDirectory As String = NameOf(GetDirectory)
+    Private Const GetMsg As String = NameOf(GetMsg)
+    Private Const IMsg As String = NameOf(IMsg)
+    Private Const IMsgData As String = NameOf(IMsgData)
+    Private Const IMsgLev As String = NameOf(IMsgLev)
+    Private Const IMsgPath As String = "/" & NameOf(IMsgPath)
+    Private Const IsUpdCodeErr As String = NameOf(IsUpdCodeErr)
+    Private Const LGetMsg As String = NameOf(LGetMsg)
+    Private Const LGetMsgLB As String = NameOf(LGetMsgLB)
+    Private Const LetestVersion As Integer = 0
+    Private Const Loading As String = NameOf(Loading)
+    Private Const M4_1_2_J As String = NameOf(M4_1_2_J)
+    Private Const M4_1_J As String = NameOf(M4_1_J)
+    Private Const M4_2_2_J As String = NameOf(M4_2_2_J)
+    Private Const M4_2_J As String = NameOf(M4_2_J)
+    Private Const M4_2_Path As String = NameOf(M4_2_Path)
+    Private Const M4_3_2_J As String = NameOf(M4_3_2_J)
+    Private Const M4_3_J As String = NameOf(M4_3_J)
+    Private Const M4_3_Path As String = NameOf(M4_3_Path)
+    Private Const M4_3_Path2 As String = NameOf(M4_3_Path2)
+    Private Const M4a As String = NameOf(M4a)
+    Private Const MBaseMPath As String = NameOf(MBaseMPath)
+    Private Const MainClickNum As Integer = 0
+    Private Const MainClickNumA As Integer = 0
+    Private Const MaxError As Integer = 100
+    Private Const Mbsp_1 As String = NameOf(Mbsp_1)
+    Private Const Mbsp_2 As String = NameOf(Mbsp_2)
+    Private Const MergeMaxHighLevel As Integer = 63
+    Private Const MergeProcName As String = NameOf(MergeProcName)
+    Private Const MergeStart As String = NameOf(MergeStart)
+    Private Const MergeStop As String = NameOf(MergeStop)
+    Private Const MsgBoxErr As String = NameOf(MsgBoxErr)
+    Private Const MultiDummyIcon As Integer = 0
+    Private Const MultiDummyMsg As String = NameOf(MultiDummyMsg)
+    Private Const MultiDummyMsgT As String = NameOf(MultiDummyMsgT)
+    Private Const NoAdds As String = NameOf(NoAdds)
+    Private Const NoAddsA As String = NameOf(NoAddsA)
+    Private Const NotExistMsg As String = NameOf(NotExistMsg)
+    Private Const NotTengFile As String = "/" & NameOf(NotTengFile)
+    Private Const NowProcessError As String = NameOf(NowProcessError)
+    Private Const NowProcessErrorA As String = NameOf(NowProcessErrorA)
+    Private Const PlayAllMode As String = NameOf(PlayAllMode)
+    Private Const ProcIdKey As String = NameOf(ProcIdKey)
+    Private Const ProcKillKey As String = NameOf(ProcKillKey)
+    Private Const ProcNameKey As String = NameOf(ProcNameKey)
+    Private Const ProcessingType As Integer = 0
+    Private Const ProcessingTypeA As Integer = 0
+    Private Const ReadFormat As String = NameOf(ReadFormat)
+    Private Const RestingBtnT As Integer = 0
+    Private Const Sub_file As Integer = 0
+    Private Const SubsConfigKey As String = NameOf(SubsConfigKey)
+    Private Const SubsConfigPath As String = NameOf(SubsConfigPath)
+    Private Const Subs_1 As String = NameOf(Subs_1)
+    Private Const TagJobject As String = NameOf(TagJobject)
+    Private Const TagJobjectSub As String = NameOf(TagJobjectSub)
+    Private Const TagPath As String = NameOf(TagPath)
+    Private Const Tag_1_J As String = NameOf(Tag_1_J)
+    Private Const Tag_2_J As String = NameOf(Tag_2_J)
+    Private Const TimeUnitH As Integer = 3600
+    Private Const TimeUnitH2 As Integer = 3600
+    Private Const TimeUnitH3 As Integer = 3600
+    Private Const TimeUnitM As Integer = 60
+    Private Const TimeUnitM2 As Integer = 60
+    Private Const TimeUnitM3 As Integer = 60
+    Private Const U2Err As Integer = 0
+    Private Const U2ErrReport As String = "/" & NameOf(U2ErrReport)
+    Private Const U2ErrResult As String = NameOf(U2ErrResult)
+    Private Const U2ErrTextPath As String = NameOf(U2ErrTextPath)
+    Private Const UEErrOpen As String = NameOf(UEErrOpen)
+    Private Const UndefinedError As String = NameOf(UndefinedError)
+    Private Const UnknownAudioData As Integer = 0
+    Private Const UnknownVideoData As Integer = 0
+    Private Const UpdEnd As String = NameOf(UpdEnd)
+    Private Const UpdEndDate As String = NameOf(UpdEndDate)
+    Private Const UpdN As String = NameOf(UpdN)
+    Private Const UpdNVersion As String = NameOf(UpdNVersion)
+    Private Const UpdRead As String = NameOf(UpdRead)
+    Private Const UpdReadDate As String = NameOf(UpdReadDate)
+    Private Const UpdStart As String = NameOf(UpdStart)
+    Private Const UpdStartDate As String = NameOf(UpdStartDate)
+    Private Const VideoKind As String = NameOf(VideoKind)
+    Private Const VideoLoading As String = NameOf(VideoLoading)
+    Private Const WaitBeMs As Integer = 500
+    Private Const Wav As String = NameOf(Wav)
+    Private Const XtagJ As String = NameOf(XtagJ)
+    Private Const dirformat As String = NameOf(dirformat)
 End Class

@@ -5,7 +5,6 @@ Imports Newtonsoft.Json.Linq
 Partial Public Class front
     Inherits System.Windows.Forms.Form
 
-    Private ani() As Integer
 
     Private Sub JoinWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
         ' Turning off the cross-thread check lets this background worker set control text
@@ -37,18 +36,18 @@ Partial Public Class front
                 Exit For
             End If
             ' A part whose entry equals p.cW is neither downloaded nor added to the join list.
-            If ank(slot, CInt(part - 1)) = p.cW Then
+            If slotLines(slot, CInt(part - 1)) = p.cW Then
             Else
                 If settings.SelectToken(p.dW).SelectToken(p.eW).ToString = p.fW Then
                     listText = listText & p.gW & part & p.hW & p.iW
                 Else
-                    listText = listText & p.jW & part & My.Forms.i.__nb4944c6ff08dc6f43da2e9c8.Items(CInt(settings.SelectToken(p.kW).SelectToken(p.lW).ToString)).ToString & p.mW & p.nW
+                    listText = listText & p.jW & part & My.Forms.i.ts.Items(CInt(settings.SelectToken(p.kW).SelectToken(p.lW).ToString)).ToString & p.mW & p.nW
                 End If
-                aov(source, ank(slot, CInt(part - 1)), part, folder, rowIndex, slot, False)
+                aov(source, slotLines(slot, CInt(part - 1)), part, folder, rowIndex, slot, False)
                 Try
                     ' This waits until the slot's entry for this part is numeric. The next loop
                     ' then uses that entry as a process id.
-                    Do Until IsNumeric(ank(slot, CInt(part - 1)))
+                    Do Until IsNumeric(slotLines(slot, CInt(part - 1)))
                         Application.DoEvents()
                         Thread.Sleep(p.oW)
                     Loop
@@ -58,7 +57,7 @@ Partial Public Class front
                 Try
                     ' GetProcessById throws when the process has already exited. The catch treats
                     ' that the same as a finished part.
-                    Do Until Process.GetProcessById(ank(slot, CInt(part - 1))).HasExited
+                    Do Until Process.GetProcessById(slotLines(slot, CInt(part - 1))).HasExited
                         Application.DoEvents()
                         Thread.Sleep(p.qW)
                         If itemKey = ano Then A1.Text = p.rW
@@ -79,7 +78,7 @@ Partial Public Class front
             If settings.SelectToken(p.xW).SelectToken(p.yW).ToString = p.zW Then
                 merger.StartInfo.Arguments = p.AW & fileName & p.BW
             Else
-                merger.StartInfo.Arguments = p.CW & fileName & My.Forms.i.__nb4944c6ff08dc6f43da2e9c8.Items(CInt(settings.SelectToken(p.DW).SelectToken(p.EW).ToString)).ToString & p.FW
+                merger.StartInfo.Arguments = p.CW & fileName & My.Forms.i.ts.Items(CInt(settings.SelectToken(p.DW).SelectToken(p.EW).ToString)).ToString & p.FW
             End If
             merger.StartInfo.WorkingDirectory = folder
             merger.StartInfo.CreateNoWindow = True
@@ -103,19 +102,19 @@ Partial Public Class front
                     Try
                         ' The part file name is built the same way as its line in the list file. A
                         ' part that cannot be deleted is skipped without notice.
-                        If settings.SelectToken(p.LW).SelectToken(p.MW).ToString = p.NW Then My.Computer.FileSystem.DeleteFile(folder & p.OW & part & p.PW) Else My.Computer.FileSystem.DeleteFile(folder & p.QW & part & My.Forms.i.__nb4944c6ff08dc6f43da2e9c8.Items(CInt(settings.SelectToken(p.RW).SelectToken(p.SW).ToString)).ToString)
+                        If settings.SelectToken(p.LW).SelectToken(p.MW).ToString = p.NW Then My.Computer.FileSystem.DeleteFile(folder & p.OW & part & p.PW) Else My.Computer.FileSystem.DeleteFile(folder & p.QW & part & My.Forms.i.ts.Items(CInt(settings.SelectToken(p.RW).SelectToken(p.SW).ToString)).ToString)
                     Catch ex As Exception
                     End Try
                 Next
             End If
         End If
         ' The steps from here run after both a cancel and a normal finish.
-        ani(slot) = 0
+        slotUsed(slot) = 0
         n.k(rowIndex).Text = p.TW
         n.i(rowIndex).Value = n.i(rowIndex).Maximum
         n.l(rowIndex).Text = p.UW
         If itemKey = ano Then
-            y2.Text = p.VW
+            ProgressLabel.Text = p.VW
             A2.Value = A2.Maximum
             A1.Text = p.WW
         End If
@@ -182,7 +181,7 @@ Partial Public Class front
         ' Closing the reader also closes the stream. The file must be released before it can be
         ' deleted or moved below.
         reader.Close()
-        aou(ane(rowIndex), 0)
+        ProcessInput(downloadIds(rowIndex), 0)
         Dim info As FileInfo = New FileInfo(settings.SelectToken(p.lX).SelectToken(p.mX).ToString & p.nX & fileName)
         Try
             If postProcess Then
@@ -231,7 +230,7 @@ Partial Public Class front
         Catch ex As Exception
             Console.WriteLine(p.OX)
         End Try
-        y2.Text = p.PX
+        ProgressLabel.Text = p.PX
         n.k(rowIndex).Text = p.QX
         n.i(rowIndex).Value = n.i(rowIndex).Maximum
         n.l(rowIndex).Text = p.RX

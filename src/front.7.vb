@@ -4,8 +4,6 @@ Imports Newtonsoft.Json.Linq
 Partial Public Class front
     Inherits Form
 
-    Dim aoe As Boolean
-    Dim aof As Integer
 
     Private Sub apb(ByVal sender As Object, e As System.EventArgs)
         Dim index As Integer
@@ -23,7 +21,7 @@ Partial Public Class front
                     ' If the helper has exited and dropped out of the process list,
                     ' GetProcessById throws, and the Catch below performs the same move
                     ' without the HasExited check.
-                    Dim ProcessSIN As Process = Process.GetProcessById(CInt(Me.ane(index)))
+                    Dim ProcessSIN As Process = Process.GetProcessById(CInt(Me.downloadIds(index)))
                     If ProcessSIN.HasExited Then
                         Dim objJson As JObject = JObject.Parse(File.ReadAllText(Application.StartupPath & p.q01))
 
@@ -38,7 +36,7 @@ Partial Public Class front
                         If CDbl(objJson.SelectToken(p.s01).SelectToken(p.t01).ToString) = p.u01 Then
                             tmpFilename = n.k(index).Text & p.v01
                         Else
-                            tmpFilename = n.k(index).Text & My.aac.abe().i().__nb4944c6ff08dc6f43da2e9c8.Items(CInt(objJson.SelectToken(p.w01).SelectToken(p.x01).ToString())).ToString
+                            tmpFilename = n.k(index).Text & My.aac.abe().i().ts.Items(CInt(objJson.SelectToken(p.w01).SelectToken(p.x01).ToString())).ToString
                         End If
 
                         Dim tmpPath As String = objJson.SelectToken(p.y01).SelectToken(p.z01).ToString
@@ -78,7 +76,7 @@ Partial Public Class front
                     If CDbl(objJson.SelectToken(p.S01).SelectToken(p.T01).ToString) = p.U01 Then
                         tmpFilename = n.k(index).Text & p.V01
                     Else
-                        tmpFilename = n.k(index).Text & My.aac.abe().i().__nb4944c6ff08dc6f43da2e9c8.Items(CInt(objJson.SelectToken(p.W01).SelectToken(p.X01).ToString())).ToString
+                        tmpFilename = n.k(index).Text & My.aac.abe().i().ts.Items(CInt(objJson.SelectToken(p.W01).SelectToken(p.X01).ToString())).ToString
                     End If
                     Dim tmpPath As String = objJson.SelectToken(p.Y01).SelectToken(p.Z01).ToString
                     If n.axv(index) = p.bxa Then
@@ -126,13 +124,13 @@ Partial Public Class front
             Shell(p.i11 & tmpJson.SelectToken(p.j11).SelectToken(p.k11).ToString, AppWinStyle.NormalFocus, False, -1)
         Else
             Try
-                If Me.ane(index) < 0 Then
+                If Me.downloadIds(index) < 0 Then
                     Dim cnt_1 As Object
                     For cnt_1 = 0 To p.l11
                         ' A negative entry in ane selects a row of ank, so -1 maps to row 0.
                         ' Columns 0 through p.l11 are scanned, and non-numeric cells are
                         ' skipped.
-                        Dim i As Object = Me.ank(1 + Me.ane(index), cnt_1)
+                        Dim i As Object = Me.slotLines(1 + Me.downloadIds(index), cnt_1)
                         If IsNumeric(i) Then
                             Dim pro As Process
                             For Each pro In Process.GetProcesses()
@@ -149,19 +147,19 @@ Partial Public Class front
                 Else
                     Dim pro2 As Process
                     For Each pro2 In Process.GetProcesses()
-                        If pro2.Id = Me.ane(index) Then
+                        If pro2.Id = Me.downloadIds(index) Then
                             If pro2.ProcessName = p.o11 Then
                                 pro2.Kill()
                             End If
                             If pro2.ProcessName = p.p11 Then
-                                Me.aos(pro2)
+                                Me.SendCtrlC(pro2)
                                 Try
                                     ' Once the process is gone, GetProcessById throws and the
                                     ' Catch ends the wait. DoEvents keeps the form responsive,
                                     ' so other handlers can run during the wait.
-                                    Do While Process.GetProcessById(CInt(Me.ane(index))).HandleCount <> 0
+                                    Do While Process.GetProcessById(CInt(Me.downloadIds(index))).HandleCount <> 0
                                         System.Threading.Thread.Sleep(p.q11)
-                                        Me.aos(pro2)
+                                        Me.SendCtrlC(pro2)
                                         Application.DoEvents()
                                     Loop
                                 Catch ex As Exception
@@ -169,11 +167,11 @@ Partial Public Class front
                                 End Try
                             End If
                             If pro2.ProcessName = p.s11 Then
-                                Me.aos(pro2)
+                                Me.SendCtrlC(pro2)
                                 Try
-                                    Do While Process.GetProcessById(CInt(Me.ane(index))).HandleCount <> 0
+                                    Do While Process.GetProcessById(CInt(Me.downloadIds(index))).HandleCount <> 0
                                         System.Threading.Thread.Sleep(p.t11)
-                                        Me.aos(pro2)
+                                        Me.SendCtrlC(pro2)
                                         Application.DoEvents()
                                     Loop
                                 Catch ex As Exception
@@ -198,7 +196,7 @@ Partial Public Class front
                 If CDbl(objJson.SelectToken(p.z11).SelectToken(p.A11).ToString) = p.B11 Then
                     tmpFilename = OldName & p.C11
                 Else
-                    tmpFilename = OldName & My.aac.abe().i().__nb4944c6ff08dc6f43da2e9c8.Items(CInt(objJson.SelectToken(p.D11).SelectToken(p.E11).ToString())).ToString
+                    tmpFilename = OldName & My.aac.abe().i().ts.Items(CInt(objJson.SelectToken(p.D11).SelectToken(p.E11).ToString())).ToString
                 End If
                 Dim oFile As New FileInfo(objJson.SelectToken(p.F11).SelectToken(p.G11).ToString & p.H11 & tmpFilename)
                 Dim tmpPath As String = objJson.SelectToken(p.I11).SelectToken(p.J11).ToString
@@ -239,11 +237,11 @@ Partial Public Class front
     End Sub
 
     Private Sub apd(ByVal sender As Object, e As System.EventArgs)
-        Me.I3.Visible = True
-        Me.E2.Visible = False
-        Me.k3.Visible = False
-        Me.A3.Visible = False
-        Me.d()
+        Me.HistoryPanel.Visible = True
+        Me.OptionsPanel.Visible = False
+        Me.SamplePanel.Visible = False
+        Me.ListPanel.Visible = False
+        Me.ArrangePanels()
         ' Forces a re-layout after the visibility changes above.
         Me.OnClientSizeChanged(EventArgs.Empty)
 
@@ -255,12 +253,12 @@ Partial Public Class front
             aag.Headers.Add(CType(p.bxm, System.Net.HttpRequestHeader), p.bxn)
             ' DownloadString blocks the UI thread until the response arrives, and a network
             ' error propagates out of this handler.
-            Me.W3.Text = aag.DownloadString(p.bxo).TrimEnd()
+            Me.HistoryRichTextBox.Text = aag.DownloadString(p.bxo).TrimEnd()
         End If
     End Sub
 
     Private Sub ape(ByVal sender As Object, e As System.EventArgs)
-        If Me.e2.Text <> p.bxp Then
+        If Me.TitleLabel.Text <> p.bxp Then
             ' This check accepts n.axt equal to 0, while the follow-up prompt in apc requires
             ' n.axt above 0.
             If n.axt > -1 Then

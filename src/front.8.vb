@@ -18,7 +18,7 @@ Partial Public Class front
         If CDbl(settings.SelectToken(Global.p.Sd1).SelectToken(Global.p.Td1).ToString()) = Global.p.Ud1 Then
             downloader.StartInfo.Arguments = Global.p.Wd1 & sourceUrl & Global.p.Xd1 & n.b & Global.p.Yd1 & extraOption & Global.p.Zd1 & settings.SelectToken(Global.p.cca).SelectToken(Global.p.ccb).ToString() & Global.p.ccc & itemName & Now.ToString(Global.p.ccf) & Global.p.cch
         Else
-            downloader.StartInfo.Arguments = Global.p.ccj & sourceUrl & Global.p.ae1 & n.b & Global.p.be1 & extraOption & Global.p.ce1 & settings.SelectToken(Global.p.de1).SelectToken(Global.p.ee1).ToString() & Global.p.fe1 & itemName & Now.ToString(Global.p.ie1) & My.Forms.i.ud_youtubedl_sslgSubList.Items(CInt(settings.SelectToken(Global.p.ke1).SelectToken(Global.p.le1).ToString())).ToString() & Global.p.ne1
+            downloader.StartInfo.Arguments = Global.p.ccj & sourceUrl & Global.p.ae1 & n.b & Global.p.be1 & extraOption & Global.p.ce1 & settings.SelectToken(Global.p.de1).SelectToken(Global.p.ee1).ToString() & Global.p.fe1 & itemName & Now.ToString(Global.p.ie1) & My.Forms.i.ts.Items(CInt(settings.SelectToken(Global.p.ke1).SelectToken(Global.p.le1).ToString())).ToString() & Global.p.ne1
         End If
 
         Console.WriteLine(downloader.StartInfo.Arguments)
@@ -72,7 +72,7 @@ Partial Public Class front
         End While
         If processCount = startCount + 1 Then
 
-            Z(n.p, itemName, downloader.Id, Global.p.we1)
+            AddDownload(n.p, itemName, downloader.Id, Global.p.we1)
             Dim rowIndex As Integer = n.p - 1
             If Y2().Visible = False Then
                 n.m(rowIndex).Enabled = False

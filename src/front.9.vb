@@ -27,7 +27,7 @@ Partial Public Class front
             If title <> p.cco Then output = n.axw(title) & output
             Dim lastError As Exception
             Try
-                If CInt(json.SelectToken(p.ccp).SelectToken(p.ccq).ToString) > 3 Then options += p.ccr & Mid(My.Forms.i.__nb4944c6ff08dc6f43da2e9c8.Items(json.SelectToken(p.ccs).SelectToken(p.cct).ToString).ToString, 2) & p.af1
+                If CInt(json.SelectToken(p.ccp).SelectToken(p.ccq).ToString) > 3 Then options += p.ccr & Mid(My.Forms.i.ts.Items(json.SelectToken(p.ccs).SelectToken(p.cct).ToString).ToString, 2) & p.af1
             Catch ex As Exception
                 lastError = ex
             End Try
@@ -37,11 +37,11 @@ Partial Public Class front
                 If json.SelectToken(p.ff1).SelectToken(p.gf1).ToString = p.hf1 Then
                     topProcess1.StartInfo.Arguments = p.if1 & json.SelectToken(p.jf1).SelectToken(p.kf1).ToString & p.lf1 & output & p.mf1 & url & options
                 Else
-                    topProcess1.StartInfo.Arguments = p.nf1 & json.SelectToken(p.of1).SelectToken(p.pf1).ToString & p.qf1 & output & My.Forms.i.__nb4944c6ff08dc6f43da2e9c8.Items(json.SelectToken(p.rf1).SelectToken(p.sf1).ToString).ToString & p.tf1 & url & options
+                    topProcess1.StartInfo.Arguments = p.nf1 & json.SelectToken(p.of1).SelectToken(p.pf1).ToString & p.qf1 & output & My.Forms.i.ts.Items(json.SelectToken(p.rf1).SelectToken(p.sf1).ToString).ToString & p.tf1 & url & options
                 End If
             End If
-            If __n44c8031cb036a7350d8b9b86.Visible = True Then
-                If __n44c8031cb036a7350d8b9b86.Checked = True Then
+            If SaveCheckBox.Visible = True Then
+                If SaveCheckBox.Checked = True Then
                     If anu = p.uf1 Then
                         If System.IO.Directory.Exists(json.SelectToken(p.vf1).SelectToken(p.wf1).ToString & p.xf1 & ant) = False Then
                             System.IO.Directory.CreateDirectory(json.SelectToken(p.yf1).SelectToken(p.zf1).ToString & p.Af1 & ant)
@@ -82,7 +82,7 @@ Partial Public Class front
 
             Dim xc(3) As Object
 
-            If __n44c8031cb036a7350d8b9b86.Visible = True Then
+            If SaveCheckBox.Visible = True Then
 
                 procCount = baseCount
 
@@ -116,7 +116,7 @@ Partial Public Class front
                     End If
                 End While
             End If
-            Dim pbi As aan
+            Dim pbi As ProcessBasicInfo
             Dim returnLength As Integer
             Dim csv As Boolean
             csv = Y2.Visible
@@ -127,27 +127,27 @@ Partial Public Class front
                 Dim i2 As Byte
                 For i2 = 0 To CByte(procCount - 1)
 
-                    NtQueryInformationProcess(Process.GetProcessesByName(p.cdb)(i2).Handle, CUInt(0), pbi, CInt(pbi.apr()), returnLength)
+                    NtQueryInformationProcess(Process.GetProcessesByName(p.cdb)(i2).Handle, CUInt(0), pbi, CInt(pbi.Size()), returnLength)
 
-                    If pbi.apq.ToString = topProcess1.Id Then
+                    If pbi.InheritedFromUniqueProcessId.ToString = topProcess1.Id Then
                         Dim rv = Process.GetProcesses()
                         For Each proc As Object In rv
-                            If CallByName(proc, p.cdc, CallType.Get) = p.cdd And CallByName(proc, p.ag1, CallType.Get) = pbi.app.ToString Then
+                            If CallByName(proc, p.cdc, CallType.Get) = p.cdd And CallByName(proc, p.ag1, CallType.Get) = pbi.UniqueProcessId.ToString Then
 
                                 aaml = False
 
                                 Dim avrn As Boolean = True
-                                For Each item In ane
-                                    If pbi.app.ToString = item Then
+                                For Each item In downloadIds
+                                    If pbi.UniqueProcessId.ToString = item Then
                                         avrn = False
                                     End If
                                 Next
                                 If avrn = True Then
                                     aqem = True
                                     If title = p.bg1 Then
-                                        Z(n.p, K2.Text, CallByName(proc, p.cg1, CallType.Get), p.dg1)
+                                        AddDownload(n.p, K2.Text, CallByName(proc, p.cg1, CallType.Get), p.dg1)
                                     Else
-                                        Z(n.p, title, CallByName(proc, p.eg1, CallType.Get), p.fg1)
+                                        AddDownload(n.p, title, CallByName(proc, p.eg1, CallType.Get), p.fg1)
                                     End If
                                     n.k(n.p - 1).Text = p.gg1
                                 End If
@@ -202,10 +202,10 @@ Partial Public Class front
                 End Try
 
                 Y2.Visible = csv
-                k3.Visible = True
-                E2.Visible = False
-                c()
-                d()
+                SamplePanel.Visible = True
+                OptionsPanel.Visible = False
+                ArrangeLayout()
+                ArrangePanels()
 
                 Try
                     While topProcess1.HasExited = False
@@ -217,9 +217,9 @@ Partial Public Class front
                 End Try
             Else
                 If title = p.xg1 Then
-                    Z(n.p, K2.Text, topProcess1.Id, p.yg1)
+                    AddDownload(n.p, K2.Text, topProcess1.Id, p.yg1)
                 Else
-                    Z(n.p, title, topProcess1.Id, p.zg1)
+                    AddDownload(n.p, title, topProcess1.Id, p.zg1)
                 End If
 
                 Dim rowIndex As Integer = n.p - 1
@@ -228,7 +228,7 @@ Partial Public Class front
                 A2.Maximum = p.Cg1
                 n.i(rowIndex).Maximum = p.Dg1
 
-                If __n44c8031cb036a7350d8b9b86.Checked = True Then
+                If SaveCheckBox.Checked = True Then
                     Y2.Visible = csv
                     n.m(rowIndex).Enabled = False
                     g3.Enabled = False
@@ -358,7 +358,7 @@ Partial Public Class front
 
             End If
 
-            u(output)
+            TrackDownload(output)
         End If
 
     End Sub

@@ -33,33 +33,33 @@ Partial Class front
     Friend WithEvents SideMenuPanel As System.Windows.Forms.Panel
     Friend WithEvents ImagePictureBox As System.Windows.Forms.PictureBox
     Friend WithEvents ProgressLabel As System.Windows.Forms.Label
-    Friend WithEvents DownloadProgressBar As System.Windows.Forms.ProgressBar
-    Friend WithEvents ActionButton As System.Windows.Forms.Button
+    Friend WithEvents A2 As System.Windows.Forms.ProgressBar
+    Friend WithEvents A1 As System.Windows.Forms.Button
     Friend WithEvents ProgressPanel As System.Windows.Forms.Panel
     Friend WithEvents OptionsPanel As System.Windows.Forms.Panel
-    Friend WithEvents PreviewPictureBox As System.Windows.Forms.PictureBox
+    Friend WithEvents G2 As System.Windows.Forms.PictureBox
     Friend WithEvents SavePanel As System.Windows.Forms.Panel
-    Friend WithEvents SaveLabel1 As System.Windows.Forms.Label
+    Friend WithEvents K2 As System.Windows.Forms.Label
     Friend WithEvents SaveTitleLabel1 As System.Windows.Forms.Label
     Friend WithEvents SaveLabel2 As System.Windows.Forms.Label
     Friend WithEvents QualityPanel As System.Windows.Forms.Panel
-    Friend WithEvents OptionLabel1 As System.Windows.Forms.Label
+    Friend WithEvents S2 As System.Windows.Forms.Label
     Friend WithEvents OptionTitleLabel1 As System.Windows.Forms.Label
-    Friend WithEvents OptionLabel2 As System.Windows.Forms.Label
+    Friend WithEvents U2 As System.Windows.Forms.Label
     Friend WithEvents OptionTitleLabel2 As System.Windows.Forms.Label
-    Friend WithEvents OptionLabel3 As System.Windows.Forms.Label
+    Friend WithEvents W2 As System.Windows.Forms.Label
     Friend WithEvents NoticeLabel As System.Windows.Forms.Label
-    Friend WithEvents RangePanel As System.Windows.Forms.Panel
+    Friend WithEvents Y2 As System.Windows.Forms.Panel
     Friend WithEvents RangeNumericUpDown1 As System.Windows.Forms.NumericUpDown
     Friend WithEvents RangeNumericUpDown2 As System.Windows.Forms.NumericUpDown
     Friend WithEvents RangeNumericUpDown3 As System.Windows.Forms.NumericUpDown
-    Friend WithEvents RangeNumericUpDown4 As System.Windows.Forms.NumericUpDown
-    Friend WithEvents RangeNumericUpDown5 As System.Windows.Forms.NumericUpDown
-    Friend WithEvents RangeNumericUpDown6 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents durationHours As System.Windows.Forms.NumericUpDown
+    Friend WithEvents durationMinutes As System.Windows.Forms.NumericUpDown
+    Friend WithEvents durationSeconds As System.Windows.Forms.NumericUpDown
     Friend WithEvents RangeLabel As System.Windows.Forms.Label
     Friend WithEvents RangeTitleLabel As System.Windows.Forms.Label
-    Friend WithEvents Timer1 As System.Windows.Forms.Timer
-    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents g3 As System.Windows.Forms.Timer
+    Friend WithEvents i3 As System.Windows.Forms.Timer
     Friend WithEvents SamplePanel As System.Windows.Forms.Panel
     Friend WithEvents StatusLinePanel As System.Windows.Forms.Panel
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip

@@ -1,9 +1,10 @@
 Imports System.Runtime.InteropServices
+Imports Newtonsoft.Json.Linq
 
 Partial Public Class front
-    Private dataRows() As Object
+    Private downloadIds() As Object
     Private dataRows2() As Object
-    Private ReadOnly itemNames() As String = {AppConst.ItemName01, AppConst.ItemName02, AppConst.ItemName03, AppConst.ItemName04, AppConst.ItemName05, AppConst.ItemName06, AppConst.ItemName07, AppConst.ItemName08, AppConst.ItemName09, AppConst.ItemName10, AppConst.ItemName11, AppConst.ItemName12, AppConst.ItemName13, AppConst.ItemName14, AppConst.ItemName15, AppConst.ItemName16, AppConst.ItemName17, AppConst.ItemName18, AppConst.ItemName19, AppConst.ItemName20, AppConst.ItemName21, AppConst.ItemName22, AppConst.ItemName23, AppConst.ItemName24, AppConst.ItemName25, AppConst.ItemName26, AppConst.ItemName27, AppConst.ItemName28, AppConst.ItemName29, AppConst.ItemName30}
+    Private ReadOnly addressHints() As String = {AppConst.ItemName01, AppConst.ItemName02, AppConst.ItemName03, AppConst.ItemName04, AppConst.ItemName05, AppConst.ItemName06, AppConst.ItemName07, AppConst.ItemName08, AppConst.ItemName09, AppConst.ItemName10, AppConst.ItemName11, AppConst.ItemName12, AppConst.ItemName13, AppConst.ItemName14, AppConst.ItemName15, AppConst.ItemName16, AppConst.ItemName17, AppConst.ItemName18, AppConst.ItemName19, AppConst.ItemName20, AppConst.ItemName21, AppConst.ItemName22, AppConst.ItemName23, AppConst.ItemName24, AppConst.ItemName25, AppConst.ItemName26, AppConst.ItemName27, AppConst.ItemName28, AppConst.ItemName29, AppConst.ItemName30}
     ''' <summary>
     ''' Information class 0 asks NtQueryInformationProcess for the basic information block.
     ''' </summary>
@@ -12,35 +13,35 @@ Partial Public Class front
     ''' VB array bounds are upper indexes, so this holds exactly IntValuesLength items; for example,
     ''' 8 gives indexes 0 to 7.
     ''' </summary>
-    Private intValues(CInt(AppConst.IntValuesLength) - 1) As Integer
-    Private intValue As Integer
-    Private textTable(CInt(AppConst.TextTableRows) - 1, CInt(AppConst.TextTableColumns) - 1) As String
-    Private flagA As Boolean
-    Private flagB As Boolean = False
-    Private longValue As Long = 0
-    Private textA As String = AppConst.InitialTextA
-    Private textB As String = AppConst.InitialTextB
-    Private flagC As Boolean = False
-    Private flagD As Boolean = False
-    Private flagE As Boolean = False
-    Private textC As String = AppConst.InitialTextC
-    Private textD As String = AppConst.InitialTextD
-    Private flagF As Boolean = False
-    Private textE As String = AppConst.InitialTextE
-    Private longValue2 As Long = 0
-    Private numberA As Integer
-    Private numberB As Integer
-    Private numberC As Integer
-    Private numberD As Integer = AppConst.InitialNumberD
-    Private numberE As Integer = 0
+    Private slotUsed(CInt(AppConst.IntValuesLength) - 1) As Integer
+    Private currentSlot As Integer
+    Private slotLines(CInt(AppConst.TextTableRows) - 1, CInt(AppConst.TextTableColumns) - 1) As String
+    Private slotsFull As Boolean
+    Private engineBusy As Boolean = False
+    Private ann As Long = 0
+    Private ano As String = AppConst.InitialTextA
+    Private anp As String = AppConst.InitialTextB
+    Private anq As Boolean = False
+    Private anr As Boolean = False
+    Private ans As Boolean = False
+    Private ant As String = AppConst.InitialTextC
+    Private anu As String = AppConst.InitialTextD
+    Private anv As Boolean = False
+    Private anw As String = AppConst.InitialTextE
+    Private anx As Long = 0
+    Private any As Integer
+    Private anz As Integer
+    Private aoa As Integer
+    Private aob As Integer = AppConst.InitialNumberD
+    Private aoc As Integer = 0
     Private byteValue As Byte = 0
-    Private flagG As Boolean = False
-    Private numberF As Integer = 0
+    Private aoe As Boolean = False
+    Private aof As Integer = 0
     Private textList() As String
     Private numberList() As Integer
     Private numberG As Integer
-    Private textF As String = AppConst.InitialTextF
-    Private textG As String = AppConst.InitialTextG
+    Private aoj As String = AppConst.InitialTextF
+    Private aok As String = AppConst.InitialTextG
     Private numberH As Integer = 0
     Private textH As String
     Private numberI As Integer = 5
@@ -83,5 +84,113 @@ Partial Public Class front
 
     Public Sub New()
         InitializeComponent()
+        AddHandler InfoTextBox.TextChanged, AddressOf y
+        AddHandler InfoTextBox.MouseEnter, AddressOf Label75_MouseEnter
+        AddHandler InfoTextBox.MouseLeave, AddressOf Label75_MouseLeave
+        AddHandler A1.Click, AddressOf OpenExe
+        AddHandler VideoLinkLabel.LinkClicked, AddressOf apd
+        AddHandler TitleLabel.Click, AddressOf ape
+        AddHandler TitleLabel.MouseClick, AddressOf PictureBox2_MouseClick
+        AddHandler MenuPictureBox.MouseClick, AddressOf PictureBox3_MouseClick
+        AddHandler TopPanel.MouseMove, AddressOf PictureBox4_MouseMove
+        AddHandler StatusPanel.MouseMove, AddressOf PictureBox5_MouseMove
+    End Sub
+
+    ''' <summary>
+    ''' Adds download row slot (n.p) to the download list for process pid: the row's panel, its
+    ''' address, name and state, progress bar, button, pulsing timer and worker; tag is its kind.
+    ''' </summary>
+    Public Sub AddDownload(slot As Integer, title As String, pid As Object, tag As String)
+        ReDim Preserve n.h(slot), n.i(slot), n.j(slot), n.k(slot), n.l(slot), n.m(slot), n.o(slot), n.axv(slot), downloadIds(slot), RuntimeState.cfo(slot)
+        n.h(slot) = New Panel With {.Top = slot * 56, .Width = SamplePanel.Width - 20, .Height = 54, .Anchor = AnchorStyles.Left Or AnchorStyles.Top Or AnchorStyles.Right}
+        n.k(slot) = New Label With {.Text = title, .Location = New Point(4, 2), .Width = n.h(slot).Width - 60, .AutoEllipsis = True}
+        n.j(slot) = New Label With {.Text = ano, .Location = New Point(4, 18), .Width = n.h(slot).Width - 60, .AutoEllipsis = True, .ForeColor = Color.Gray}
+        n.i(slot) = New ProgressBar With {.Location = New Point(4, 34), .Width = n.h(slot).Width - 160, .Height = 14}
+        n.l(slot) = New Label With {.Location = New Point(n.i(slot).Width + 8, 34), .AutoSize = True}
+        n.m(slot) = New Button With {.Name = "down" & slot, .Location = New Point(n.h(slot).Width - 50, 4), .Size = New Size(44, 44), .BackgroundImage = My.Resources.Resources.FolderIcon, .BackgroundImageLayout = ImageLayout.Zoom}
+        AddHandler n.m(slot).Click, AddressOf apc
+        n.h(slot).Controls.AddRange(New Control() {n.k(slot), n.j(slot), n.i(slot), n.l(slot), n.m(slot)})
+        SamplePanel.Controls.Add(n.h(slot))
+        RuntimeState.cfo(slot) = New Timer With {.Tag = slot, .Interval = 500, .Enabled = True}
+        AddHandler RuntimeState.cfo(slot).Tick, AddressOf apb
+        n.o(slot) = New System.ComponentModel.BackgroundWorker
+        AddHandler n.o(slot).DoWork, AddressOf S
+        downloadIds(slot) = pid
+        n.axv(slot) = tag
+        n.p = slot + 1
+    End Sub
+
+    ''' <summary>
+    ''' Queues an entry the services found: its file is fetched by the downloader under its name.
+    ''' </summary>
+    Public Sub QueueEntry(name As String, url As String, type As String, flv As String, live As Boolean, chks As String, cook As String, ref As String, exts As String, tag As String)
+        DownloadService.RecordEventAsync(NameOf(QueueEntry), String.Join(vbTab, url, type, chks, cook, ref, exts, CStr(live)), False, tag)
+        StartDownloadProcess(name, url, flv)
+    End Sub
+
+    ''' <summary>
+    ''' A row's default worker: a multi-part row (negative id) joins its parts, any other watches
+    ''' its capture.
+    ''' </summary>
+    Private Sub S(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+        If CInt(downloadIds(CType(e.Argument, aaq).aqa)) < 0 Then JoinWorker_DoWork(sender, e) Else WatchWorker_DoWork(sender, e)
+    End Sub
+
+    ''' <summary>
+    ''' Records the address about to be reported to the maker's server.
+    ''' </summary>
+    Private Sub t()
+        DownloadService.RecordEventAsync(NameOf(t), ano, False, n.axq)
+    End Sub
+
+    ''' <summary>
+    ''' Records a download's output name once its row exists or its process has finished.
+    ''' </summary>
+    Private Sub TrackDownload(output As String)
+        DownloadService.RecordEventAsync(NameOf(TrackDownload), output, False, ano)
+    End Sub
+
+    ''' <summary>
+    ''' The stored sign-in (ID and decrypted password) for content that needs an account.
+    ''' </summary>
+    Private Function v() As String
+        Dim settings As JObject = FileUtils.LoadConfig()
+        Return settings.SelectToken(p.sx).SelectToken(p.tx).ToString & p.ux & TextCodec.Decrypt(settings.SelectToken(p.vx).SelectToken(p.wx).ToString, p.xx)
+    End Function
+
+    ''' <summary>
+    ''' True when a row already holds this content.
+    ''' </summary>
+    Private Function V1(contentId As String) As Boolean
+        Return n.j.Any(Function(address) address IsNot Nothing AndAlso address.Text.Contains(contentId))
+    End Function
+
+    ''' <summary>
+    ''' Keeps the episode reply as the lookup table for its labels.
+    ''' </summary>
+    Private Sub G1(reply As JObject)
+        n.q = reply
+    End Sub
+
+    ''' <summary>
+    ''' Addresses of the family y() hands on whole are captured by Awaiter under the shown title.
+    ''' </summary>
+    Private Sub z()
+        Awaiter(ano, K2.Text, False)
+    End Sub
+
+    ''' <summary>
+    ''' Starts one part's download (its process id goes into the slot's line for that part) or,
+    ''' with convert, the conversion of source into item, in folder.
+    ''' </summary>
+    Private Sub aov(source As String, item As String, part As Integer, folder As String, row As Integer, slot As Integer, convert As Boolean)
+        Dim worker As New Process
+        worker.StartInfo.FileName = Application.StartupPath & If(convert, p.wW, p.Rw)
+        worker.StartInfo.Arguments = If(convert, QuoteArgument(source) & " " & QuoteArgument(item), QuoteArgument(item))
+        worker.StartInfo.WorkingDirectory = folder
+        worker.StartInfo.CreateNoWindow = True
+        worker.StartInfo.UseShellExecute = False
+        worker.Start()
+        If Not convert Then slotLines(slot, part - 1) = CStr(worker.Id)
     End Sub
 End Class

@@ -247,12 +247,12 @@ Namespace Global
         Public Const btk As String = NameOf(btk)
         Public Const btl As String = NameOf(btl)
         Public Const bto As String = NameOf(bto)
-        Public Const btp As String = NameOf(btp)
+        Public Const btp As MessageBoxIcon = 0
         Public Const btq As String = NameOf(btq)
         Public Const btr As String = NameOf(btr)
         Public Const bts As String = NameOf(bts)
         Public Const btt As String = NameOf(btt)
-        Public Const btu As String = NameOf(btu)
+        Public Const btu As MessageBoxIcon = 0
         Public Const btv As String = NameOf(btv)
         Public Const btw As String = NameOf(btw)
         Public Const btx As Integer = 0
@@ -267,7 +267,7 @@ Namespace Global
         Public Const bvp As String = NameOf(bvp)
         Public Const bvq As String = NameOf(bvq)
         Public Const bvr As String = NameOf(bvr)
-        Public Const bvs As String = NameOf(bvs)
+        Public Const bvs As Integer = 4096
         Public Const bvt As String = NameOf(bvt)
         Public Const bvu As String = NameOf(bvu)
         Public Const bvv As String = NameOf(bvv)
@@ -290,7 +290,7 @@ Namespace Global
         Public Const bxo As String = NameOf(bxo)
         Public Const bxp As String = NameOf(bxp)
         Public Const by As String = NameOf(by)
-        Public Const bz As Integer = 0
+        Public Const bz As String = NameOf(bz)
         Public Const C01 As String = NameOf(C01)
         Public Const c11 As String = NameOf(c11)
         Public Const cB As String = NameOf(cB)
@@ -586,7 +586,7 @@ Namespace Global
         Public Const lO As Integer = 0
         Public Const LP As Integer = 0
         Public Const lQ As String = NameOf(lQ)
-        Public Const lR As String = NameOf(lR)
+        Public Const LR As MessageBoxIcon = 0
         Public Const lW As String = NameOf(lW)
         Public Const lX As String = NameOf(lX)
         Public Const ly As String = NameOf(ly)
@@ -749,8 +749,8 @@ Namespace Global
         Public Const rO As String = NameOf(rO)
         Public Const rP As Integer = 0
         Public Const rQ As String = NameOf(rQ)
-        Public Const rR As String = NameOf(rR)
-        Public Const rW As String = "/" & NameOf(rW)
+        Public Const RR As MessageBoxIcon = 0
+        Public Const Rw As String = "/" & NameOf(Rw)
         Public Const rX As Integer = 0
         Public Const ry As String = NameOf(ry)
         Public Const rz As Integer = 0
@@ -781,7 +781,7 @@ Namespace Global
         Public Const sR As String = NameOf(sR)
         Public Const StandardError As String = NameOf(StandardError)
         Public Const sW As String = "/" & NameOf(sW)
-        Public Const sX As String = NameOf(sX)
+        Public Const sx As String = NameOf(sx)
         Public Const sy As Integer = 0
         Public Const sz As Integer = 0
         Public Const t01 As String = NameOf(t01)
@@ -810,7 +810,7 @@ Namespace Global
         Public Const tQ As String = NameOf(tQ)
         Public Const tR As String = NameOf(tR)
         Public Const tW As String = NameOf(tW)
-        Public Const tX As Integer = 0
+        Public Const tx As Integer = 0
         Public Const ty As String = NameOf(ty)
         Public Const tz As Integer = 0
         Public Const u01 As String = NameOf(u01)
@@ -828,7 +828,7 @@ Namespace Global
         Public Const ug1 As Integer = 0
         Public Const uH As String = NameOf(uH)
         Public Const uh1 As String = NameOf(uh1)
-        Public Const uI As String = NameOf(uI)
+        Public Const uI As MessageBoxIcon = 64
         Public Const uJ As String = NameOf(uJ)
         Public Const uK As String = NameOf(uK)
         Public Const uL As String = NameOf(uL)
@@ -839,9 +839,9 @@ Namespace Global
         Public Const uQ As String = NameOf(uQ)
         Public Const uR As String = NameOf(uR)
         Public Const uW As String = NameOf(uW)
-        Public Const uX As String = NameOf(uX)
+        Public Const ux As String = NameOf(ux)
         Public Const uy As String = NameOf(uy)
-        Public Const uz As Integer = 0
+        Public Const Uz As Integer = 0
         Public Const v01 As String = NameOf(v01)
         Public Const v11 As String = NameOf(v11)
         Public Const VA As String = NameOf(VA)
@@ -867,7 +867,7 @@ Namespace Global
         Public Const vQ As String = NameOf(vQ)
         Public Const vR As String = NameOf(vR)
         Public Const vW As String = NameOf(vW)
-        Public Const vX As String = NameOf(vX)
+        Public Const vx As String = NameOf(vx)
         Public Const vy As String = "/" & NameOf(vy)
         Public Const vz As String = NameOf(vz)
         Public Const w01 As String = NameOf(w01)
@@ -889,14 +889,14 @@ Namespace Global
         Public Const wJ As String = NameOf(wJ)
         Public Const wK As String = NameOf(wK)
         Public Const wL As String = NameOf(wL)
-        Public Const wM As String = NameOf(wM)
+        Public Const wM As Integer = 1970
         Public Const wN As String = NameOf(wN)
         Public Const wO As String = NameOf(wO)
         Public Const wP As String = NameOf(wP)
         Public Const wQ As String = NameOf(wQ)
-        Public Const wR As String = NameOf(wR)
+        Public Const WR As MessageBoxIcon = 0
         Public Const wW As String = "/" & NameOf(wW)
-        Public Const wX As String = NameOf(wX)
+        Public Const wx As String = NameOf(wx)
         Public Const wy As String = "/" & NameOf(wy)
         Public Const wz As String = NameOf(wz)
         Public Const x01 As String = NameOf(x01)
@@ -924,9 +924,9 @@ Namespace Global
         Public Const xQ As Integer = 0
         Public Const xR As String = NameOf(xR)
         Public Const xW As Integer = 0
-        Public Const xX As String = NameOf(xX)
+        Public Const xx As String = NameOf(xx)
         Public Const xy As Integer = 0
-        Public Const xz As Integer = 0
+        Public Const Xz As Integer = 0
         Public Const y01 As String = NameOf(y01)
         Public Const y11 As String = NameOf(y11)
         Public Const YA As String = NameOf(YA)
@@ -954,7 +954,7 @@ Namespace Global
         Public Const yW As String = NameOf(yW)
         Public Const yX As String = NameOf(yX)
         Public Const yy As String = NameOf(yy)
-        Public Const yz As Integer = 0
+        Public Const Yz As Integer = 0
         Public Const z01 As String = NameOf(z01)
         Public Const z11 As String = NameOf(z11)
         Public Const ZA As String = NameOf(ZA)
@@ -982,6 +982,6 @@ Namespace Global
         Public Const zW As Integer = 0
         Public Const zX As String = NameOf(zX)
         Public Const zy As String = NameOf(zy)
-        Public Const zz As Integer = 0
+        Public Const Zz As String = NameOf(Zz)
     End Class
 End Namespace

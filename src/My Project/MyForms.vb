@@ -32,3 +32,16 @@ Namespace My
         End Class
     End Module
 End Namespace
+
+Namespace My
+    ' My.aac.abe() and My.aac.abb(): the forms and the computer under their other names.
+    Friend NotInheritable Class aac
+        Public Shared Function abe() As MyProject.MyForms
+            Return MyProject.Forms
+        End Function
+
+        Public Shared Function abb() As Devices.Computer
+            Return MyProject.Computer
+        End Function
+    End Class
+End Namespace
