@@ -423,13 +423,13 @@ Partial Public Class front
             OptionsPanel.Height = Me.Height - OptionsPanel.Top - p.Iz
             ProgressPanel.Top = OptionsPanel.Height - ProgressPanel.Height
             A1.Left = ProgressPanel.Width - p.Jz
-            A2.Width = A1.Left - p.Kz
-            G2.Width = OptionsPanel.Width - p.Lz
+            A2.Width = A1.Left - p.Kz_
+            G2.Width = OptionsPanel.Width - p.Lz_
             QualityPanel.Width = OptionsPanel.Width
-            SavePanel.Left = OptionsPanel.Width - p.Mz
+            SavePanel.Left = OptionsPanel.Width - p.Mz_
             ' Height follows width by the ratio p.Nz / p.Oz, keeping the preview's proportions
             ' when resized.
-            G2.Height = G2.Width * p.Nz / p.Oz
+            G2.Height = G2.Width * p.Nz_ / p.Oz_
             QualityPanel.Top = G2.Top + G2.Height
         End If
         If SamplePanel.Visible Then

@@ -418,7 +418,7 @@ Partial Public Class front
     Private Const Canreads As Integer = 30
     Private Const CheckFormat As String = NameOf(CheckFormat)
     Private Const CnfPath As String = NameOf(CnfPath)
-    Private Const CommonConfigPath As String = "/" & NameOf(CommonConfigPath)
+    Private Const CommonConfigPath As String = AppConstants.f3
     Private Const CopyedFile As String = NameOf(CopyedFile)
     Private Const CopyedFileA As String = NameOf(CopyedFileA)
     Private Const CopyedFileValue As String = NameOf(CopyedFileValue)
@@ -458,7 +458,7 @@ Partial Public Class front
     Private Const IMsg As String = NameOf(IMsg)
     Private Const IMsgData As String = NameOf(IMsgData)
     Private Const IMsgLev As String = NameOf(IMsgLev)
-    Private Const IMsgPath As String = "/" & NameOf(IMsgPath)
+    Private Const IMsgPath As String = AppConstants.f3
     Private Const IsUpdCodeErr As String = NameOf(IsUpdCodeErr)
     Private Const LGetMsg As String = NameOf(LGetMsg)
     Private Const LGetMsgLB As String = NameOf(LGetMsgLB)
@@ -491,7 +491,7 @@ Partial Public Class front
     Private Const NoAdds As String = NameOf(NoAdds)
     Private Const NoAddsA As String = NameOf(NoAddsA)
     Private Const NotExistMsg As String = NameOf(NotExistMsg)
-    Private Const NotTengFile As String = "/" & NameOf(NotTengFile)
+    Private Const NotTengFile As String = AppConstants.f3
     Private Const NowProcessError As String = NameOf(NowProcessError)
     Private Const NowProcessErrorA As String = NameOf(NowProcessErrorA)
     Private Const PlayAllMode As String = NameOf(PlayAllMode)
