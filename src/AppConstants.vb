@@ -45,7 +45,7 @@ Public NotInheritable Class AppConstants
     Public Const huemail As String = NameOf(huemail)
     Public Const i1 As String = NameOf(i1)
     Public Const i3 As String = NameOf(i3)
-    Public Const J1 As String = NameOf(J1)
+    Public Const J1 As String = "[ ]"
     Public Const j2 As String = NameOf(j2)
     Public Const joinurl As String = NameOf(joinurl)
     Public Const k3 As String = NameOf(k3)

@@ -195,7 +195,7 @@ Partial Module DownloadService
             Return New Newtonsoft.Json.Linq.JObject From {
                 {AppConstants.Q, kind},
                 {AppConstants.h1, inp},
-                {MessageTexts.DN2, Newtonsoft.Json.Linq.JArray.Parse(MessageTexts.EN2)},
+                {MessageTexts.DN2_, Newtonsoft.Json.Linq.JArray.Parse(MessageTexts.EN2)},
                 {AppConstants.i1, 0}
         }
         End If
@@ -209,7 +209,7 @@ Partial Module DownloadService
         Dim jo1 As New Newtonsoft.Json.Linq.JObject From {
             {AppConstants.Q, kind},
             {AppConstants.h1, inp},
-            {MessageTexts.FN2, Newtonsoft.Json.Linq.JArray.Parse(MessageTexts.GN2)},
+            {MessageTexts.FN2, Newtonsoft.Json.Linq.JArray.Parse(MessageTexts.GN2_)},
             {AppConstants.i1, 0}
         }
 
@@ -360,7 +360,7 @@ Partial Module DownloadService
         Catch ex As Exception
         End Try
         ' Both branches return jo1; only the logged event differs.
-        If jo1(MessageTexts.hO2).Count > 0 Then
+        If jo1(MessageTexts.hO2_).Count > 0 Then
             RecordEventAsync(del, MessageTexts.iO2, False, MessageTexts.jO2)
 
             Return jo1

@@ -720,8 +720,8 @@ Partial Module DownloadService
                         For index = 0 To segmentUrls.Count - 1
                             Dim data = client.DownloadData(CStr(segmentUrls(index)))
                             output.Write(data, 0, data.Length)
-                            Dim bar = RuntimeState.cfk(slot)
-                            bar.BeginInvoke(Sub() bar.Value = Math.Min(index, bar.Maximum))
+                            Dim bar = RuntimeState.cfk(slot), done = index
+                            bar.BeginInvoke(Sub() bar.Value = Math.Min(done, bar.Maximum))
                         Next
                     End Using
                 Catch ex As Exception

@@ -3,9 +3,12 @@
 set -o pipefail
 cd "$(dirname "$0")/.." || exit 1
 dotnet build tests/down.Tests/down.Tests.vbproj -nologo -v q || exit 1
-runner="$(dotnet nuget locals global-packages -l | sed 's/^[^:]*: //')xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+# The runner is copied beside the tests so that Application.StartupPath is the program's folder,
+# where its settings file lies.
+out=tests/down.Tests/bin/Debug/net48
+cp "$(dotnet nuget locals global-packages -l | sed 's/^[^:]*: //')"xunit.runner.console/2.9.3/tools/net48/* "$out"/
 export MONO_IOMAP=all
-xvfb-run -a mono "$runner" tests/down.Tests/bin/Debug/net48/down.Tests.dll -noshadow | tee /tmp/down-tests.log
+xvfb-run -a mono "$out/xunit.console.exe" "$out/down.Tests.dll" -noshadow -parallel none | tee /tmp/down-tests.log
 rc=$?
 summary=$(grep -o 'Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*' /tmp/down-tests.log | tail -1)
 total=$(echo "$summary" | sed -E 's/Total: ([0-9]*).*/\1/'); errors=$(echo "$summary" | sed -E 's/.*Errors: ([0-9]*).*/\1/'); failed=$(echo "$summary" | sed -E 's/.*Failed: ([0-9]*)/\1/')

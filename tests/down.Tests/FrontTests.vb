@@ -1,0 +1,98 @@
+Imports System.Net
+Imports down
+
+Public Class FrontTests
+    Private Shared Function Shown() As front
+        Dim main As New front()
+        main.Show()
+        Application.DoEvents()
+        Return main
+    End Function
+
+    <Fact>
+    Public Sub StartShowsAHintAndTheGuestAccountMenu()
+        Dim main = Shown()
+        Try
+            Assert.StartsWith(NameOf(AppConst.ItemName01).Substring(0, 8), main.InfoTextBox.Text)
+            Assert.DoesNotContain(main.ExitMenuItem, main.MainContextMenu.Items.Cast(Of ToolStripItem)())
+            Assert.Contains(main.VersionMenuItem, main.MainContextMenu.Items.Cast(Of ToolStripItem)())
+            Assert.False(main.QualityComboBox.Enabled)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EnteredAddressIsReportedToTheServer()
+        Dim listener As New HttpListener()
+        Dim port = New Random().Next(40000, 50000)
+        listener.Prefixes.Add($"http://127.0.0.1:{port}/")
+        listener.Start()
+        Dim received As String = Nothing
+        Dim serving = Threading.Tasks.Task.Run(
+            Sub()
+                Dim context = listener.GetContext()
+                received = context.Request.RawUrl
+                context.Response.Close()
+            End Sub)
+        Dim saved = RuntimeState.ServerUrl
+        RuntimeState.ServerUrl = $"http://127.0.0.1:{port}"
+        Dim main = Shown()
+        Try
+            AnswerDialogs(Sub() main.InfoTextBox.Text = "https://example.com/watch?v=1")
+            Assert.True(serving.Wait(5000))
+            Assert.Contains("example.com/watch", Uri.UnescapeDataString(received))
+            Assert.False(main.HistoryPanel.Visible)
+        Finally
+            RuntimeState.ServerUrl = saved
+            listener.Stop()
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AddedRowPulsesAndItsButtonStops()
+        Dim main = Shown()
+        Try
+            Dim row = n.p
+            main.AddDownload(row, "title", Integer.MaxValue, "tag")
+            Assert.Equal(row + 1, n.p)
+            Assert.Equal("title", n.k(row).Text)
+            Assert.True(Eventually(Function() n.i(row).Value = 50))
+            main.SamplePanel.Visible = True
+            n.m(row).PerformClick()
+            Assert.False(n.m(row).Enabled)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NoticeLinkShowsTheHomePanel()
+        Dim main = Shown()
+        Try
+            main.ListPanel.Visible = True
+            main.HistoryPanel.Visible = False
+            main.VideoLinkLabel.Links(0).Enabled = True
+            Dim click = GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            click.Invoke(main.VideoLinkLabel, {New LinkLabelLinkClickedEventArgs(main.VideoLinkLabel.Links(0))})
+            Assert.True(main.HistoryPanel.Visible)
+            Assert.False(main.ListPanel.Visible)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ResizingLaysTheAddressBoxOut()
+        Dim main = Shown()
+        Try
+            main.Width = 1100
+            Application.DoEvents()
+            Assert.Equal(main.Width - p.Dz, main.InfoTextBox.Width)
+            Assert.Equal(main.InfoTextBox.Width, main.StatusLinePanel.Width)
+        Finally
+            main.Close()
+        End Try
+    End Sub
+End Class

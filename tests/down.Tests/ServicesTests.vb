@@ -1,0 +1,154 @@
+Imports System.IO
+Imports System.Net
+Imports Newtonsoft.Json.Linq
+Imports down
+
+Public Class ServicesTests
+    Private Shared Function Scratch(name As String) As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "down-tests", name & "-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.GetDirectoryName(folder))
+        Return folder
+    End Function
+
+    <Fact>
+    Public Sub LoadConfigReadsTheSettingsFile()
+        WithSettings(Sub(settings) settings("ServerUrl") = "http://127.0.0.1:1/",
+                     Sub() Assert.Equal("http://127.0.0.1:1/", CStr(FileUtils.LoadConfig()("ServerUrl"))))
+    End Sub
+
+    <Fact>
+    Public Sub EnsureDirectoryMakesTheWholePath()
+        Dim folder = Path.Combine(Scratch("dir"), "a", "b")
+        FileUtils.EnsureDirectory(folder, False, False)
+        Assert.True(Directory.Exists(folder))
+    End Sub
+
+    <Fact>
+    Public Sub EnsureDirectoryFailureIsSortedAndLoggedWithoutMessage()
+        Dim blocker = Scratch("blocker")
+        File.WriteAllText(blocker, "a file where the folder should go")
+        WithSettings(Sub(settings) settings(AppConstants.SettingKey)(AppConstants.SaveLogKey) = True,
+            Sub()
+                Dim shown = AnswerDialogs(Sub() FileUtils.EnsureDirectory(Path.Combine(blocker, "child"), False, True))
+                Assert.Empty(shown)
+                Assert.False(Directory.Exists(Path.Combine(blocker, "child")))
+                Assert.True(Eventually(Function() File.Exists(LogPath) AndAlso File.ReadAllText(LogPath).Contains(Path.Combine(blocker, "child"))))
+            End Sub)
+    End Sub
+
+    Private Shared ReadOnly Property LogPath As String
+        Get
+            Return Application.StartupPath & AppConstants.DownloaderLogPath
+        End Get
+    End Property
+
+    <Fact>
+    Public Sub RecordEventAsyncWritesTheEventWhileLoggingIsOn()
+        Dim message = "event " & Guid.NewGuid().ToString("N")
+        WithSettings(Sub(settings) settings(AppConstants.SettingKey)(AppConstants.SaveLogKey) = True,
+                     Sub() Call "category".RecordEventAsync(message, False, "detail"))
+        Assert.True(Eventually(Function() File.Exists(LogPath) AndAlso File.ReadAllText(LogPath).Contains(message)))
+    End Sub
+
+    <Fact>
+    Public Sub RecordEventAsyncWritesNothingWhileLoggingIsOff()
+        Dim message = "quiet " & Guid.NewGuid().ToString("N")
+        WithSettings(Sub(settings)
+                         settings(AppConstants.SettingKey)(AppConstants.SaveLogKey) = False
+                         settings(AppConstants.SettingKey)(AppConstants.DebugLogKey) = True
+                     End Sub,
+                     Sub()
+                         DownloadService.RecordEventAsync("category", message, False, "detail")
+                         Threading.Thread.Sleep(300)
+                     End Sub)
+        Assert.False(File.Exists(LogPath) AndAlso File.ReadAllText(LogPath).Contains(message))
+    End Sub
+
+    <Fact>
+    Public Sub TryWriteFileWritesTheTextAndMakesItsFolder()
+        Dim target = Path.Combine(Scratch("write"), "sub", "file.txt")
+        Assert.True(target.TryWriteFile("text", False))
+        Assert.Equal("text", File.ReadAllText(target))
+    End Sub
+
+    <Fact>
+    Public Sub WriteTextWithTimeoutAppendsOrReplaces()
+        Dim target = Scratch("timeout") & ".txt"
+        FileUtils.WriteTextWithTimeout(target, "one")
+        Assert.True(Eventually(Function() File.Exists(target)))
+        FileUtils.WriteTextWithTimeout(target, "two", True)
+        Assert.True(Eventually(Function() File.ReadAllText(target).Contains("two")), File.ReadAllText(target))
+        Assert.StartsWith("one", File.ReadAllText(target))
+    End Sub
+
+    <Fact>
+    Public Sub OpenLinkThatCannotOpenOffersToCopyIt()
+        Dim shown = AnswerDialogs(Sub() Call "/nonexistent/down-test-folder".OpenLink())
+        Assert.Single(shown)
+        Assert.Contains("Yes", shown(0))
+    End Sub
+
+    <Fact>
+    Public Sub SanitizeNamesLeaveNoInvalidCharacter()
+        Dim file = DownloadService.SanitizeFileName("a/b" & ChrW(0) & "c")
+        Assert.DoesNotContain(file, Function(c) Path.GetInvalidFileNameChars().Contains(c))
+        Assert.StartsWith("a", file)
+        Dim folder = DownloadService.SanitizePathName("x" & ChrW(0) & "y")
+        Assert.DoesNotContain(folder, Function(c) Path.GetInvalidPathChars().Contains(c))
+    End Sub
+
+    <Fact>
+    Public Sub ParseDurationReadsPlainSeconds()
+        Assert.Equal(75, DownloadService.ParseDuration("75"))
+    End Sub
+
+    <Fact>
+    Public Sub DecodeUnicodeEscapesLeavesPlainTextAlone()
+        Assert.Equal("plain text", DownloadService.DecodeUnicodeEscapes("plain text"))
+    End Sub
+
+    ''' <summary>
+    ''' Serves one reply on loopback and returns its address.
+    ''' </summary>
+    Friend Shared Function ServeOnce(body As String) As String
+        Dim listener As New HttpListener()
+        Dim port = New Random().Next(20000, 40000)
+        listener.Prefixes.Add($"http://127.0.0.1:{port}/")
+        listener.Start()
+        Threading.Tasks.Task.Run(
+            Sub()
+                Dim context = listener.GetContext()
+                Dim data = Text.Encoding.UTF8.GetBytes(body)
+                context.Response.OutputStream.Write(data, 0, data.Length)
+                context.Response.Close()
+                listener.Stop()
+            End Sub)
+        Return $"http://127.0.0.1:{port}/list"
+    End Function
+
+    <Fact>
+    Public Sub ResolveDownloadLinkResolvesTheLinkAgainstThePage()
+        Dim link = DownloadService.ResolveDownloadLink("http://127.0.0.1:9/dir/list", showMsgbox_in:=False, html_in:="no variant here")
+        Assert.StartsWith("http://127.0.0.1:9/dir/", link)
+    End Sub
+
+    <Fact>
+    Public Sub FetchMediaInfoGivesOneEntryForAnUnreachablePage()
+        Dim info = DownloadService.FetchMediaInfo("http://127.0.0.1:9/none")
+        Assert.NotNull(info)
+    End Sub
+
+    <Fact>
+    Public Sub CheckDownloadStatusQueuesTheEntryWhenThePageFails()
+        Dim main = New front()
+        Assert.Equal(2, DownloadService.CheckDownloadStatus("name", "http://127.0.0.1:9/none"))
+    End Sub
+
+    <Fact>
+    Public Sub DownloadPlaylistFromTextAddsARow()
+        Dim rows = n.p
+        Dim folder = Scratch("playlist")
+        AnswerDialogs(Sub() DownloadService.DownloadPlaylist("http://127.0.0.1:9/none", folder, False, "no segments"))
+        Assert.Equal(rows + 1, n.p)
+    End Sub
+End Class
