@@ -45,7 +45,7 @@ Partial Public Class Form4
         End If
         品番フォルダ_OpenFileDialog.FileName = UiText.YE
         品番フォルダ_OpenFileDialog.ShowDialog()
-        素材データ_TextBox.Text = 品番フォルダ_OpenFileDialog.FileName
+        FolderText.Text = 品番フォルダ_OpenFileDialog.FileName
         Me.RunProcess(品番フォルダ_OpenFileDialog.FileName, UiText.ZE, UiText.dbk, UiText.dbl)
 
         素材変換_Label.Text = UiText.dbm
@@ -56,7 +56,7 @@ Partial Public Class Form4
             Dim 品番フォルダ As String = String.Format(UiText.dbn, AppConstants.k3)
             ' Indices 0 to 3 each open their own page; any other index, including -1 with nothing
             ' selected, opens the base page.
-            Select Case 動画保存フォルダ設定_ComboBox.SelectedIndex
+            Select Case TabControl2.SelectedIndex
                 Case 0
                     DownloadService.OpenLink(String.Format(UiText.dbo, 品番フォルダ))
                 Case 1
@@ -91,7 +91,7 @@ Partial Public Class Form4
         End If
     End Sub
 
-    Private Sub LoadDataOnUiThread()
+    Private Sub LoadDataOnUiThread() Handles Me.Load
         ' BeginInvoke queues the load on the UI thread and returns without waiting for it.
         Me.BeginInvoke(New MethodInvoker(AddressOf LoadDataTables))
     End Sub
@@ -152,7 +152,7 @@ Partial Public Class Form4
         Catch ex As Exception
             If InStr(ex.Message, UiText.yF) Then
                 DownloadService.RecordEventAsync(AppConstants.n, UiText.zF, False, UiText.AF)
-                MsgBox(String.Format(UiText.BF, AppConstants.k3), CInt(UiText.CF), String.Format(UiText.DF, AppConstants.n))
+                MsgBox(String.Format(UiText.BF, AppConstants.k3), CInt(UiText.CF_), String.Format(UiText.DF, AppConstants.n))
                 DownloadService.OpenLink(String.Format(UiText.EF, AppConstants.k3))
             Else
                 DownloadService.RecordEventAsync(AppConstants.n, UiText.FF + ex.Message, False, UiText.GF)
@@ -214,16 +214,16 @@ Partial Public Class Form4
                                 ' The fields are strings from Split, converted late-bound; a
                                 ' non-numeric field throws into the empty Catch and leaves the
                                 ' values unchanged.
-                                Me._totalSeconds = (UiText.SF * 時間(0)) + (CInt(UiText.TF) * 時間(1)) + 時間(2)
+                                Me._maxTotal = (UiText.SF * 時間(0)) + (CInt(UiText.TF) * 時間(1)) + 時間(2)
                                 Me._defaultFirstValue = 時間(0)
                                 Me._completedTasks = 時間(1)
                                 Me._defaultThirdValue = 時間(2)
-                                Me.経過時間_NumericUpDown.Value = 0
-                                Me.推定残り時間_NumericUpDown.Value = 0
-                                Me.進捗_NumericUpDown.Value = 0
-                                Me.終了時間_NumericUpDown.Value = Me._defaultFirstValue
-                                Me.分_NumericUpDown.Value = Me._completedTasks
-                                Me.秒_NumericUpDown.Value = Me._defaultThirdValue
+                                Me.NumericUpDown1.Value = 0
+                                Me.NumericUpDown2.Value = 0
+                                Me.NumericUpDown3.Value = 0
+                                Me.HoursUpDown.Value = Me._defaultFirstValue
+                                Me.MinutesUpDown.Value = Me._completedTasks
+                                Me.SecondsUpDown.Value = Me._defaultThirdValue
                                 Exit Do
                             Else
                                 styd = True

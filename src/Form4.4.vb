@@ -14,7 +14,7 @@ Partial Public Class Form4
         Dim down_var As Process
         down_var = New Process()
         down_var.StartInfo.FileName = Application.StartupPath & AppConstants.W1
-        GetProgressBar2().Value = 0
+        ProgressBar2.Value = 0
         FileUtils.LoadConfig()
         down_var.StartInfo.Arguments = Start_Info
         down_var.StartInfo.CreateNoWindow = True
@@ -88,7 +88,7 @@ Partial Public Class Form4
 
 
                             '전체 진행률
-                            GetProgressBar2().Maximum = programver
+                            ProgressBar2.Maximum = programver
                             state = True
 
                         Catch ex As Exception
@@ -104,7 +104,7 @@ Partial Public Class Form4
                             Dim splits As String() = programdata.Split(ChrW(UiText.NG))
                             ' If a value exceeds Maximum or a field is malformed, the throw is
                             ' swallowed and the bar keeps its last value.
-                            GetProgressBar2().Value = (UiText.OG * Int(splits(0))) + (UiText.PG * Int(splits(1))) + Int(splits(2))
+                            ProgressBar2.Value = (UiText.OG * Int(splits(0))) + (UiText.PG * Int(splits(1))) + Int(splits(2))
 
                         Catch ex As Exception
 
@@ -117,21 +117,21 @@ Partial Public Class Form4
 
         End Try
 
-        GetButton9().Text = AppConstants.A
+        Button9.Text = AppConstants.A
         MsgBox(AppConstants.A)
 
         ' Fills the bar whatever the last parsed value was.
-        GetProgressBar2().Value = GetProgressBar2().Maximum
+        ProgressBar2.Value = ProgressBar2.Maximum
 
-        GetGroupBox5().Enabled = True
+        GroupBox5.Enabled = True
         ' GroupBox7 is re-enabled only when no entry after the first is selected in
         ' AudioNewFileBox.
-        If GetAudioNewFileBox().SelectedIndex > 0 Then
-            GetGroupBox7().Enabled = False
+        If AudioNewFile.SelectedIndex > 0 Then
+            GroupBox7.Enabled = False
         Else
-            GetGroupBox7().Enabled = True
+            GroupBox7.Enabled = True
         End If
-        GetGroupBox9().Enabled = True
+        GroupBox9.Enabled = True
 
         Try
             down_var.Kill()
@@ -144,8 +144,8 @@ Partial Public Class Form4
 
     Private Sub Button_sel_Click(sender As Object, e As EventArgs)
         Button_sel.Enabled = False
-        If GetAudioNewFileBox().SelectedIndex > 0 Then
-            GetGroupBox7().Enabled = False
+        If AudioNewFile.SelectedIndex > 0 Then
+            GroupBox7.Enabled = False
         End If
 
         RadioButton1.Enabled = False
@@ -153,23 +153,25 @@ Partial Public Class Form4
         Button_sel.Enabled = False
 
         ' The list is cleared before the dialog, so cancelling leaves it empty.
-        GetFilelistBox().Items.Clear()
+        Filelists.Items.Clear()
+        ' The dialog is shared with the single-file pickers, which turn Multiselect off before each use.
+        品番フォルダ_OpenFileDialog.Multiselect = True
 
 
 
-        If __n5316ca1c5ddca8e6ceccfce5().ShowDialog() = DialogResult.OK Then
+        If 品番フォルダ_OpenFileDialog.ShowDialog() = DialogResult.OK Then
 
             ' The file names are added after this handler returns.
             BeginInvoke(New MethodInvoker(
                 Sub()
-                    For i = 0 To __n5316ca1c5ddca8e6ceccfce5().FileNames.Length - 1
-                        GetFilelistBox().Items.Add(__n5316ca1c5ddca8e6ceccfce5().FileNames(i))
+                    For i = 0 To 品番フォルダ_OpenFileDialog.FileNames.Length - 1
+                        Filelists.Items.Add(品番フォルダ_OpenFileDialog.FileNames(i))
                     Next
-                    e2().Text = UiText.TG
+                    Button4.Text = UiText.TG
                 End Sub))
 
         Else
-            e2().Text = UiText.TG
+            Button4.Text = UiText.TG
             Button_sel.Enabled = True
         End If
     End Sub
@@ -182,14 +184,14 @@ Partial Public Class Form4
         Dim config As JObject
         config = FileUtils.LoadConfig()
         Dim targetFolder As String = config.SelectToken(AppConstants.cdr).SelectToken(AppConstants.b1).ToString()
-        If g2().Text <> UiText.UG Then
-            targetFolder = g2().Text
+        If Label10.Text <> UiText.UG Then
+            targetFolder = Label10.Text
         Else
-            g2().Text = targetFolder
+            Label10.Text = targetFolder
         End If
 
-        Dim outputName As String = DownloadService.SanitizeFileName(i().Text) & k2().SelectedItem
-        If i().Text = UiText.VG Then
+        Dim outputName As String = DownloadService.SanitizeFileName(TextBox1.Text) & ComboBox2.SelectedItem
+        If TextBox1.Text = UiText.VG Then
             MsgBox(UiText.WG)
             Exit Sub
         End If
@@ -199,13 +201,13 @@ Partial Public Class Form4
             Exit Sub
         End If
 
-        If e2().Text = UiText.ZG Then
-            e2().Text = AppConstants.E
+        If Button4.Text = UiText.ZG Then
+            Button4.Text = AppConstants.E
 
             Dim listText As String = UiText.dce
             Dim itemIndex As Object
-            For itemIndex = 0 To GetFilelistBox().Items.Count - 1
-                listText = listText & UiText.dcf & GetFilelistBox().Items(itemIndex).ToString() & UiText.dcg
+            For itemIndex = 0 To Filelists.Items.Count - 1
+                listText = listText & UiText.dcf & Filelists.Items(itemIndex).ToString() & UiText.dcg
             Next
             ' The list file goes into the target folder and is deleted once the converter exits.
             FileUtils.TryWriteFile(targetFolder & AppConstants.ceb, listText, True)
@@ -244,18 +246,18 @@ Partial Public Class Form4
 
             End Try
 
-            e2().Text = AppConstants.A
-        ElseIf e2().Text = AppConstants.E Then
+            Button4.Text = AppConstants.A
+        ElseIf Button4.Text = AppConstants.E Then
             Try
-                My.Forms.d.bbl(_downloadProcess)
+                My.Forms.d.SendCtrlC(_downloadProcess)
             Catch ex As Exception
 
             End Try
-        ElseIf e2().Text = AppConstants.A Then
-            If InStrRev(__n5316ca1c5ddca8e6ceccfce5().FileName, UiText.dH) = -1 Then
+        ElseIf Button4.Text = AppConstants.A Then
+            If InStrRev(品番フォルダ_OpenFileDialog.FileName, UiText.dH) = -1 Then
                 DownloadService.OpenLink(config.SelectToken(AppConstants.cdr).SelectToken(AppConstants.b1).ToString())
             Else
-                DownloadService.OpenLink(g2().Text)
+                DownloadService.OpenLink(Label10.Text)
             End If
         End If
     End Sub
