@@ -22,13 +22,14 @@ Partial Class Form8
     '코드 편집기를 사용하여 수정하지 마십시오.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me.LinkLabel1 = New acu.acy()
+        Me.LinkLabel1 = New WebHelpers.HyperLinkLabel()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.Label1 = New acu.acx()
+        Me.Label1 = New WebHelpers.StatusLabel()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.Button2 = New System.Windows.Forms.Button()
-        Me.LinkLabel2 = New acu.acy()
+        Me.LinkLabel2 = New WebHelpers.HyperLinkLabel()
         Me.Button3 = New System.Windows.Forms.Button()
+        Me.KeyStatusLabel = New WebHelpers.StatusLabel()
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -103,17 +104,25 @@ Partial Class Form8
         Me.Button3.Text = r2.LS
         Me.Button3.UseVisualStyleBackColor = True
         '
+        'KeyStatusLabel
+        '
+        Me.KeyStatusLabel.AutoSize = True
+        Me.KeyStatusLabel.Location = New System.Drawing.Point(12, 9)
+        Me.KeyStatusLabel.Name = "KeyStatusLabel"
+        Me.KeyStatusLabel.TabIndex = 3
+        '
         'Form8
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(r2.MS, r2.NS)
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(r2.MS_, r2.NS)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.White
-        Me.ClientSize = New System.Drawing.Size(r2.OS, r2.PS)
+        Me.ClientSize = New System.Drawing.Size(r2.OS_, r2.PS_)
         Me.Controls.Add(Me.Button2)
         Me.Controls.Add(Me.Button1)
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.LinkLabel2)
         Me.Controls.Add(Me.LinkLabel1)
+        Me.Controls.Add(Me.KeyStatusLabel)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -128,11 +137,12 @@ Partial Class Form8
 
     End Sub
 
-    Friend WithEvents LinkLabel1 As acu.acy
+    Friend WithEvents LinkLabel1 As WebHelpers.HyperLinkLabel
     Friend WithEvents GroupBox1 As GroupBox
     Friend WithEvents Button1 As Button
     Friend WithEvents Button2 As Button
-    Friend WithEvents Label1 As acu.acx
-    Friend WithEvents LinkLabel2 As acu.acy
+    Friend WithEvents Label1 As WebHelpers.StatusLabel
+    Friend WithEvents LinkLabel2 As WebHelpers.HyperLinkLabel
     Friend WithEvents Button3 As Button
+    Friend WithEvents KeyStatusLabel As WebHelpers.StatusLabel
 End Class

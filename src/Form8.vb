@@ -3,19 +3,19 @@ Imports System.Linq.Expressions
 Public Class Form8
     Dim latestVerion As String
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        acz.k(latestVerion)
+        DownloadService.OpenLink(latestVerion)
     End Sub
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Me.Close()
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        My.acl.byi().e().q2.PerformClick()
+        ' Another version clicked button q2 of its form e here; this program has no such form or button.
         Close()
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        acz.k(String.Format(r2.SS, W1.p2))
+        DownloadService.OpenLink(String.Format(r2.SS, W1.p2))
     End Sub
 
     Public Sub SetString(str As String)
@@ -80,6 +80,6 @@ Public Class Form8
     End Sub
 
     Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
-        acz.k(String.Format(r2.kT, W1.p2) + latestVerion)
+        DownloadService.OpenLink(String.Format(r2.kT, W1.p2) + latestVerion)
     End Sub
 End Class
