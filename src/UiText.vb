@@ -9,7 +9,8 @@ Public NotInheritable Class UiText
     Public Const bG As String = "60"
     Public Const bH As String = NameOf(bH)
     Public Const cC As String = "60"
-    Public Const cF As String = "0"
+    Public Const cF As String = "/" & NameOf(cF)
+    Public Const CF_ As String = "0"
     Public Const CG As String = NameOf(CG)
     Public Const cH As String = "500"
     Public Const dao As String = "3600"

@@ -244,6 +244,7 @@ Public NotInheritable Class r2
     Public Const mF2 As String = NameOf(mF2)
     Public Const mG2 As String = NameOf(mG2)
     Public Const mS As String = "30"
+    Public Const MS_ As Single = 6.0F
     Public Const Mx2 As String = NameOf(Mx2)
     Public Const my2 As String = NameOf(my2)
     Public Const Mz2 As String = NameOf(Mz2)
@@ -266,6 +267,7 @@ Public NotInheritable Class r2
     Public Const oF2 As String = NameOf(oF2)
     Public Const oG2 As String = NameOf(oG2)
     Public Const oS As String = "308"
+    Public Const OS_ As String = "420"
     Public Const Ox2 As String = NameOf(Ox2)
     Public Const oy2 As String = NameOf(oy2)
     Public Const Oz2 As String = NameOf(Oz2)
@@ -277,6 +279,7 @@ Public NotInheritable Class r2
     Public Const pF2 As String = NameOf(pF2)
     Public Const pG2 As String = NameOf(pG2)
     Public Const pS As String = "170"
+    Public Const PS_ As String = "212"
     Public Const Px2 As String = NameOf(Px2)
     Public Const py2 As String = NameOf(py2)
     Public Const Pz2 As String = "0"

@@ -26,6 +26,42 @@ Namespace My
                 End Get
             End Property
 
+            ' TEMP
+            Public ReadOnly Property i As Object
+                Get
+                    Return Nothing
+                End Get
+            End Property
+            Public ReadOnly Property k As Object
+                Get
+                    Return Nothing
+                End Get
+            End Property
+            Public ReadOnly Property g As Object
+                Get
+                    Return Nothing
+                End Get
+            End Property
+            Public ReadOnly Property b As Object
+                Get
+                    Return Nothing
+                End Get
+            End Property
+            Public ReadOnly Property ach As Object
+                Get
+                    Return New Form
+                End Get
+            End Property
+            Public ReadOnly Property ThemeColors As Object
+                Get
+                    Return Nothing
+                End Get
+            End Property
+            Public ReadOnly Property ThemeForm As Object
+                Get
+                    Return Nothing
+                End Get
+            End Property
             Public Shared Function GetFormInstances() As MyForms
                 Return Forms
             End Function

@@ -75,7 +75,8 @@ Public Class ServicesTests
     Public Sub WriteTextWithTimeoutAppendsOrReplaces()
         Dim target = Scratch("timeout") & ".txt"
         FileUtils.WriteTextWithTimeout(target, "one")
-        Assert.True(Eventually(Function() File.Exists(target)))
+        Assert.True(Eventually(Function() File.Exists(target) AndAlso File.ReadAllText(target).StartsWith("one")))
+        Threading.Thread.Sleep(200)
         FileUtils.WriteTextWithTimeout(target, "two", True)
         Assert.True(Eventually(Function() File.ReadAllText(target).Contains("two")), File.ReadAllText(target))
         Assert.StartsWith("one", File.ReadAllText(target))
