@@ -9,7 +9,7 @@ Public Class Edittitle
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        My.Forms.MainForm.titlelabel.Text = Titletext.Text
+        My.Forms.MainForm.SaveLabel1.Text = Titletext.Text
         Me.Close()
 
     End Sub

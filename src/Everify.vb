@@ -42,11 +42,28 @@ Public Class Everify
             ok = True
             MsgBox("인증 성공")
             authHash = ""
-            My.Forms.MainForm.Label9.Text = "내 정보"
+            My.Forms.MainForm.IdLabel.Text = "내 정보"
             Me.Close()
         Else
             MsgBox("인증 실패", MsgBoxStyle.Information)
         End If
 
     End Sub
+
+    ' The names the verification shares with the account code. String values are their own names (the
+    ' hidden-table rule); the address is the server's (RuntimeState.ServerUrl) and the settings file is f3.
+    Friend Shared hash As String = NameOf(hash)
+    Friend Shared authHash As String = NameOf(authHash)
+    Friend Const rootSetting As String = NameOf(rootSetting)
+    Friend Const setting_firstAuthLayer As String = NameOf(setting_firstAuthLayer)
+    Friend Const appSettingFile As String = AppConstants.f3
+    Friend Const userAgent As String = NameOf(userAgent)
+    Friend Const acript As String = NameOf(acript)
+    Friend Const splitKey As String = "/" & NameOf(splitKey)
+    Friend Const accountKey As String = NameOf(accountKey)
+    Friend Shared ReadOnly Property updatecheck As String
+        Get
+            Return RuntimeState.ServerUrl
+        End Get
+    End Property
 End Class

@@ -315,3 +315,12 @@ Public Class Joinform
 #End Region
 
 End Class
+
+Namespace My.Resources
+    ' The sign-up window's picture: a blank placeholder, the art is missing.
+    Friend Module LocalizedResources
+        Friend Function GetBitmapResource4() As Bitmap
+            Return New Bitmap(16, 16)
+        End Function
+    End Module
+End Namespace

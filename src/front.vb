@@ -84,4 +84,81 @@ Partial Public Class front
     Public Sub New()
         InitializeComponent()
     End Sub
+
+    ' What the dialogs reach on this window under their own names (issue 5).
+    ' ShowUpdate's "later" resets this counter.
+    Public Updatecounter As Integer
+    ' pointshop's account status label and mode selector.
+    Public ReadOnly Property Label14 As Label
+        Get
+            Return ChangesLabel
+        End Get
+    End Property
+    Public ReadOnly Property ComboBox1 As ComboBox
+        Get
+            Return QualityComboBox
+        End Get
+    End Property
+    ' pointshop's expiry date label has no counterpart here, so it is made here and placed in the top bar.
+    Public ReadOnly Label39 As New Label With {.AutoSize = True, .Visible = False}
+
+    Private Sub AddExpiryLabel(sender As Object, e As EventArgs) Handles MyBase.Load
+        Label39.Location = New Point(TopLinkLabel.Right + 10, TopLinkLabel.Top)
+        TopPanel.Controls.Add(Label39)
+    End Sub
+
+    ' Whether the network is up (Sett's ffmpeg update asks NetworkForm).
+    Public Function IsOnline() As Boolean
+        Return Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()
+    End Function
+
+    ' The dark theme for a window and its controls, applied when RuntimeState.DarkMode is set. Tab controls
+    ' become owner-drawn, so their own DrawItem handlers paint the tabs (Sett's TabControl1_DrawItem).
+    Public Sub ApplyDarkMode(handle As IntPtr, controls As Control.ControlCollection)
+        Dim window As Control = Control.FromHandle(handle)
+        If window IsNot Nothing Then
+            window.BackColor = Color.FromArgb(32, 37, 41)
+            window.ForeColor = Color.White
+        End If
+        For Each item As Control In controls
+            item.BackColor = Color.FromArgb(32, 37, 41)
+            item.ForeColor = Color.White
+            If TypeOf item Is TabControl Then DirectCast(item, TabControl).DrawMode = TabDrawMode.OwnerDrawFixed
+            ApplyDarkMode(IntPtr.Zero, item.Controls)
+        Next
+    End Sub
+    ' The same routine under the names the other windows call it by.
+    Public Sub SetWindowRgn(handle As IntPtr, controls As Control.ControlCollection)
+        ApplyDarkMode(handle, controls)
+    End Sub
+    Public Sub bce(handle As IntPtr, controls As Control.ControlCollection)
+        ApplyDarkMode(handle, controls)
+    End Sub
+    Public Sub ApplyTheme(handle As IntPtr, controls As Control.ControlCollection)
+        ApplyDarkMode(handle, controls)
+    End Sub
+
+    ' Where this window opens the dialogs: the settings link, the account menu (sign-up from the login item,
+    ' verification from the member item), the update link, and a double click on the item's title (SaveLabel1,
+    ' the title a download is named by) for Edittitle.
+    Private Sub OpenSettings(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles SettingsLinkLabel.LinkClicked
+        My.Forms.Sett.Show()
+    End Sub
+
+    Private Sub OpenJoinform(sender As Object, e As EventArgs) Handles VersionMenuItem.Click
+        My.Forms.Joinform.Show()
+    End Sub
+
+    Private Sub OpenEverify(sender As Object, e As EventArgs) Handles InfoMenuItem.Click
+        My.Forms.Everify.Show()
+    End Sub
+
+    Private Sub OpenShowUpdate(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles UpdateLinkLabel.LinkClicked
+        My.Forms.ShowUpdate.Show()
+    End Sub
+
+    Private Sub OpenEdittitle(sender As Object, e As EventArgs) Handles SaveLabel1.DoubleClick
+        My.Forms.Edittitle.Titletext.Text = SaveLabel1.Text
+        My.Forms.Edittitle.Show()
+    End Sub
 End Class

@@ -29,6 +29,43 @@ Namespace My
             Public Shared Function GetFormInstances() As MyForms
                 Return Forms
             End Function
+
+            ' The main window under the dialogs' names; it also holds the network check and the theme routine.
+            Public ReadOnly Property MainForm As front
+                Get
+                    Return front
+                End Get
+            End Property
+            Public ReadOnly Property NetworkForm As front
+                Get
+                    Return front
+                End Get
+            End Property
+            Public ReadOnly Property ThemeForm As front
+                Get
+                    Return front
+                End Get
+            End Property
+            Public ReadOnly Property ThemeColors As front
+                Get
+                    Return front
+                End Get
+            End Property
+
+            ' The format picker (input RuntimeState.N, result RuntimeState.O).
+            Public ReadOnly Property j As Select_res
+                Get
+                    Return Select_res
+                End Get
+            End Property
+
+            ' The form OpenExe shows when the stored terms date or version check fails: Terms, whose accept
+            ' stores the date and presses the main button again.
+            Public ReadOnly Property k As Terms
+                Get
+                    Return Terms
+                End Get
+            End Property
         End Class
     End Module
 End Namespace
