@@ -1,0 +1,294 @@
+''' <summary>
+''' The dialogs run as a user would: opened from the main window, filled in and answered. Each test
+''' starts from the shipped settings file, put where the program reads it (the runner's folder is
+''' Application.StartupPath), and puts back what was there before.
+''' </summary>
+Public Class DialogTests
+    Implements IDisposable
+
+    Private Const ChildVariable As String = "DOWN_DIALOG_TEST_CHILD"
+    Private ReadOnly settingsPath As String = Application.StartupPath & AppConstants.f3
+    Private ReadOnly savedSettings As String
+
+    Public Sub New()
+        If IO.File.Exists(settingsPath) Then savedSettings = IO.File.ReadAllText(settingsPath)
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "f3"), settingsPath, True)
+        RuntimeState.DarkMode = False
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each window In Application.OpenForms.Cast(Of Form)().ToList()
+            window.Dispose()
+        Next
+        If savedSettings Is Nothing Then IO.File.Delete(settingsPath) Else IO.File.WriteAllText(settingsPath, savedSettings)
+    End Sub
+
+    <Fact>
+    Public Sub SettingsOpenFromTheMainWindowAndKeepTheirValuesAfterReopening()
+        Dim main = MainWindow()
+        Dim folder = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "down-dialogs-" & Guid.NewGuid().ToString("N"))).FullName
+        ClickLink(main.SettingsLinkLabel)
+        Dim settings = Global.down.My.MyProject.Forms.Sett
+        Assert.True(settings.Visible)
+
+        settings.FolderBrowser.SelectedPath = folder
+        Answering(Sub() settings.FolderButton.PerformClick(), "OK")
+        settings.ts.SelectedIndex = 2
+        settings.uimsg.Checked = True
+        settings.Twitch_proxy.Text = AppConstants.ProxyOffText
+        settings.Close()
+
+        ClickLink(main.SettingsLinkLabel)
+        Dim reopened = Global.down.My.MyProject.Forms.Sett
+        Assert.NotSame(settings, reopened)
+        Assert.Equal(folder, reopened.FolderText.Text)
+        Assert.Equal(2, reopened.ts.SelectedIndex)
+        Assert.True(reopened.uimsg.Checked)
+        Assert.False(main.ToolTip1.Active)
+        Assert.Equal(AppConstants.ProxyOffText, reopened.Twitch_proxy.Text)
+        Dim stored = CStr(FileUtils.LoadConfig()(AppConstants.SettingKey)(AppConstants.ProxyKey))
+        Assert.DoesNotContain(AppConstants.ProxyOffText, stored)
+        Assert.Equal(AppConstants.ProxyOffText, TextCodec.Decrypt(stored, AppConstants.CryptKey))
+        IO.Directory.Delete(folder)
+    End Sub
+
+    <Fact>
+    Public Sub ASettingsFileWithoutAKeyShowsTheNoticeAndEndsTheProgram()
+        If InChild(NameOf(ASettingsFileWithoutAKeyShowsTheNoticeAndEndsTheProgram)) Then
+            Dim settings = Newtonsoft.Json.Linq.JObject.Parse(IO.File.ReadAllText(settingsPath))
+            CType(settings(AppConstants.SettingKey), Newtonsoft.Json.Linq.JObject).Remove(AppConstants.DarkModeKey)
+            IO.File.WriteAllText(settingsPath, settings.ToString())
+            Dim main = MainWindow()
+            Answering(Sub() ClickLink(main.SettingsLinkLabel))
+            Return
+        End If
+        Dim exitCode As Integer
+        Dim output = RunInChild(NameOf(ASettingsFileWithoutAKeyShowsTheNoticeAndEndsTheProgram), exitCode)
+        Assert.Equal(0, exitCode)
+        Assert.Matches("(?s)SHOWN MessageBoxForm.*SHOWN Closeinfo", output)
+        Assert.DoesNotContain("TEST EXECUTION SUMMARY", output)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheCloseNoticeEndsTheProgram()
+        If InChild(NameOf(ClosingTheCloseNoticeEndsTheProgram)) Then
+            Dim notice = Global.down.My.MyProject.Forms.ResetForm
+            notice.Show()
+            Console.WriteLine("CLOSING " & notice.GetType().Name)
+            notice.Close()
+            Return
+        End If
+        Dim exitCode As Integer
+        Dim output = RunInChild(NameOf(ClosingTheCloseNoticeEndsTheProgram), exitCode)
+        Assert.Equal(0, exitCode)
+        Assert.Contains("CLOSING Closeinfo", output)
+        Assert.DoesNotContain("TEST EXECUTION SUMMARY", output)
+    End Sub
+
+    <Fact>
+    Public Sub SignUpFromTheAccountMenuRefusesAShortIdBeforeAnyRequest()
+        Dim main = MainWindow()
+        main.VersionMenuItem.PerformClick()
+        Dim signUp = Global.down.My.MyProject.Forms.Joinform
+        Assert.True(signUp.Visible)
+        signUp.IdBox.Text = "ab"
+        Dim shown = Answering(Sub() signUp.CheckIdButton.PerformClick())
+        Assert.Equal({"아이디 길이를 체크해주세요(최소3 최대15)"}, shown)
+        signUp.IdBox.Text = "abcdefghijklmnop"
+        shown = Answering(Sub() signUp.CheckIdButton.PerformClick())
+        Assert.Equal({"아이디 길이를 체크해주세요(최소3 최대15)"}, shown)
+    End Sub
+
+    <Fact>
+    Public Sub SignUpClosesAtOnceForABannedAccount()
+        RuntimeState.d = "ban"
+        Try
+            Dim main = MainWindow()
+            Dim shown = Answering(Sub() main.VersionMenuItem.PerformClick())
+            Assert.Equal({"회원정보가 일치 하지않는 접근입니다."}, shown)
+            Assert.True(Global.down.My.MyProject.Forms.Joinform.IsDisposed OrElse Not Global.down.My.MyProject.Forms.Joinform.Visible)
+        Finally
+            RuntimeState.d = String.Empty
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub VerificationKeepsTheMainWindowDisabledAndStaysOpenWhenClosingIsDeclined()
+        Dim main = MainWindow()
+        main.InfoMenuItem.PerformClick()
+        Dim verification = Global.down.My.MyProject.Forms.Everify
+        Assert.True(verification.Visible)
+        Assert.False(main.Enabled)
+        Dim shown = Answering(Sub() verification.Close(), "No")
+        Assert.Equal({"인증이 완료되지 않았습니다. 그래도 창을 닫으시겠습니까?"}, shown)
+        Assert.True(verification.Visible)
+        Assert.False(main.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub AcceptingTheTermsStoresTheDateAndPressesTheMainButtonAgain()
+        Dim main = MainWindow()
+        main.OptionsPanel.Visible = True
+        Dim pressed = 0
+        AddHandler main.ActionButton.Click, Sub() pressed += 1
+        RuntimeState.TermsPending = 1
+        Dim terms = Global.down.My.MyProject.Forms.k
+        Answering(Sub() terms.Show())
+        Dim before = Now.ToString(AppConstants.DateTimeNow)
+        Answering(Sub() terms.Button1.PerformClick())
+        Dim after = Now.ToString(AppConstants.DateTimeNow)
+        Dim stored = CStr(FileUtils.LoadConfig()(AppConstants.Setting1)(MessageTexts.TermsAcceptedKey))
+        Assert.Contains(stored, {before, after})
+        Assert.Equal(0, RuntimeState.TermsPending)
+        Assert.True(terms.IsDisposed)
+        Assert.Equal(1, pressed)
+    End Sub
+
+    <Fact>
+    Public Sub DecliningTheTermsEndsTheProgram()
+        If InChild(NameOf(DecliningTheTermsEndsTheProgram)) Then
+            Dim terms = Global.down.My.MyProject.Forms.k
+            Answering(Sub() terms.Show())
+            Console.WriteLine("DECLINING " & terms.GetType().Name)
+            terms.Button2.PerformClick()
+            Return
+        End If
+        Dim exitCode As Integer
+        Dim output = RunInChild(NameOf(DecliningTheTermsEndsTheProgram), exitCode)
+        Assert.Equal(0, exitCode)
+        Assert.Contains("DECLINING Terms", output)
+        Assert.DoesNotContain("TEST EXECUTION SUMMARY", output)
+    End Sub
+
+    <Fact>
+    Public Sub UpdateLaterResetsTheCounter()
+        Dim main = MainWindow()
+        main.Updatecounter = 3
+        ClickLink(main.UpdateLinkLabel)
+        Dim update = Global.down.My.MyProject.Forms.ShowUpdate
+        Assert.True(update.Visible)
+        update.Button1.PerformClick()
+        Assert.Equal(0, main.Updatecounter)
+        Assert.True(update.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub UpdateNowStopsAtTheHiddenUpdaterName()
+        Dim main = MainWindow()
+        ClickLink(main.UpdateLinkLabel)
+        Dim update = Global.down.My.MyProject.Forms.ShowUpdate
+        Dim failure = Assert.Throws(Of IO.FileNotFoundException)(CType(Sub() update.Button2.PerformClick(), Action))
+        Assert.Contains("Shell", failure.StackTrace)
+        Assert.True(update.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub TheEditedTitleLandsOnTheMainWindowsTitleLabel()
+        Dim main = MainWindow()
+        main.SaveLabel1.Text = "first title"
+        Raise(main.SaveLabel1, "OnDoubleClick", EventArgs.Empty)
+        Dim editor = Global.down.My.MyProject.Forms.Edittitle
+        Assert.True(editor.Visible)
+        Assert.Equal("first title", editor.Titletext.Text)
+        editor.Titletext.Text = "second title"
+        Raise(editor.Titletext, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        Assert.Equal("second title", main.SaveLabel1.Text)
+        Assert.True(editor.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub CancellingTheTitleEditKeepsTheTitle()
+        Dim main = MainWindow()
+        main.SaveLabel1.Text = "kept title"
+        Raise(main.SaveLabel1, "OnDoubleClick", EventArgs.Empty)
+        Dim editor = Global.down.My.MyProject.Forms.Edittitle
+        editor.Titletext.Text = "dropped title"
+        editor.Button2.PerformClick()
+        Assert.Equal("kept title", main.SaveLabel1.Text)
+        Assert.True(editor.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub DarkModeThemesTheDialogsAndOwnerDrawsTheSettingsTabs()
+        RuntimeState.DarkMode = True
+        Dim main = MainWindow()
+        ClickLink(main.SettingsLinkLabel)
+        Dim settings = Global.down.My.MyProject.Forms.Sett
+        Assert.Equal(TabDrawMode.OwnerDrawFixed, settings.TabControl1.DrawMode)
+        Assert.Equal(Drawing.Color.FromArgb(32, 37, 41).ToArgb(), settings.BackColor.ToArgb())
+        ClickLink(main.UpdateLinkLabel)
+        Assert.Equal(Drawing.Color.FromArgb(32, 37, 41).ToArgb(), Global.down.My.MyProject.Forms.ShowUpdate.Button2.BackColor.ToArgb())
+    End Sub
+
+    ''' <summary>The program's main window, shown.</summary>
+    Private Shared Function MainWindow() As front
+        Dim main = Global.down.My.MyProject.Forms.front
+        main.Show()
+        Return main
+    End Function
+
+    Private Shared Sub ClickLink(link As LinkLabel)
+        Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(New LinkLabel.Link()))
+    End Sub
+
+    ''' <summary>Raises a control's event the way a user's click or key does (its protected On... method).</summary>
+    Private Shared Sub Raise(target As Control, method As String, e As EventArgs)
+        Dim handler = target.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing)
+        If handler Is Nothing Then handler = target.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        handler.Invoke(target, {e})
+    End Sub
+
+    ''' <summary>
+    ''' Runs action while a timer answers each modal window that opens (a message box, a folder
+    ''' browser, a notice): it presses the button with the next answer's text, or closes the window.
+    ''' Returns the messages shown; each window is also written to the output as "SHOWN type: text".
+    ''' </summary>
+    Private Shared Function Answering(action As Action, ParamArray answers() As String) As List(Of String)
+        Dim shown As New List(Of String)
+        Dim pending As New Queue(Of String)(answers)
+        Dim handled As New HashSet(Of Form)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick,
+            Sub()
+                For Each window In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso Not handled.Contains(f)).ToList()
+                    handled.Add(window)
+                    Dim field = window.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                    Dim text = If(field Is Nothing, window.Text, CStr(field.GetValue(window)))
+                    shown.Add(text)
+                    Console.WriteLine("SHOWN " & window.GetType().Name & ": " & text)
+                    Dim answer = If(pending.Count > 0, pending.Dequeue(), Nothing)
+                    Dim button = window.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = answer)
+                    If button IsNot Nothing Then button.PerformClick() Else window.Close()
+                Next
+            End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+        Return shown
+    End Function
+
+    Private Shared Function InChild(test As String) As Boolean
+        Return Environment.GetEnvironmentVariable(ChildVariable) = test
+    End Function
+
+    ''' <summary>
+    ''' Runs one test of this class again in a new runner process, where it takes the path that ends
+    ''' the program, and returns that process's output.
+    ''' </summary>
+    Private Shared Function RunInChild(test As String, ByRef exitCode As Integer) As String
+        Dim start As New ProcessStartInfo("mono", String.Format("""{0}"" ""{1}"" -noshadow -method ""{2}.{3}""", Application.ExecutablePath, GetType(DialogTests).Assembly.Location, GetType(DialogTests).FullName, test)) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True}
+        start.EnvironmentVariables(ChildVariable) = test
+        Using child = Process.Start(start)
+            Dim output = child.StandardOutput.ReadToEndAsync()
+            Dim errors = child.StandardError.ReadToEndAsync()
+            Assert.True(child.WaitForExit(120000), "the child runner did not end")
+            exitCode = child.ExitCode
+            Return output.Result & errors.Result
+        End Using
+    End Function
+End Class
