@@ -26,22 +26,18 @@ Namespace My
                 End Get
             End Property
 
+            ' The settings window and the sign-up form, as the main window's code names them.
+            Public ReadOnly Property i As Sett
+                Get
+                    Return Sett
+                End Get
+            End Property
+            Public ReadOnly Property g As Joinform
+                Get
+                    Return Joinform
+                End Get
+            End Property
             ' TEMP
-            Public ReadOnly Property i As Object
-                Get
-                    Return Nothing
-                End Get
-            End Property
-            Public ReadOnly Property k As Object
-                Get
-                    Return Nothing
-                End Get
-            End Property
-            Public ReadOnly Property g As Object
-                Get
-                    Return Nothing
-                End Get
-            End Property
             Public ReadOnly Property b As Object
                 Get
                     Return Nothing
@@ -52,19 +48,46 @@ Namespace My
                     Return New Form
                 End Get
             End Property
-            Public ReadOnly Property ThemeColors As Object
-                Get
-                    Return Nothing
-                End Get
-            End Property
-            Public ReadOnly Property ThemeForm As Object
-                Get
-                    Return Nothing
-                End Get
-            End Property
             Public Shared Function GetFormInstances() As MyForms
                 Return Forms
             End Function
+
+            ' The main window under the dialogs' names; it also holds the network check and the theme routine.
+            Public ReadOnly Property MainForm As front
+                Get
+                    Return front
+                End Get
+            End Property
+            Public ReadOnly Property NetworkForm As front
+                Get
+                    Return front
+                End Get
+            End Property
+            Public ReadOnly Property ThemeForm As front
+                Get
+                    Return front
+                End Get
+            End Property
+            Public ReadOnly Property ThemeColors As front
+                Get
+                    Return front
+                End Get
+            End Property
+
+            ' The format picker (input RuntimeState.N, result RuntimeState.O).
+            Public ReadOnly Property j As Select_res
+                Get
+                    Return Select_res
+                End Get
+            End Property
+
+            ' The form OpenExe shows when the stored terms date or version check fails: Terms, whose accept
+            ' stores the date and presses the main button again.
+            Public ReadOnly Property k As Terms
+                Get
+                    Return Terms
+                End Get
+            End Property
         End Class
     End Module
 End Namespace
