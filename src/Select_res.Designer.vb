@@ -90,11 +90,11 @@ Partial Class Select_res
         'ComboBox1
         '
         Me.ComboBox1.FlatStyle = System.Windows.Forms.FlatStyle.Popup
-        Me.ComboBox1.Font = New System.Drawing.Font(MessageTexts.dy2, MessageTexts.ey2, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(MessageTexts.fy2, Byte))
+        Me.ComboBox1.Font = New System.Drawing.Font(MessageTexts.dy2, MessageTexts.ey2_, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(MessageTexts.fy2, Byte))
         Me.ComboBox1.FormattingEnabled = True
-        Me.ComboBox1.Location = New System.Drawing.Point(MessageTexts.gy2, MessageTexts.hy2)
+        Me.ComboBox1.Location = New System.Drawing.Point(MessageTexts.gy2_, MessageTexts.hy2_)
         Me.ComboBox1.Name = MessageTexts.iy2
-        Me.ComboBox1.Size = New System.Drawing.Size(MessageTexts.jy2, MessageTexts.ky2)
+        Me.ComboBox1.Size = New System.Drawing.Size(MessageTexts.jy2_, MessageTexts.ky2)
         Me.ComboBox1.TabIndex = 1
         '
         'CheckBox1
@@ -102,10 +102,10 @@ Partial Class Select_res
         Me.CheckBox1.AutoSize = True
         Me.CheckBox1.Checked = True
         Me.CheckBox1.CheckState = System.Windows.Forms.CheckState.Checked
-        Me.CheckBox1.Font = New System.Drawing.Font(MessageTexts.ly2, MessageTexts.my2, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(MessageTexts.ny2, Byte))
-        Me.CheckBox1.Location = New System.Drawing.Point(MessageTexts.oy2, MessageTexts.py2)
+        Me.CheckBox1.Font = New System.Drawing.Font(MessageTexts.ly2, MessageTexts.my2, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(MessageTexts.ny2_, Byte))
+        Me.CheckBox1.Location = New System.Drawing.Point(MessageTexts.oy2_, MessageTexts.py2_)
         Me.CheckBox1.Name = MessageTexts.qy2
-        Me.CheckBox1.Size = New System.Drawing.Size(MessageTexts.ry2, MessageTexts.sy2)
+        Me.CheckBox1.Size = New System.Drawing.Size(MessageTexts.ry2_, MessageTexts.sy2)
         Me.CheckBox1.TabIndex = 0
         Me.CheckBox1.Text = MessageTexts.ty2
         Me.CheckBox1.UseVisualStyleBackColor = True
@@ -115,12 +115,12 @@ Partial Class Select_res
         Me.Panel1.AutoScroll = True
         Me.Panel1.Location = New System.Drawing.Point(1, MessageTexts.uy2)
         Me.Panel1.Name = MessageTexts.vy2
-        Me.Panel1.Size = New System.Drawing.Size(MessageTexts.wy2, MessageTexts.xy2)
+        Me.Panel1.Size = New System.Drawing.Size(MessageTexts.wy2_, MessageTexts.xy2_)
         Me.Panel1.TabIndex = 1
         '
         'Button1
         '
-        Me.Button1.Location = New System.Drawing.Point(MessageTexts.yy2, MessageTexts.zy2)
+        Me.Button1.Location = New System.Drawing.Point(MessageTexts.yy2_, MessageTexts.zy2)
         Me.Button1.Name = MessageTexts.Ay2
         Me.Button1.Size = New System.Drawing.Size(MessageTexts.By2, MessageTexts.Cy2)
         Me.Button1.TabIndex = 0

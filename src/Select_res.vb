@@ -72,7 +72,7 @@ Public Class Select_res
                         Try
                             hour = Long.Parse(DownloadService.ShortenName(las / MessageTexts.evc, False))
                             minut = Long.Parse(DownloadService.ShortenName((las - hour * MessageTexts.evd) / MessageTexts.az2, False))
-                            sec = DownloadService.ShortenName(las - hour * MessageTexts.bz2 - minut * MessageTexts.cz2, False)
+                            sec = DownloadService.ShortenName(las - hour * MessageTexts.bz2 - minut * MessageTexts.cz2_, False)
 
                             su += las
                         Catch
@@ -80,7 +80,7 @@ Public Class Select_res
 
                         ' Tag holds the row index so the LostFocus handler can find this row and
                         ' its entry in RuntimeState.N.
-                        TextBoxes(i) = New TextBox() With {.Location = New Point(MessageTexts.dz2, MessageTexts.ez2), .Name = MessageTexts.fz2 & i, .Parent = GroupBoxes(i), .Tag = i, .Text = String.Format(AppConstants.E1, hour, minut, sec), .Visible = True, .Size = New Size(MessageTexts.gz2, MessageTexts.hz2)}
+                        TextBoxes(i) = New TextBox() With {.Location = New Point(MessageTexts.dz2_, MessageTexts.ez2), .Name = MessageTexts.fz2 & i, .Parent = GroupBoxes(i), .Tag = i, .Text = String.Format(AppConstants.E1, hour, minut, sec), .Visible = True, .Size = New Size(MessageTexts.gz2, MessageTexts.hz2)}
 
                         ' Only the first matching branch runs. The h1 test is reached only when Q
                         ' matches none of the values above.
@@ -198,12 +198,12 @@ Public Class Select_res
             ' Panel1 scrolls.
             Select Case i
                 Case 0
-                    Button1.Top = MessageTexts.Vz2
-                    Me.Height = MessageTexts.Wz2
+                    Button1.Top = MessageTexts.Vz2_
+                    Me.Height = MessageTexts.Wz2_
                     Panel1.Visible = False
                 Case 1
-                    Button1.Top = MessageTexts.Xz2
-                    Me.Height = MessageTexts.Yz2
+                    Button1.Top = MessageTexts.Xz2_
+                    Me.Height = MessageTexts.Yz2_
                     Panel1.Visible = False
                 Case 2
                     Button1.Top = MessageTexts.Zz2
@@ -257,13 +257,13 @@ Public Class Select_res
             Dim m_2 = textBoxM(1)
             Dim s_2 As Integer = textBoxM(2)
             ' Range length in seconds, end minus start. A range longer than the item is reset.
-            Dim fine_s1_2 As Integer = (h_2 - h_1) * MessageTexts.qA2 + (m_2 - m_1) * MessageTexts.rA2 + (s_2 - s_1)
+            Dim fine_s1_2 As Integer = (h_2 - h_1) * MessageTexts.qA2_ + (m_2 - m_1) * MessageTexts.rA2_ + (s_2 - s_1)
             If fine_s1_2 > oi Then
                 TextBoxes(rN).Text = String.Format(AppConstants.E1, Hour, Minut, sec)
                 Exit Sub
             End If
             ' A start at or past the item length is reset.
-            If h_1 * MessageTexts.sA2 + m_1 * MessageTexts.tA2 + s_1 >= oi Then
+            If h_1 * MessageTexts.sA2_ + m_1 * MessageTexts.tA2_ + s_1 >= oi Then
                 TextBoxes(rN).Text = String.Format(AppConstants.E1, Hour, Minut, sec)
             End If
         End If
@@ -369,7 +369,7 @@ Public Class Select_res
             If Not RuntimeState.N(0)(AppConstants.i1).ToString = MessageTexts.VA2 Then
                 Dim two As Integer = Int(RuntimeState.N(0)(AppConstants.i1))
                 Dim e1 As Integer = Int(two / MessageTexts.WA2)
-                Dim e2 As Integer = Int((two - e1 * MessageTexts.XA2) / MessageTexts.YA2)
+                Dim e2 As Integer = Int((two - e1 * MessageTexts.XA2_) / MessageTexts.YA2)
                 Dim e3 As Integer = two - e1 * MessageTexts.ZA2 - e2 * MessageTexts.evo
                 ' A range is sent only when the text differs from the full-length default.
                 If Not TextBox1.Text = String.Format(AppConstants.E1, e1, e2, e3) Then

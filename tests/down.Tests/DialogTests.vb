@@ -183,6 +183,39 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub ThePickerBuildsARowPerItemAndWritesTheChoice()
+        RuntimeState.N = PickerItems("first", "second")
+        Dim picker = Global.down.My.MyProject.Forms.j
+        Dim rows As List(Of GroupBox) = Nothing
+        WhileOpen(Sub() picker.ShowDialog(),
+                  Sub()
+                      rows = picker.Panel1.Controls.OfType(Of GroupBox)().OrderBy(Function(row) row.Top).ToList()
+                      rows(0).Controls.OfType(Of CheckBox)().Single().Checked = False
+                      Dim choice = rows(1).Controls.OfType(Of ComboBox)().Single()
+                      choice.SelectedItem = choice.Items.Cast(Of Object)().First(Function(item) item.ToString() = "480")
+                      picker.Button1.PerformClick()
+                  End Sub)
+        Assert.Equal({"first", "second"}, rows.Select(Function(row) row.Text))
+        Assert.Equal(1, RuntimeState.O.Count)
+        Assert.Equal("second", CStr(RuntimeState.O(0)(AppConstants.Q)))
+        Assert.Equal("format480", CStr(RuntimeState.O(0)(AppConstants.h1)))
+    End Sub
+
+    <Fact>
+    Public Sub ThePickerPreselectsTheLargestOptionAndClosingItLeavesNoChoice()
+        RuntimeState.N = PickerItems("only", "other")
+        Dim picker = Global.down.My.MyProject.Forms.j
+        Dim preselected As List(Of Object) = Nothing
+        WhileOpen(Sub() picker.ShowDialog(),
+                  Sub()
+                      preselected = picker.Panel1.Controls.OfType(Of GroupBox)().Select(Function(row) row.Controls.OfType(Of ComboBox)().Single().SelectedItem).ToList()
+                      picker.Close()
+                  End Sub)
+        Assert.Equal({"720", "720"}, preselected.Select(Function(item) CStr(item)))
+        Assert.Empty(RuntimeState.O)
+    End Sub
+
+    <Fact>
     Public Sub TheEditedTitleLandsOnTheMainWindowsTitleLabel()
         Dim main = MainWindow()
         main.SaveLabel1.Text = "first title"
@@ -219,6 +252,22 @@ Public Class DialogTests
         ClickLink(main.UpdateLinkLabel)
         Assert.Equal(Drawing.Color.FromArgb(32, 37, 41).ToArgb(), Global.down.My.MyProject.Forms.ShowUpdate.Button2.BackColor.ToArgb())
     End Sub
+
+    ''' <summary>
+    ''' Items as the picker reads them: a kind, an id, a length in seconds and two options, each
+    ''' with its text, size and format id.
+    ''' </summary>
+    Private Shared Function PickerItems(ParamArray kinds() As String) As Newtonsoft.Json.Linq.JArray
+        Dim items As New Newtonsoft.Json.Linq.JArray
+        For Each kind In kinds
+            Dim options As New Newtonsoft.Json.Linq.JArray
+            For Each height In {"480", "720"}
+                options.Add(New Newtonsoft.Json.Linq.JObject From {{MessageTexts.evb, height}, {MessageTexts.QA2, height}, {AppConstants.h1, "format" & height}})
+            Next
+            items.Add(New Newtonsoft.Json.Linq.JObject From {{AppConstants.Q, kind}, {AppConstants.h1, kind & "-id"}, {AppConstants.i1, "125"}, {MessageTexts.eva, options}})
+        Next
+        Return items
+    End Function
 
     ''' <summary>The program's main window, shown.</summary>
     Private Shared Function MainWindow() As front
@@ -270,6 +319,25 @@ Public Class DialogTests
         End Try
         Return shown
     End Function
+
+    '''<summary>Runs action (which shows a modal window) and, once that window is open, what the user does in it.</summary>
+    Private Shared Sub WhileOpen(action As Action, user As Action)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick,
+            Sub()
+                If Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Modal) Then
+                    timer.Stop()
+                    user()
+                End If
+            End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+    End Sub
 
     Private Shared Function InChild(test As String) As Boolean
         Return Environment.GetEnvironmentVariable(ChildVariable) = test
