@@ -99,6 +99,63 @@ Public Class DialogTests
         Assert.Equal({"아이디 길이를 체크해주세요(최소3 최대15)"}, shown)
     End Sub
 
+    ' The tests from here to the helpers talk to the stand-in server (stubs/Server), which the run
+    ' starts on 127.0.0.1:8765, the address in the shipped settings file.
+
+    <Fact>
+    Public Sub SignUpChecksTheIdAndRegistersOnTheServer()
+        Dim main = MainWindow()
+        main.VersionMenuItem.PerformClick()
+        Dim signUp = Global.down.My.MyProject.Forms.Joinform
+        Dim id = "t" & (DateTime.UtcNow.Ticks Mod 100000000000L).ToString()
+        signUp.IdBox.Text = id
+        Assert.Equal({"사용할 수 있는 아이디입니다."}, Answering(Sub() signUp.CheckIdButton.PerformClick()))
+        signUp.EmailBox.Text = "me/x/y"
+        signUp.PasswordBox.Text = "secret12"
+        signUp.ConfirmPasswordBox.Text = "secret12"
+        signUp.FirstNameBox.Text = "Kim"
+        signUp.LastNameBox.Text = "friend"
+        Dim shown = Answering(Sub() signUp.SubmitButton.PerformClick(), "Yes")
+        Assert.Equal(2, shown.Count)
+        Assert.Equal("me/x/y", RuntimeState.cfe)
+        Assert.True(signUp.IsDisposed)
+
+        main.VersionMenuItem.PerformClick()
+        Dim again = Global.down.My.MyProject.Forms.Joinform
+        again.IdBox.Text = id
+        Assert.Equal({"사용할 수 없는 아이디입니다"}, Answering(Sub() again.CheckIdButton.PerformClick()))
+    End Sub
+
+    <Fact>
+    Public Sub AWrongVerificationCodeKeepsTheWindowAndTheMainWindowDisabled()
+        Dim main = MainWindow()
+        main.InfoMenuItem.PerformClick()
+        Dim verification = Global.down.My.MyProject.Forms.Everify
+        verification.TextBox1.Text = "000000"
+        Assert.Equal({"인증 실패"}, Answering(Sub() verification.Button1.PerformClick()))
+        Assert.True(verification.Visible)
+        Assert.False(main.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub TheTermsShowTheServersText()
+        Dim expected = New Net.WebClient With {.Encoding = Text.Encoding.UTF8}.DownloadString(RuntimeState.ServerUrl & MessageTexts.TermsFallbackPath).Trim()
+        Dim terms = Global.down.My.MyProject.Forms.k
+        Assert.Empty(Answering(Sub() terms.Show()))
+        Assert.Equal(expected.Replace(vbCrLf, vbLf), terms.RichTextBox2.Text.Replace(vbCrLf, vbLf))
+    End Sub
+
+    <Fact>
+    Public Sub UpdateNowPingsTheInstallCounterBeforeItStops()
+        Dim counter = RuntimeState.ServerUrl & MessageTexts.UpdateCountPath & RuntimeState.CounterQuery
+        Dim before = CLng(New Net.WebClient().DownloadString(counter))
+        Dim main = MainWindow()
+        ClickLink(main.UpdateLinkLabel)
+        Dim update = Global.down.My.MyProject.Forms.ShowUpdate
+        Assert.Throws(Of IO.FileNotFoundException)(CType(Sub() update.Button2.PerformClick(), Action))
+        Assert.Equal(before + 2, CLng(New Net.WebClient().DownloadString(counter)))
+    End Sub
+
     <Fact>
     Public Sub SignUpClosesAtOnceForABannedAccount()
         RuntimeState.d = "ban"
