@@ -233,7 +233,7 @@ Public NotInheritable Class MessageTexts
     Public Const Ey2 As Single = 96
     Public Const ey2_ As Single = 9
     Public Const ez2 As String = "22"
-    Public Const ezn As String = NameOf(ezn)
+    Public Const ezn As String = """" & NameOf(ezn) & """"
     Public Const ezo As String = NameOf(ezo)
     Public Const ezp As Integer = 1970
     Public Const ezq As Integer = 1970
