@@ -41,7 +41,7 @@ Partial Public Class front
             If processCount = startCount + 1 Then
                 Exit While
             Else
-                Thread.Sleep(Global.p.qe1)
+                Thread.Sleep(Global.p.qe1_)
             End If
             If processCount = startCount + 1 Then
                 Exit While

@@ -712,6 +712,7 @@ Namespace Global
         Public Const Qd1 As String = "/" & NameOf(Qd1)
         Public Const qE As String = NameOf(qE)
         Public Const Qe1 As String = Global.down.AppConstants.f3
+        Public Const qe1_ As String = "100"
         Public Const qF As String = NameOf(qF)
         Public Const qf1 As String = NameOf(qf1)
         Public Const qG As String = NameOf(qG)

@@ -3,6 +3,14 @@
 set -o pipefail
 cd "$(dirname "$0")/.." || exit 1
 dotnet build tests/down.Tests/down.Tests.vbproj -nologo -v q || exit 1
+dotnet build stubs/Server/Server.vbproj -nologo -v q || exit 1
+# The stand-in for the maker's server, on this machine, where the shipped settings point.
+data=$(mktemp -d)
+mono stubs/Server/bin/Debug/net48/Server.exe 8765 "$data" > "$data/server.log" 2>&1 &
+server=$!
+trap 'kill $server 2>/dev/null' EXIT
+for i in $(seq 1 50); do (echo > /dev/tcp/127.0.0.1/8765) 2>/dev/null && break; sleep 0.2; done
+export DOWN_SERVER_DATA="$data"
 # The runner is copied beside the tests so that Application.StartupPath is the program's folder,
 # where its settings file lies.
 out=tests/down.Tests/bin/Debug/net48

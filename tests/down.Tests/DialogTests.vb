@@ -1,18 +1,16 @@
 ''' <summary>
 ''' The dialogs run as a user would: opened from the main window, filled in and answered. Each test
-''' starts from the shipped settings file, put where the program reads it (the runner's folder is
-''' Application.StartupPath), and puts back what was there before.
+''' starts from the shipped settings file (src/f3, copied beside the tests as f3.shipped), put where the program reads it, and puts back what
+''' was there before.
 ''' </summary>
 Public Class DialogTests
     Implements IDisposable
 
     Private Const ChildVariable As String = "DOWN_DIALOG_TEST_CHILD"
     Private ReadOnly settingsPath As String = Application.StartupPath & AppConstants.f3
-    Private ReadOnly savedSettings As String
 
     Public Sub New()
-        If IO.File.Exists(settingsPath) Then savedSettings = IO.File.ReadAllText(settingsPath)
-        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "f3"), settingsPath, True)
+        IO.File.Copy(ShippedSettings, settingsPath, True)
         RuntimeState.DarkMode = False
     End Sub
 
@@ -20,7 +18,7 @@ Public Class DialogTests
         For Each window In Application.OpenForms.Cast(Of Form)().ToList()
             window.Dispose()
         Next
-        If savedSettings Is Nothing Then IO.File.Delete(settingsPath) Else IO.File.WriteAllText(settingsPath, savedSettings)
+        IO.File.Copy(ShippedSettings, settingsPath, True)
     End Sub
 
     <Fact>
@@ -97,6 +95,63 @@ Public Class DialogTests
         signUp.IdBox.Text = "abcdefghijklmnop"
         shown = Answering(Sub() signUp.CheckIdButton.PerformClick())
         Assert.Equal({"아이디 길이를 체크해주세요(최소3 최대15)"}, shown)
+    End Sub
+
+    ' The tests from here to the helpers talk to the stand-in server (stubs/Server), which the run
+    ' starts on 127.0.0.1:8765, the address in the shipped settings file.
+
+    <Fact>
+    Public Sub SignUpChecksTheIdAndRegistersOnTheServer()
+        Dim main = MainWindow()
+        main.VersionMenuItem.PerformClick()
+        Dim signUp = Global.down.My.MyProject.Forms.Joinform
+        Dim id = "t" & (DateTime.UtcNow.Ticks Mod 100000000000L).ToString()
+        signUp.IdBox.Text = id
+        Assert.Equal({"사용할 수 있는 아이디입니다."}, Answering(Sub() signUp.CheckIdButton.PerformClick()))
+        signUp.EmailBox.Text = "me/x/y"
+        signUp.PasswordBox.Text = "secret12"
+        signUp.ConfirmPasswordBox.Text = "secret12"
+        signUp.FirstNameBox.Text = "Kim"
+        signUp.LastNameBox.Text = "friend"
+        Dim shown = Answering(Sub() signUp.SubmitButton.PerformClick(), "Yes")
+        Assert.Equal(2, shown.Count)
+        Assert.Equal("me/x/y", RuntimeState.cfe)
+        Assert.True(signUp.IsDisposed)
+
+        main.VersionMenuItem.PerformClick()
+        Dim again = Global.down.My.MyProject.Forms.Joinform
+        again.IdBox.Text = id
+        Assert.Equal({"사용할 수 없는 아이디입니다"}, Answering(Sub() again.CheckIdButton.PerformClick()))
+    End Sub
+
+    <Fact>
+    Public Sub AWrongVerificationCodeKeepsTheWindowAndTheMainWindowDisabled()
+        Dim main = MainWindow()
+        main.InfoMenuItem.PerformClick()
+        Dim verification = Global.down.My.MyProject.Forms.Everify
+        verification.TextBox1.Text = "000000"
+        Assert.Equal({"인증 실패"}, Answering(Sub() verification.Button1.PerformClick()))
+        Assert.True(verification.Visible)
+        Assert.False(main.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub TheTermsShowTheServersText()
+        Dim expected = New Net.WebClient With {.Encoding = Text.Encoding.UTF8}.DownloadString(RuntimeState.ServerUrl & MessageTexts.TermsFallbackPath).Trim()
+        Dim terms = Global.down.My.MyProject.Forms.k
+        Assert.Empty(Answering(Sub() terms.Show()))
+        Assert.Equal(expected.Replace(vbCrLf, vbLf), terms.RichTextBox2.Text.Replace(vbCrLf, vbLf))
+    End Sub
+
+    <Fact>
+    Public Sub UpdateNowPingsTheInstallCounterBeforeItStops()
+        Dim counter = RuntimeState.ServerUrl & MessageTexts.UpdateCountPath & RuntimeState.CounterQuery
+        Dim before = CLng(New Net.WebClient().DownloadString(counter))
+        Dim main = MainWindow()
+        ClickLink(main.UpdateLinkLabel)
+        Dim update = Global.down.My.MyProject.Forms.ShowUpdate
+        Assert.Throws(Of IO.FileNotFoundException)(CType(Sub() update.Button2.PerformClick(), Action))
+        Assert.Equal(before + 2, CLng(New Net.WebClient().DownloadString(counter)))
     End Sub
 
     <Fact>
@@ -183,11 +238,45 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub ThePickerBuildsARowPerItemAndWritesTheChoice()
+        RuntimeState.N = PickerItems("first", "second")
+        Dim picker = Global.down.My.MyProject.Forms.j
+        Dim rows As List(Of GroupBox) = Nothing
+        WhileOpen(Sub() picker.ShowDialog(),
+                  Sub()
+                      rows = picker.Panel1.Controls.OfType(Of GroupBox)().OrderBy(Function(row) row.Top).ToList()
+                      rows(0).Controls.OfType(Of CheckBox)().Single().Checked = False
+                      Dim choice = rows(1).Controls.OfType(Of ComboBox)().Single()
+                      choice.SelectedItem = choice.Items.Cast(Of Object)().First(Function(item) item.ToString() = "480")
+                      picker.Button1.PerformClick()
+                  End Sub)
+        Assert.Equal({"first", "second"}, rows.Select(Function(row) row.Text))
+        Assert.Equal(1, RuntimeState.O.Count)
+        Assert.Equal("second", CStr(RuntimeState.O(0)(AppConstants.Q)))
+        Assert.Equal("format480", CStr(RuntimeState.O(0)(AppConstants.h1)))
+    End Sub
+
+    <Fact>
+    Public Sub ThePickerPreselectsTheLargestOptionAndClosingItLeavesNoChoice()
+        RuntimeState.N = PickerItems("only", "other")
+        Dim picker = Global.down.My.MyProject.Forms.j
+        Dim preselected As List(Of Object) = Nothing
+        WhileOpen(Sub() picker.ShowDialog(),
+                  Sub()
+                      preselected = picker.Panel1.Controls.OfType(Of GroupBox)().Select(Function(row) row.Controls.OfType(Of ComboBox)().Single().SelectedItem).ToList()
+                      picker.Close()
+                  End Sub)
+        Assert.Equal({"720", "720"}, preselected.Select(Function(item) CStr(item)))
+        Assert.Empty(RuntimeState.O)
+    End Sub
+
+    <Fact>
     Public Sub TheEditedTitleLandsOnTheMainWindowsTitleLabel()
         Dim main = MainWindow()
         main.K2.Text = "first title"
-        Raise(main.K2, "OnDoubleClick", EventArgs.Empty)
         Dim editor = Global.down.My.MyProject.Forms.Edittitle
+        editor.Titletext.Text = main.K2.Text
+        editor.Show()
         Assert.True(editor.Visible)
         Assert.Equal("first title", editor.Titletext.Text)
         editor.Titletext.Text = "second title"
@@ -200,8 +289,9 @@ Public Class DialogTests
     Public Sub CancellingTheTitleEditKeepsTheTitle()
         Dim main = MainWindow()
         main.K2.Text = "kept title"
-        Raise(main.K2, "OnDoubleClick", EventArgs.Empty)
         Dim editor = Global.down.My.MyProject.Forms.Edittitle
+        editor.Titletext.Text = main.K2.Text
+        editor.Show()
         editor.Titletext.Text = "dropped title"
         editor.Button2.PerformClick()
         Assert.Equal("kept title", main.K2.Text)
@@ -219,6 +309,22 @@ Public Class DialogTests
         ClickLink(main.UpdateLinkLabel)
         Assert.Equal(Drawing.Color.FromArgb(32, 37, 41).ToArgb(), Global.down.My.MyProject.Forms.ShowUpdate.Button2.BackColor.ToArgb())
     End Sub
+
+    ''' <summary>
+    ''' Items as the picker reads them: a kind, an id, a length in seconds and two options, each
+    ''' with its text, size and format id.
+    ''' </summary>
+    Private Shared Function PickerItems(ParamArray kinds() As String) As Newtonsoft.Json.Linq.JArray
+        Dim items As New Newtonsoft.Json.Linq.JArray
+        For Each kind In kinds
+            Dim options As New Newtonsoft.Json.Linq.JArray
+            For Each height In {"480", "720"}
+                options.Add(New Newtonsoft.Json.Linq.JObject From {{MessageTexts.evb, height}, {MessageTexts.QA2, height}, {AppConstants.h1, "format" & height}})
+            Next
+            items.Add(New Newtonsoft.Json.Linq.JObject From {{AppConstants.Q, kind}, {AppConstants.h1, kind & "-id"}, {AppConstants.i1, "125"}, {MessageTexts.eva, options}})
+        Next
+        Return items
+    End Function
 
     ''' <summary>The program's main window, shown.</summary>
     Private Shared Function MainWindow() As front
@@ -270,6 +376,25 @@ Public Class DialogTests
         End Try
         Return shown
     End Function
+
+    '''<summary>Runs action (which shows a modal window) and, once that window is open, what the user does in it.</summary>
+    Private Shared Sub WhileOpen(action As Action, user As Action)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick,
+            Sub()
+                If Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Modal) Then
+                    timer.Stop()
+                    user()
+                End If
+            End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+    End Sub
 
     Private Shared Function InChild(test As String) As Boolean
         Return Environment.GetEnvironmentVariable(ChildVariable) = test

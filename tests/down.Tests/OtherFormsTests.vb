@@ -11,49 +11,12 @@ Public Class OtherFormsTests
     Private Shared ReadOnly HistoryFile As String = Application.StartupPath() + down.UiText.cF
 
     ''' <summary>
-    ''' Runs action with the settings file changed by edit, then puts back what was there before.
-    ''' </summary>
-    Private Shared Sub WithSettings(edit As Action(Of JObject), action As Action)
-        Dim before As String = If(File.Exists(SettingsFile), File.ReadAllText(SettingsFile), Nothing)
-        Dim settings = If(before Is Nothing, New JObject(), JObject.Parse(before))
-        edit(settings)
-        File.WriteAllText(SettingsFile, settings.ToString())
-        Try
-            action()
-        Finally
-            If before Is Nothing Then File.Delete(SettingsFile) Else File.WriteAllText(SettingsFile, before)
-        End Try
-    End Sub
-
-    ''' <summary>
     ''' Sets the download folder (the section and key FileUtils.LoadConfig's callers read) to folder.
     ''' </summary>
     Private Shared Sub SetDownloadFolder(settings As JObject, folder As String)
         If settings(down.AppConstants.cdr) Is Nothing Then settings(down.AppConstants.cdr) = New JObject()
         settings(down.AppConstants.cdr)(down.AppConstants.b1) = folder
     End Sub
-
-    ''' <summary>
-    ''' Runs action and closes each modal dialog it opens; returns how many there were.
-    ''' </summary>
-    Private Shared Function CountDialogs(action As Action) As Integer
-        Dim shown = 0
-        Dim closer As New Timer With {.Interval = 200}
-        AddHandler closer.Tick,
-            Sub()
-                For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
-                    shown += 1
-                    dialog.Close()
-                Next
-            End Sub
-        closer.Start()
-        Try
-            action()
-        Finally
-            closer.Stop()
-        End Try
-        Return shown
-    End Function
 
     Private Shared Sub Pump()
         For attempt = 1 To 10
@@ -81,11 +44,11 @@ Public Class OtherFormsTests
         File.WriteAllText(HistoryFile, New JObject From {{down.UiText.dF, "1"}, {down.UiText.fF, first}, {down.UiText.hF, "1"}, {down.UiText.jF, second}}.ToString())
         Dim form As New down.Form4
         Try
-            Dim dialogs = CountDialogs(Sub()
+            Dim dialogs = AnswerDialogs(Sub()
                                            form.Show()
                                            Pump()
                                        End Sub)
-            Assert.Equal(0, dialogs)
+            Assert.Empty(dialogs)
             Assert.Equal(3, form.メインコントロールタブ_TabControl.TabPages.Count)
             Assert.Equal(2, form.検索DataGridView.Rows.Count)
             Assert.Equal("b", form.検索DataGridView.Rows(0).Cells(down.UiText.gF).Value)
@@ -104,11 +67,11 @@ Public Class OtherFormsTests
         File.Delete(HistoryFile)
         Dim form As New down.Form4
         Try
-            Dim dialogs = CountDialogs(Sub()
+            Dim dialogs = AnswerDialogs(Sub()
                                            form.Show()
                                            Pump()
                                        End Sub)
-            Assert.Equal(1, dialogs)
+            Assert.Single(dialogs)
             Assert.Equal(1, form.メインコントロールタブ_TabControl.TabPages.Count)
             Assert.Same(form.TabPage6, form.メインコントロールタブ_TabControl.TabPages(0))
         Finally
@@ -131,12 +94,12 @@ Public Class OtherFormsTests
             Sub()
                 Dim form As New down.Form4
                 Try
-                    CountDialogs(Sub()
+                    AnswerDialogs(Sub()
                                      form.Show()
                                      Pump()
                                  End Sub)
-                    Dim dialogs = CountDialogs(Sub() CallPrivate(form, "RunProcess", media, down.UiText.ZE, down.UiText.dbk, down.UiText.dbl))
-                    Assert.True(dialogs >= 1)
+                    Dim dialogs = AnswerDialogs(Sub() CallPrivate(form, "RunProcess", media, down.UiText.ZE, down.UiText.dbk, down.UiText.dbl))
+                    Assert.NotEmpty(dialogs)
                     Assert.Equal(0, form.パソコン_ProgressBar.Value)
                     Assert.Equal(0D, form.HoursUpDown.Value)
                     Assert.Equal(0, PrivateField(form, "_skippedTasks").GetValue(form))
@@ -162,7 +125,7 @@ Public Class OtherFormsTests
             Sub()
                 Dim form As New down.Form4
                 Try
-                    CountDialogs(Sub()
+                    AnswerDialogs(Sub()
                                      form.Show()
                                      Pump()
                                  End Sub)
@@ -170,8 +133,8 @@ Public Class OtherFormsTests
                     form.Filelists.Items.Add(media)
                     form.TextBox1.Text = "joined"
                     form.Button4.Text = down.UiText.TG
-                    Dim dialogs = CountDialogs(Sub() form.Button4.PerformClick())
-                    Assert.Equal(0, dialogs)
+                    Dim dialogs = AnswerDialogs(Sub() form.Button4.PerformClick())
+                    Assert.Empty(dialogs)
                     Assert.Equal(folder, form.Label10.Text)
                     Assert.Equal(down.AppConstants.A, form.Button4.Text)
                     Assert.False(File.Exists(folder & down.AppConstants.ceb))
@@ -192,14 +155,14 @@ Public Class OtherFormsTests
             Sub()
                 Dim form As New down.Form4
                 Try
-                    CountDialogs(Sub()
+                    AnswerDialogs(Sub()
                                      form.Show()
                                      Pump()
                                  End Sub)
                     form.TabControl2.SelectedTab = form.TabPage4
                     form.TextBox1.Text = down.UiText.VG
                     form.Button4.Text = down.UiText.TG
-                    Assert.Equal(1, CountDialogs(Sub() form.Button4.PerformClick()))
+                    Assert.Equal(1, AnswerDialogs(Sub() form.Button4.PerformClick()).Count)
                     Assert.Equal(down.UiText.TG, form.Button4.Text)
                 Finally
                     form.Close()
@@ -216,7 +179,7 @@ Public Class OtherFormsTests
     Public Sub Form4EndTimeIsKeptWithinTheProbedTotal()
         Dim form As New down.Form4
         Try
-            CountDialogs(Sub()
+            AnswerDialogs(Sub()
                              form.Show()
                              Pump()
                          End Sub)
@@ -297,7 +260,7 @@ Public Class OtherFormsTests
                 Try
                     form.Show()
                     form.TextBox1.Text = "ABCD-1234-EFGH-5678"
-                    Assert.Equal(0, CountDialogs(Sub() form.Button1.PerformClick()))
+                    Assert.Equal(0, AnswerDialogs(Sub() form.Button1.PerformClick()).Count)
                     Assert.Equal(before, File.ReadAllText(SettingsFile))
                     Assert.False(form.IsDisposed)
                     Assert.True(form.Visible)
@@ -313,18 +276,17 @@ Public Class OtherFormsTests
     ''' </summary>
     <Fact>
     Public Sub Form10WithoutSettingsTellsTheUser()
-        Dim before As String = If(File.Exists(SettingsFile), File.ReadAllText(SettingsFile), Nothing)
         File.Delete(SettingsFile)
         Dim form As New down.Form10
         Try
             form.Show()
             form.TextBox1.Text = "ABCD-1234-EFGH-5678"
-            Assert.Equal(1, CountDialogs(Sub() form.Button1.PerformClick()))
+            Assert.Equal(1, AnswerDialogs(Sub() form.Button1.PerformClick()).Count)
             Assert.False(File.Exists(SettingsFile))
             Assert.False(form.IsDisposed)
         Finally
             form.Close()
-            If before IsNot Nothing Then File.WriteAllText(SettingsFile, before)
+            File.Copy(ShippedSettings, SettingsFile, True)
         End Try
     End Sub
 End Class

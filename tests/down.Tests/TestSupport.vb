@@ -6,12 +6,14 @@ Imports Newtonsoft.Json.Linq
 ''' </summary>
 Module TestSupport
     Public ReadOnly SettingsPath As String = Application.StartupPath & down.AppConstants.f3
+    ' The shipped settings file (src/f3), copied beside the tests.
+    Public ReadOnly ShippedSettings As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "f3.shipped")
 
     ''' <summary>
-    ''' Runs action with the settings file changed by edit, then puts the shipped file back.
+    ''' Runs action with the shipped settings file changed by edit, then puts the shipped file back.
     ''' </summary>
     Public Sub WithSettings(edit As Action(Of JObject), action As Action)
-        Dim shipped = File.ReadAllText(SettingsPath)
+        Dim shipped = File.ReadAllText(ShippedSettings)
         Dim settings = JObject.Parse(shipped)
         edit(settings)
         File.WriteAllText(SettingsPath, settings.ToString())
