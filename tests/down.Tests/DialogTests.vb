@@ -125,6 +125,32 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub TheIssuedCodeVerifiesTheAccountAndEnablesTheMainWindow()
+        ' The verification asks for the account named accountKey; the stand-in issues its code at sign-up
+        ' into its data folder, where a person would read it.
+        Dim code = IO.Path.Combine(Environment.GetEnvironmentVariable("DOWN_SERVER_DATA"), "codes", Everify.accountKey & ".txt")
+        Dim main = MainWindow()
+        If Not IO.File.Exists(code) Then
+            main.VersionMenuItem.PerformClick()
+            Dim signUp = Global.down.My.MyProject.Forms.Joinform
+            signUp.IdBox.Text = Everify.accountKey
+            Answering(Sub() signUp.CheckIdButton.PerformClick())
+            signUp.EmailBox.Text = "me/x/y"
+            signUp.PasswordBox.Text = "secret12"
+            signUp.ConfirmPasswordBox.Text = "secret12"
+            signUp.FirstNameBox.Text = "Kim"
+            signUp.LastNameBox.Text = "friend"
+            Answering(Sub() signUp.SubmitButton.PerformClick(), "Yes")
+        End If
+        main.InfoMenuItem.PerformClick()
+        Dim verification = Global.down.My.MyProject.Forms.Everify
+        verification.TextBox1.Text = IO.File.ReadAllText(code).Trim()
+        Assert.Equal({"인증 성공"}, Answering(Sub() verification.Button1.PerformClick()))
+        Assert.True(main.Enabled)
+        Assert.True(verification.IsDisposed)
+    End Sub
+
+    <Fact>
     Public Sub AWrongVerificationCodeKeepsTheWindowAndTheMainWindowDisabled()
         Dim main = MainWindow()
         main.InfoMenuItem.PerformClick()
