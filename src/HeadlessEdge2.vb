@@ -388,7 +388,7 @@ Public Class HeadlessEdge2
     End Function
 
     Private Sub ShowMessage(aa As String, Optional bb As MsgBoxStyle = MsgBoxStyle.OkOnly, Optional cc As Object = Nothing, Optional dd As System.Action = Nothing)
-        My.Forms.Front.i(aa, bb, cc, dd)
+        MsgBox(aa, bb, cc)
     End Sub
 
     Private Sub Do_Block_WebResourceRequested(sender As Object, e As CoreWebView2WebResourceRequestedEventArgs)
@@ -534,9 +534,9 @@ Public Class HeadlessEdge2
                     acz.w()
                 End If
 
-                My.Forms.Front.e(callback_str, exec, target_path, strc & myNmVal, False, r2.exm, r2.exn, r2.exo, r2.exp, r2.az2)
+                My.Forms.Front.QueueEntry(callback_str, exec, target_path, strc & myNmVal, False, r2.exm, r2.exn, r2.exo, r2.exp, r2.az2)
             Else
-                My.Forms.Front.e(callback_str, exec, target_path, cred_name & myNmVal, False, r2.bz2, r2.cz2, r2.dz2, r2.ez2, r2.fz2)
+                My.Forms.Front.QueueEntry(callback_str, exec, target_path, cred_name & myNmVal, False, r2.bz2, r2.cz2, r2.dz2, r2.ez2, r2.fz2)
             End If
 
             If dialog_dispose Then
@@ -707,7 +707,7 @@ Public Class HeadlessEdge2
 
             If InStr(c.l, r2.zC2, CompareMethod.Binary) <> 0 OrElse InStr(c.l, r2.AC2, CompareMethod.Binary) <> 0 OrElse InStr(c.l, r2.BC2, CompareMethod.Binary) <> 0 Then
                 c.k = c.l
-                CType(My.Forms.Front.M5, LinkLabel).Text = r2.CC2
+                MissingMainWindowMember("M5", r2.CC2)
                 acz.cjv(W1.d, r2.DC2, False, r2.EC2)
             End If
 
@@ -725,7 +725,7 @@ Public Class HeadlessEdge2
 
     Private Sub SendAndScheduleClose(aa As String, bb As String)
 
-        My.Forms.Front.T(aa, bb, r2.hz2)
+        My.Forms.Front.Awaiter(aa, bb, r2.hz2)
 
         CloseTimer.Enabled = False
         CloseTimer.Interval = r2.iz2
@@ -752,7 +752,7 @@ Public Class HeadlessEdge2
                     End If
 
                     If cookie_domain = r2.RC2 Then
-                        My.Forms.Front.m6.Text = r2.SC2
+                        MissingMainWindowMember("m6", r2.SC2)
                         Dim tempForm As New Edge()
                         tempForm.Show()
                         tempForm.adv = W1.e2
@@ -813,7 +813,7 @@ Public Class HeadlessEdge2
             ElseIf msg(W1.x).ToString() = r2.ezd Then
                 If msg(W1.w).ToString() = W1.y Then
                     Try
-                        My.Forms.Front.n(msg(W1.u).ToString(), True, False, msg(W1.y).ToString(), False)
+                        MissingMainWindowMember("n", msg(W1.u).ToString(), True, False, msg(W1.y).ToString(), False)
                     Catch ex2 As Exception
 
                     End Try
@@ -827,7 +827,7 @@ Public Class HeadlessEdge2
                 If msg(W1.w).ToString() = W1.z Then
                     SendAndScheduleClose(msg(W1.u).ToString(), curr_url)
                 ElseIf msg(W1.w).ToString() = W1.y Then
-                    My.Forms.Front.U(r2.eD2, r2.fD2, r2.gD2, msg(W1.y).ToString())
+                    MissingMainWindowMember("U", r2.eD2, r2.fD2, r2.gD2, msg(W1.y).ToString())
                 ElseIf msg(W1.w).ToString() = r2.hD2 Then
                     FillUserPassword(String.Format(r2.iD2, acz.cjs(expand_status)), msg(W1.u).ToString(), False, True, True, r2.jD2, r2.kD2, r2.lD2, False)
                 End If
@@ -896,7 +896,7 @@ Public Class HeadlessEdge2
                             Return
                         End If
 
-                        My.Forms.Front.e(down_mngr_spe_folder_name & r2.KD2 & acz.cjs(fff), fff1, r2.LD2, cred, False, curr_url, r2.MD2, r2.ND2, r2.OD2, DateTime.Now.ToString(W1.chj))
+                        My.Forms.Front.QueueEntry(down_mngr_spe_folder_name & r2.KD2 & acz.cjs(fff), fff1, r2.LD2, cred, False, curr_url, r2.MD2, r2.ND2, r2.OD2, DateTime.Now.ToString(W1.chj))
                         CloseTimer.Interval = 1
                         CloseTimer.Enabled = False
                         CloseTimer.Enabled = True
@@ -944,10 +944,10 @@ Public Class HeadlessEdge2
                         ShowMessage(r2.fE2, CType(r2.gE2, MsgBoxStyle), r2.hE2)
                         Return
                     End If
-                    My.Forms.Front.U(base_part, id_part, String.Format(r2.iE2, ffff), r2.jE2)
+                    MissingMainWindowMember("U", base_part, id_part, String.Format(r2.iE2, ffff), r2.jE2)
                 ElseIf msg(W1.w).ToString() = r2.kE2 Then
                     Dim kind_name As String = r2.lE2
-                    My.Forms.Front.g(msg(W1.u).ToString(), String.Format(r2.mE2, ffff, acz.cjs(expand_status)), False, False, r2.nE2, r2.oE2, kind_name, False)
+                    MissingMainWindowMember("g", msg(W1.u).ToString(), String.Format(r2.mE2, ffff, acz.cjs(expand_status)), False, False, r2.nE2, r2.oE2, kind_name, False)
                 ElseIf msg(W1.w).ToString() = W1.B Then
                     acz.cjv(W1.x1, String.Format(r2.pE2, curr_url), False, r2.qE2)
                     Dim page_title As String = expand_status
@@ -995,7 +995,7 @@ Public Class HeadlessEdge2
                             sub_folder = String.Format(r2.LE2, date_folder)
                         End If
 
-                        My.Forms.Front.e(String.Format(r2.ME2, ffff, sub_folder, acz.cjs(page_title)), media_url, r2.NE2, cred, False, curr_url, r2.OE2, r2.PE2, r2.QE2, down_folder_Name)
+                        My.Forms.Front.QueueEntry(String.Format(r2.ME2, ffff, sub_folder, acz.cjs(page_title)), media_url, r2.NE2, cred, False, curr_url, r2.OE2, r2.PE2, r2.QE2, down_folder_Name)
                         CloseTimer.Interval = 1
                         CloseTimer.Enabled = False
                         CloseTimer.Enabled = True
@@ -1055,7 +1055,7 @@ Public Class HeadlessEdge2
                             Return
                         End If
 
-                        My.Forms.Front.e(down_mngr_spe_folder_name & r2.oF2 & acz.cjs(fff), fff1, r2.pF2, cred, False, curr_url, r2.qF2, r2.rF2, r2.sF2, DateTime.Now.ToString(W1.chj))
+                        My.Forms.Front.QueueEntry(down_mngr_spe_folder_name & r2.oF2 & acz.cjs(fff), fff1, r2.pF2, cred, False, curr_url, r2.qF2, r2.rF2, r2.sF2, DateTime.Now.ToString(W1.chj))
                         CloseTimer.Interval = 1
                         CloseTimer.Enabled = False
                         CloseTimer.Enabled = True
@@ -1108,7 +1108,7 @@ Public Class HeadlessEdge2
                         Return
                     End If
 
-                    My.Forms.Front.e(String.Format(r2.WF2, down_mngr_spe_folder_name, acz.cjs(msg(W1.U).ToString())), msg(W1.u).ToString(), r2.XF2, cred, False, curr_url, r2.YF2, r2.ZF2, r2.ezy, DateTime.Now.ToString(W1.chj))
+                    My.Forms.Front.QueueEntry(String.Format(r2.WF2, down_mngr_spe_folder_name, acz.cjs(msg(W1.U).ToString())), msg(W1.u).ToString(), r2.XF2, cred, False, curr_url, r2.YF2, r2.ZF2, r2.ezy, DateTime.Now.ToString(W1.chj))
                     CloseTimer.Interval = 1
                     CloseTimer.Enabled = False
                     CloseTimer.Enabled = True
@@ -1158,7 +1158,7 @@ Public Class HeadlessEdge2
                             Return
                         End If
 
-                        My.Forms.Front.e(String.Format(r2.jG2, down_mngr_spe_folder_name, acz.cjs(fff0)), fff1, String.Format(r2.kG2, acz.I(msg(r2.lG2).ToString(), curr_url)), cred, False, curr_url, r2.mG2, r2.nG2, r2.oG2, DateTime.Now.ToString(W1.chj))
+                        My.Forms.Front.QueueEntry(String.Format(r2.jG2, down_mngr_spe_folder_name, acz.cjs(fff0)), fff1, String.Format(r2.kG2, acz.I(msg(r2.lG2).ToString(), curr_url)), cred, False, curr_url, r2.mG2, r2.nG2, r2.oG2, DateTime.Now.ToString(W1.chj))
                         CloseTimer.Interval = 1
                         CloseTimer.Enabled = False
                         CloseTimer.Enabled = True
@@ -1270,4 +1270,12 @@ Public Class HeadlessEdge2
     Public Class E1
         Public value As Integer = 0
     End Class
+
+    ''' <summary>
+    ''' A main-window member of the build this window comes from that this program's main window
+    ''' has no counterpart for: the request is recorded in the log, and nothing else happens.
+    ''' </summary>
+    Private Sub MissingMainWindowMember(member As String, ParamArray values() As Object)
+        acz.cjv(NameOf(front), String.Join(vbTab, values), False, member)
+    End Sub
 End Class

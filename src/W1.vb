@@ -14,13 +14,13 @@ Public NotInheritable Class W1
     Public Const chp As String = NameOf(chp)
     Public Const d As String = NameOf(d)
     Public Const d2 As String = NameOf(d2)
-    Public Const E As String = NameOf(E)
+    Public Const E As String = AppConstants.SettingKey
     Public Const e2 As String = NameOf(e2)
     Public Const G As String = NameOf(G)
     Public Const i As String = NameOf(i)
     Public Const I1 As String = NameOf(I1)
     Public Const K1 As String = NameOf(K1)
-    Public Const M As String = NameOf(M)
+    Public Const M As String = AppConstants.DownloadFolderKey
     Public Const n2 As String = NameOf(n2)
     Public Const P As String = NameOf(P)
     Public Const p2 As String = NameOf(p2)

@@ -367,14 +367,17 @@ Public Class pointshop
             Try
                 message = Mid(message, CInt(MessageTexts.CopyMarkerStart)).Replace(MessageTexts.CopyFind, MessageTexts.CopyReplace)
                 Dim strBuilder As String() = Split(message, MessageTexts.CopySeparator)
-                down.Archive.Show()
-                down.Archive.TabControl1.SelectedTab = down.Archive.TabPage1
-                down.Archive.TextBox1.Text = strBuilder(1)
+                ' down.Archive, the window these two values are copied into, is not in this program: they are
+                ' recorded instead.
+                DownloadService.RecordEventAsync(MessageTexts.CopyMarker, strBuilder(1), False, strBuilder(0))
+                ' down.Archive.Show()
+                ' down.Archive.TabControl1.SelectedTab = down.Archive.TabPage1
+                ' down.Archive.TextBox1.Text = strBuilder(1)
 
-                down.Archive.oldc = strBuilder(0)
+                ' down.Archive.oldc = strBuilder(0)
 
 
-                down.Archive.Focus()
+                ' down.Archive.Focus()
                 MsgBox(MessageTexts.CopiedMessage)
 
             Catch ex As Exception
@@ -395,4 +398,18 @@ Public Class pointshop
         End If
     End Sub
 
+
+    ' The main window comes from a build that named the poll counter ahd and the poll c
+    ' (front.7: ahd = 1, then c(sender, e): one poll of the account's state).
+    Friend Property ahd As Integer
+        Get
+            Return intTimerCnt
+        End Get
+        Set(value As Integer)
+            intTimerCnt = value
+        End Set
+    End Property
+    Friend Sub c(sender As Object, e As EventArgs)
+        PollTimer_Tick(sender, e)
+    End Sub
 End Class

@@ -29,6 +29,20 @@ Namespace My
             Public Shared Function GetFormInstances() As MyForms
                 Return Forms
             End Function
+
+            ' The quality dialog (HeadlessEdge2 fills RuntimeState.N, shows it, reads RuntimeState.O).
+            Public ReadOnly Property j As Select_res
+                Get
+                    Return Select_res
+                End Get
+            End Property
+
+            ' The point shop: opened from the account name, disposed for guests (front.3, front.7).
+            Public ReadOnly Property ach As pointshop
+                Get
+                    Return pointshop
+                End Get
+            End Property
         End Class
     End Module
 End Namespace
