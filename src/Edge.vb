@@ -424,15 +424,21 @@ Partial Class Edge
 #End Region
 
     ''' <summary>
-    ''' Starts the browser for TaskName (again after a failed start); the completion handler then
-    ''' attaches the page handlers, and the page opens.
+    ''' After Delay ms, starts the browser for TaskName (again after a failed start); the
+    ''' completion handler then attaches the page handlers, and the page opens. In the task mode
+    ''' (G2) the window closes once the page has loaded, and its close is logged there
+    ''' (Edge_FormClosing logs none in that mode).
     ''' </summary>
     Public Async Sub RetryInitializationAsync()
         Try
+            Await Task.Delay(CInt(Delay))
             Await WebView21.EnsureCoreWebView2Async(Await CoreWebView2Environment.CreateAsync(Nothing, Nothing, New CoreWebView2EnvironmentOptions()))
             If WebView21.CoreWebView2 IsNot Nothing Then
                 OpacityTimer.Enabled = True
                 ScheduleTimer.Enabled = MonitorMemory
+                If Mode = AppConstants.G2 Then
+                    AddHandler WebView21.NavigationCompleted, AddressOf CloseOnNavigationCompleted
+                End If
                 WebView21.CoreWebView2.Navigate(TaskName)
             End If
         Catch ex As Exception
@@ -461,5 +467,35 @@ Partial Class Edge
     ''' </summary>
     Private Sub CoreWebView2_WebResourceResponseReceived(sender As Object, e As CoreWebView2WebResourceResponseReceivedEventArgs)
         LastLoadTime = DownloadService.UnixSecondsNow()
+    End Sub
+
+    ' HeadlessEdge2 comes from a build that named these TaskName, Mode, Delay and
+    ' RetryInitializationAsync (adt, adv, adw, aeq).
+    Public Property adt As String
+        Get
+            Return TaskName
+        End Get
+        Set(value As String)
+            TaskName = value
+        End Set
+    End Property
+    Public Property adv As String
+        Get
+            Return Mode
+        End Get
+        Set(value As String)
+            Mode = value
+        End Set
+    End Property
+    Public Property adw As Double
+        Get
+            Return Delay
+        End Get
+        Set(value As Double)
+            Delay = value
+        End Set
+    End Property
+    Public Sub aeq()
+        RetryInitializationAsync()
     End Sub
 End Class
