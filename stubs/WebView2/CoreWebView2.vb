@@ -83,6 +83,27 @@ Namespace Microsoft.Web.WebView2.Core
         ' No page runs here to receive the message.
         Public Sub PostWebMessageAsJson(webMessageAsJson As String)
         End Sub
+
+        ''' <summary>
+        ''' For a test, in place of a page: raises WebResourceRequested as a request of the page to
+        ''' uri with method would (as if it matched a filter), and returns the event's arguments,
+        ''' where a handler may have set Response.
+        ''' </summary>
+        Public Function RaiseWebResourceRequested(uri As String, method As String) As CoreWebView2WebResourceRequestedEventArgs
+            Dim e As New CoreWebView2WebResourceRequestedEventArgs(New CoreWebView2WebResourceRequest(uri, method), CoreWebView2WebResourceContext.All)
+            RaiseEvent WebResourceRequested(Me, e)
+            Return e
+        End Function
+
+        ''' <summary>
+        ''' For a test, in place of a page's script: raises WebMessageReceived here and on the
+        ''' control, as a message the page posts would.
+        ''' </summary>
+        Public Sub RaiseWebMessageReceived(webMessageAsJson As String)
+            Dim e As New CoreWebView2WebMessageReceivedEventArgs(webMessageAsJson)
+            RaiseEvent WebMessageReceived(Me, e)
+            _owner.OnWebMessageReceived(e)
+        End Sub
     End Class
 
     Public Class CoreWebView2Environment

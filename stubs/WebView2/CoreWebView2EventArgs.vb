@@ -29,10 +29,15 @@ Namespace Microsoft.Web.WebView2.Core
         Inherits EventArgs
     End Class
 
-    ' From here on, nothing in the stand-in raises the events these belong to: each needs a page.
+    ' From here on, nothing in the stand-in raises the events these belong to: each needs a page
+    ' (a test raises WebResourceRequested and WebMessageReceived through CoreWebView2's Raise...).
 
     Public Class CoreWebView2WebMessageReceivedEventArgs
         Inherits EventArgs
+
+        Friend Sub New(webMessageAsJson As String)
+            Me.WebMessageAsJson = webMessageAsJson
+        End Sub
 
         Public ReadOnly Property WebMessageAsJson As String
     End Class
@@ -96,6 +101,11 @@ Namespace Microsoft.Web.WebView2.Core
     Public Class CoreWebView2WebResourceRequestedEventArgs
         Inherits EventArgs
 
+        Friend Sub New(request As CoreWebView2WebResourceRequest, resourceContext As CoreWebView2WebResourceContext)
+            Me.Request = request
+            Me.ResourceContext = resourceContext
+        End Sub
+
         Public ReadOnly Property Request As CoreWebView2WebResourceRequest
         Public ReadOnly Property ResourceContext As CoreWebView2WebResourceContext
         ''' <summary>Set by a handler to answer the request itself.</summary>
@@ -110,6 +120,11 @@ Namespace Microsoft.Web.WebView2.Core
     End Class
 
     Public Class CoreWebView2WebResourceRequest
+        Friend Sub New(uri As String, method As String)
+            Me.Uri = uri
+            Me.Method = method
+        End Sub
+
         Public ReadOnly Property Uri As String
         Public ReadOnly Property Method As String
         Public ReadOnly Property Headers As New CoreWebView2HttpRequestHeaders

@@ -15,7 +15,8 @@ Namespace Microsoft.Web.WebView2.WinForms
         Public Event CoreWebView2InitializationCompleted As EventHandler(Of Global.Microsoft.Web.WebView2.Core.CoreWebView2InitializationCompletedEventArgs)
         Public Event NavigationStarting As EventHandler(Of Global.Microsoft.Web.WebView2.Core.CoreWebView2NavigationStartingEventArgs)
         Public Event NavigationCompleted As EventHandler(Of Global.Microsoft.Web.WebView2.Core.CoreWebView2NavigationCompletedEventArgs)
-        ' Only a page could send a message, and no page runs here, so nothing raises this.
+        ' Only a page sends a message, and no page runs here: only a test raises this, through
+        ' CoreWebView2.RaiseWebMessageReceived.
         Public Event WebMessageReceived As EventHandler(Of Global.Microsoft.Web.WebView2.Core.CoreWebView2WebMessageReceivedEventArgs)
 
         Public Property AllowExternalDrop As Boolean
@@ -49,6 +50,10 @@ Namespace Microsoft.Web.WebView2.WinForms
 
         Friend Sub OnNavigationStarting(e As Global.Microsoft.Web.WebView2.Core.CoreWebView2NavigationStartingEventArgs)
             RaiseEvent NavigationStarting(Me, e)
+        End Sub
+
+        Friend Sub OnWebMessageReceived(e As Global.Microsoft.Web.WebView2.Core.CoreWebView2WebMessageReceivedEventArgs)
+            RaiseEvent WebMessageReceived(Me, e)
         End Sub
 
         Friend Sub OnNavigationCompleted(e As Global.Microsoft.Web.WebView2.Core.CoreWebView2NavigationCompletedEventArgs)
