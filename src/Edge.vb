@@ -448,9 +448,11 @@ Partial Class Edge
     End Sub
 
     ''' <summary>
-    ''' The window joins the open browser windows when its handle exists.
+    ''' The window joins the open browser windows when its handle exists. A handle made anew (as
+    ''' showing the window in the taskbar does) takes the old one's place.
     ''' </summary>
     Private Sub Edge_HandleCreated(sender As Object, e As EventArgs) Handles Me.HandleCreated
+        RuntimeState.activeWindowHandles.Remove(WindowHandle)
         WindowHandle = Me.Handle
         RuntimeState.activeWindowHandles.Add(WindowHandle)
     End Sub

@@ -11,6 +11,7 @@ Public Class BrowserFormsTests
     <Fact>
     Public Sub DownloadServiceOpensEdgeOnTheTaskPage()
         Using settings As New SettingsFile(), boxes As New MessageBoxCloser()
+            Dim listed = down.RuntimeState.activeWindowHandles.Count
             ' The address is read as a file that does not exist; its error names the path.
             Dim address = "file://" & IO.Path.Combine(settings.Folder, down.MessageTexts.UL2, CStr(down.MessageTexts.WL2))
 
@@ -25,6 +26,15 @@ Public Class BrowserFormsTests
                 Assert.Equal(settings.Folder, browser.WebView21.CoreWebView2.Profile.DefaultDownloadFolderPath)
                 Assert.False(browser.WebView21.CoreWebView2.Settings.IsStatusBarEnabled)
                 Assert.Contains(browser.Handle, down.RuntimeState.activeWindowHandles)
+                ' Once the page is up the window is shown in the taskbar, which gives it a new
+                ' handle: that one is listed in place of the old.
+                Dim until = Date.Now.AddSeconds(5)
+                While browser.Opacity < 1 AndAlso Date.Now < until
+                    Application.DoEvents()
+                End While
+                Assert.True(browser.ShowInTaskbar)
+                Assert.Contains(browser.Handle, down.RuntimeState.activeWindowHandles)
+                Assert.Equal(listed + 1, down.RuntimeState.activeWindowHandles.Count)
             Finally
                 Dim handle = browser.Handle
                 browser.Close()
