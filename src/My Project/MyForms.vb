@@ -37,15 +37,10 @@ Namespace My
                     Return Joinform
                 End Get
             End Property
-            ' TEMP
-            Public ReadOnly Property b As Object
+            ' The browser window that takes an address the main window could not read.
+            Public ReadOnly Property b As Edge
                 Get
-                    Return Nothing
-                End Get
-            End Property
-            Public ReadOnly Property ach As Object
-                Get
-                    Return New Form
+                    Return Edge
                 End Get
             End Property
             Public Shared Function GetFormInstances() As MyForms
@@ -86,6 +81,13 @@ Namespace My
             Public ReadOnly Property k As Terms
                 Get
                     Return Terms
+                End Get
+            End Property
+
+            ' The point shop: opened from the account name, disposed for guests (front.3, front.7).
+            Public ReadOnly Property ach As pointshop
+                Get
+                    Return pointshop
                 End Get
             End Property
         End Class
