@@ -194,27 +194,9 @@ Partial Public Class front
         If Not convert Then slotLines(slot, part - 1) = CStr(worker.Id)
     End Sub
 
-    ' What the dialogs reach on this window under their own names (issue 5).
+    ' What the dialogs reach on this window under their own names.
     ' ShowUpdate's "later" resets this counter.
     Public Updatecounter As Integer
-    ' pointshop's account status label and mode selector.
-    Public ReadOnly Property Label14 As Label
-        Get
-            Return ChangesLabel
-        End Get
-    End Property
-    Public ReadOnly Property ComboBox1 As ComboBox
-        Get
-            Return QualityComboBox
-        End Get
-    End Property
-    ' pointshop's expiry date label has no counterpart here, so it is made here and placed in the top bar.
-    Public ReadOnly Label39 As New Label With {.AutoSize = True, .Visible = False}
-
-    Private Sub AddExpiryLabel(sender As Object, e As EventArgs) Handles MyBase.Load
-        Label39.Location = New Point(TopLinkLabel.Right + 10, TopLinkLabel.Top)
-        TopPanel.Controls.Add(Label39)
-    End Sub
 
     ' Whether the network is up (Sett's ffmpeg update asks NetworkForm).
     Public Function IsOnline() As Boolean
@@ -247,9 +229,9 @@ Partial Public Class front
         ApplyDarkMode(handle, controls)
     End Sub
 
-    ' Where this window opens the dialogs: the settings link, the account menu (sign-up from the login item,
+    ' Where this window opens the dialogs: the settings link and button, the account menu (sign-up from the login item,
     ' verification from the member item) and the update link.
-    Private Sub OpenSettings(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles SettingsLinkLabel.LinkClicked
+    Private Sub OpenSettings(sender As Object, e As EventArgs) Handles SettingsLinkLabel.LinkClicked, ImagePictureBox.Click
         My.Forms.Sett.Show()
     End Sub
 

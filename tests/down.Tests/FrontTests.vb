@@ -95,4 +95,38 @@ Public Class FrontTests
             main.Close()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub MainButtonWithoutAValidReadDateShowsTheTerms()
+        Dim main = Shown()
+        Try
+            main.OptionsPanel.Visible = True
+            AnswerDialogs(Sub() main.A1.PerformClick())
+            Assert.True(Global.down.My.MyProject.Forms.k.Visible)
+            Global.down.My.MyProject.Forms.k.Dispose()
+        Finally
+            main.Close()
+        End Try
+    End Sub
+
+    Private Shared Function Hidden(name As String) As String
+        Return CStr(GetType(front).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing))
+    End Function
+
+    <Fact>
+    Public Sub MainButtonStopsTheRunningRows()
+        Dim main = Shown()
+        Dim running = Process.Start(New ProcessStartInfo("sleep", "30") With {.UseShellExecute = False})
+        Try
+            main.AddDownload(n.p, "first", running.Id, "tag")
+            main.AddDownload(n.p, "second", running.Id, "tag")
+            main.OptionsPanel.Visible = True
+            main.A1.Text = Hidden("RestingBtnT")
+            main.A1.PerformClick()
+            Assert.Equal(Hidden("MergeStart"), main.A1.Text)
+        Finally
+            running.Kill()
+            main.Close()
+        End Try
+    End Sub
 End Class
