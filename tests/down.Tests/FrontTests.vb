@@ -39,7 +39,7 @@ Public Class FrontTests
         RuntimeState.ServerUrl = $"http://127.0.0.1:{port}"
         Dim main = Shown()
         Try
-            AnswerDialogs(Sub() main.InfoTextBox.Text = "https://example.com/watch?v=1")
+            Answering(Sub() main.InfoTextBox.Text = "https://example.com/watch?v=1")
             Assert.True(serving.Wait(5000))
             Assert.Contains("example.com/watch", Uri.UnescapeDataString(received))
             Assert.False(main.HistoryPanel.Visible)
@@ -73,9 +73,7 @@ Public Class FrontTests
         Try
             main.ListPanel.Visible = True
             main.HistoryPanel.Visible = False
-            main.VideoLinkLabel.Links(0).Enabled = True
-            Dim click = GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-            click.Invoke(main.VideoLinkLabel, {New LinkLabelLinkClickedEventArgs(main.VideoLinkLabel.Links(0))})
+            ClickLink(main.VideoLinkLabel)
             Assert.True(main.HistoryPanel.Visible)
             Assert.False(main.ListPanel.Visible)
         Finally
@@ -101,7 +99,7 @@ Public Class FrontTests
         Dim main = Shown()
         Try
             main.OptionsPanel.Visible = True
-            AnswerDialogs(Sub() main.A1.PerformClick())
+            Answering(Sub() main.A1.PerformClick())
             Assert.True(Global.down.My.MyProject.Forms.k.Visible)
             Global.down.My.MyProject.Forms.k.Dispose()
         Finally

@@ -44,7 +44,7 @@ Public Class OtherFormsTests
         File.WriteAllText(HistoryFile, New JObject From {{down.UiText.dF, "1"}, {down.UiText.fF, first}, {down.UiText.hF, "1"}, {down.UiText.jF, second}}.ToString())
         Dim form As New down.Form4
         Try
-            Dim dialogs = AnswerDialogs(Sub()
+            Dim dialogs = Answering(Sub()
                                            form.Show()
                                            Pump()
                                        End Sub)
@@ -67,7 +67,7 @@ Public Class OtherFormsTests
         File.Delete(HistoryFile)
         Dim form As New down.Form4
         Try
-            Dim dialogs = AnswerDialogs(Sub()
+            Dim dialogs = Answering(Sub()
                                            form.Show()
                                            Pump()
                                        End Sub)
@@ -94,11 +94,11 @@ Public Class OtherFormsTests
             Sub()
                 Dim form As New down.Form4
                 Try
-                    AnswerDialogs(Sub()
+                    Answering(Sub()
                                      form.Show()
                                      Pump()
                                  End Sub)
-                    Dim dialogs = AnswerDialogs(Sub() CallPrivate(form, "RunProcess", media, down.UiText.ZE, down.UiText.dbk, down.UiText.dbl))
+                    Dim dialogs = Answering(Sub() CallPrivate(form, "RunProcess", media, down.UiText.ZE, down.UiText.dbk, down.UiText.dbl))
                     Assert.NotEmpty(dialogs)
                     Assert.Equal(0, form.パソコン_ProgressBar.Value)
                     Assert.Equal(0D, form.HoursUpDown.Value)
@@ -125,7 +125,7 @@ Public Class OtherFormsTests
             Sub()
                 Dim form As New down.Form4
                 Try
-                    AnswerDialogs(Sub()
+                    Answering(Sub()
                                      form.Show()
                                      Pump()
                                  End Sub)
@@ -133,7 +133,7 @@ Public Class OtherFormsTests
                     form.Filelists.Items.Add(media)
                     form.TextBox1.Text = "joined"
                     form.Button4.Text = down.UiText.TG
-                    Dim dialogs = AnswerDialogs(Sub() form.Button4.PerformClick())
+                    Dim dialogs = Answering(Sub() form.Button4.PerformClick())
                     Assert.Empty(dialogs)
                     Assert.Equal(folder, form.Label10.Text)
                     Assert.Equal(down.AppConstants.A, form.Button4.Text)
@@ -155,14 +155,14 @@ Public Class OtherFormsTests
             Sub()
                 Dim form As New down.Form4
                 Try
-                    AnswerDialogs(Sub()
+                    Answering(Sub()
                                      form.Show()
                                      Pump()
                                  End Sub)
                     form.TabControl2.SelectedTab = form.TabPage4
                     form.TextBox1.Text = down.UiText.VG
                     form.Button4.Text = down.UiText.TG
-                    Assert.Equal(1, AnswerDialogs(Sub() form.Button4.PerformClick()).Count)
+                    Assert.Equal(1, Answering(Sub() form.Button4.PerformClick()).Count)
                     Assert.Equal(down.UiText.TG, form.Button4.Text)
                 Finally
                     form.Close()
@@ -179,7 +179,7 @@ Public Class OtherFormsTests
     Public Sub Form4EndTimeIsKeptWithinTheProbedTotal()
         Dim form As New down.Form4
         Try
-            AnswerDialogs(Sub()
+            Answering(Sub()
                              form.Show()
                              Pump()
                          End Sub)
@@ -260,7 +260,7 @@ Public Class OtherFormsTests
                 Try
                     form.Show()
                     form.TextBox1.Text = "ABCD-1234-EFGH-5678"
-                    Assert.Equal(0, AnswerDialogs(Sub() form.Button1.PerformClick()).Count)
+                    Assert.Equal(0, Answering(Sub() form.Button1.PerformClick()).Count)
                     Assert.Equal(before, File.ReadAllText(SettingsFile))
                     Assert.False(form.IsDisposed)
                     Assert.True(form.Visible)
@@ -281,7 +281,7 @@ Public Class OtherFormsTests
         Try
             form.Show()
             form.TextBox1.Text = "ABCD-1234-EFGH-5678"
-            Assert.Equal(1, AnswerDialogs(Sub() form.Button1.PerformClick()).Count)
+            Assert.Equal(1, Answering(Sub() form.Button1.PerformClick()).Count)
             Assert.False(File.Exists(SettingsFile))
             Assert.False(form.IsDisposed)
         Finally

@@ -29,7 +29,7 @@ Public Class ServicesTests
         File.WriteAllText(blocker, "a file where the folder should go")
         WithSettings(Sub(settings) settings(AppConstants.SettingKey)(AppConstants.SaveLogKey) = True,
             Sub()
-                Dim shown = AnswerDialogs(Sub() FileUtils.EnsureDirectory(Path.Combine(blocker, "child"), False, True))
+                Dim shown = Answering(Sub() FileUtils.EnsureDirectory(Path.Combine(blocker, "child"), False, True))
                 Assert.Empty(shown)
                 Assert.False(Directory.Exists(Path.Combine(blocker, "child")))
                 Assert.True(Eventually(Function() File.Exists(LogPath) AndAlso File.ReadAllText(LogPath).Contains(Path.Combine(blocker, "child"))))
@@ -84,9 +84,9 @@ Public Class ServicesTests
 
     <Fact>
     Public Sub OpenLinkThatCannotOpenOffersToCopyIt()
-        Dim shown = AnswerDialogs(Sub() Call "/nonexistent/down-test-folder".OpenLink())
+        Dim shown = Answering(Sub() Call "/nonexistent/down-test-folder".OpenLink())
         Assert.Single(shown)
-        Assert.Contains("Yes", shown(0))
+        Assert.Contains("/nonexistent/down-test-folder", shown(0))
     End Sub
 
     <Fact>
@@ -149,7 +149,7 @@ Public Class ServicesTests
     Public Sub DownloadPlaylistFromTextAddsARow()
         Dim rows = n.p
         Dim folder = Scratch("playlist")
-        AnswerDialogs(Sub() DownloadService.DownloadPlaylist("http://127.0.0.1:9/none", folder, False, "no segments"))
+        Answering(Sub() DownloadService.DownloadPlaylist("http://127.0.0.1:9/none", folder, False, "no segments"))
         Assert.Equal(rows + 1, n.p)
     End Sub
 End Class
