@@ -165,15 +165,6 @@ Friend NotInheritable Class c
     Public Shared k As String = String.Empty
 End Class
 
-Namespace acu
-    ''' <summary>
-    ''' WebHelpers.ExtendedWebClient under HeadlessEdge2's name.
-    ''' </summary>
-    Friend Class acw
-        Inherits WebHelpers.ExtendedWebClient
-    End Class
-End Namespace
-
 ''' <summary>
 ''' The main window's controls under pointshop's names (its Label14, Timer1 and ComboBox1 are
 ''' front's ChangesLabel, Timer7 and QualityComboBox; its Label39, the end of the membership, is

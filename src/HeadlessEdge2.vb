@@ -287,7 +287,7 @@ Public Class HeadlessEdge2
             Try
                 If Not cookie_domain = r2.YA2 Then
                     AddHandler WebView21.CoreWebView2.WebMessageReceived, AddressOf CoreWebView2_WebMessageReceived
-                    Dim web_client As New acu.acw()
+                    Dim web_client As New WebHelpers.ExtendedWebClient()
                     web_client.Encoding = Encoding.UTF8
                     Dim js_name As String = cookie_domain.Replace(r2.ZA2, r2.eya)
                     Dim js_must As String = web_client.DownloadString(String.Format(r2.eyb, W1.n2, js_name))
@@ -1217,7 +1217,7 @@ Public Class HeadlessEdge2
 
     Private Sub CoreWebView2_FrameCreated(sender As Object, e As CoreWebView2FrameCreatedEventArgs)
         If Not cookie_domain = r2.jz2 Then
-            Dim web_client As New acu.acw()
+            Dim web_client As New WebHelpers.ExtendedWebClient()
             Dim inner_src As String = web_client.DownloadString(String.Format(r2.kz2, W1.n2, cookie_domain))
             AddHandler e.Frame.WebMessageReceived, AddressOf CoreWebView2_WebMessageReceived
             AddHandler e.Frame.NavigationCompleted,

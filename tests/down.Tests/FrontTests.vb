@@ -127,4 +127,16 @@ Public Class FrontTests
             main.Close()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub AnEmptyAddressShowsNoResult()
+        Dim main = Shown()
+        Try
+            Dim shown = Answering(Sub() main.InfoTextBox.Text = "")
+            Assert.False(main.OptionsPanel.Visible)
+            Assert.False(main.SamplePanel.Visible)
+        Finally
+            main.Close()
+        End Try
+    End Sub
 End Class
