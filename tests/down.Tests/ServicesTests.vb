@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Net
 Imports Newtonsoft.Json.Linq
 Imports down
 
@@ -108,25 +107,6 @@ Public Class ServicesTests
         Assert.Equal("plain text", DownloadService.DecodeUnicodeEscapes("plain text"))
     End Sub
 
-    ''' <summary>
-    ''' Serves one reply on loopback and returns its address.
-    ''' </summary>
-    Friend Shared Function ServeOnce(body As String) As String
-        Dim listener As New HttpListener()
-        Dim port = New Random().Next(20000, 40000)
-        listener.Prefixes.Add($"http://127.0.0.1:{port}/")
-        listener.Start()
-        Threading.Tasks.Task.Run(
-            Sub()
-                Dim context = listener.GetContext()
-                Dim data = Text.Encoding.UTF8.GetBytes(body)
-                context.Response.OutputStream.Write(data, 0, data.Length)
-                context.Response.Close()
-                listener.Stop()
-            End Sub)
-        Return $"http://127.0.0.1:{port}/list"
-    End Function
-
     <Fact>
     Public Sub ResolveDownloadLinkResolvesTheLinkAgainstThePage()
         Dim link = DownloadService.ResolveDownloadLink("http://127.0.0.1:9/dir/list", showMsgbox_in:=False, html_in:="no variant here")
@@ -141,7 +121,6 @@ Public Class ServicesTests
 
     <Fact>
     Public Sub CheckDownloadStatusQueuesTheEntryWhenThePageFails()
-        Dim main = New front()
         Assert.Equal(2, DownloadService.CheckDownloadStatus("name", "http://127.0.0.1:9/none"))
     End Sub
 
