@@ -13,6 +13,7 @@ Public Class Closeinfo
 
     Private Sub Closeinfo_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         DownloadService.OpenLink(Application.StartupPath + MessageTexts.HelpFileName)
+        e.Cancel = True
     End Sub
 
     ''' <summary>

@@ -23,10 +23,10 @@ Partial Module DownloadService
                 For i = 0 To RuntimeState.B.Count - 1
                     Try
                         w3.Headers(tk.Path) = RuntimeState.B(tk.Path).ToString
-                        tk = tk.Next
                     Catch ex As Exception
 
                     End Try
+                    tk = tk.Next
                 Next
             End If
             Try
@@ -47,8 +47,8 @@ Partial Module DownloadService
         Dim url1s As New ArrayList
 
         Try
-            ' A url that is not an absolute URI throws here; the Catch leaves url1s empty and the
-            ' download still starts.
+            ' A url that is not an absolute URI throws here; the Catch then starts no download and
+            ' returns False.
             Dim _URI As New Uri(url)
             Dim chkF As Boolean = False
             Dim chk1 As Boolean = False
@@ -85,7 +85,7 @@ Partial Module DownloadService
                 End If
             Next
         Catch ex As Exception
-
+            Return False
         End Try
         Dim i3 As Integer = RuntimeState.cfq
         My.Forms.d.AddDownload(i3, path, 0L, MessageTexts.fam)
@@ -165,10 +165,10 @@ Partial Module DownloadService
             For i = 0 To RuntimeState.B.Count - 1
                 Try
                     w3.Headers(tk.Path) = RuntimeState.B(tk.Path).ToString
-                    tk = tk.Next
                 Catch ex As Exception
 
                 End Try
+                tk = tk.Next
             Next
         End If
         Dim _CF As String
@@ -354,6 +354,7 @@ Partial Module DownloadService
 
                 Dim b444 = inp.Split(CChar(AppConstants.l1))
                 kind = SanitizeFileName(b444(b444.Length - 1)) & MessageTexts.fO2 & Date.Now.ToString(AppConstants.y1)
+                jo1(AppConstants.Q) = kind
             End If
             ' Skipped when parsing throws, so no collected entries are attached.
             jo1(MessageTexts.gO2) = url0s

@@ -76,9 +76,8 @@ Partial Module DownloadService
     ''' <returns>같으면 True, 다르면 False</returns>
     Private Function IsDefaultToken(jsonObject As JToken) As Boolean
         Try
-            ' Object.Equals, not JToken.DeepEquals, so the result depends on the token type's own
-            ' Equals.
-            Return Object.Equals(ParsedDefaults, jsonObject)
+            ' Compares the content, so an object or array equal to the defaults counts as default.
+            Return JToken.DeepEquals(ParsedDefaults, jsonObject)
 
         Catch ex As Exception
             Return False
@@ -367,10 +366,9 @@ Partial Module DownloadService
                 Try
                     webClient.Headers(tmpPro_.Path) = RuntimeState.B(tmpPro_.Path).ToString
 
-                    tmpPro_ = tmpPro_.Next
-
                 Catch ex As Exception
                 End Try
+                tmpPro_ = tmpPro_.Next
             Next
 
         End If

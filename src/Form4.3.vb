@@ -44,7 +44,8 @@ Partial Public Class Form4
             品番フォルダ_OpenFileDialog.InitialDirectory = パス
         End If
         品番フォルダ_OpenFileDialog.FileName = UiText.YE
-        品番フォルダ_OpenFileDialog.ShowDialog()
+        ' A cancelled dialog starts nothing.
+        If 品番フォルダ_OpenFileDialog.ShowDialog() <> DialogResult.OK Then Exit Sub
         FolderText.Text = 品番フォルダ_OpenFileDialog.FileName
         Me.RunProcess(品番フォルダ_OpenFileDialog.FileName, UiText.ZE, UiText.dbk, UiText.dbl)
 
@@ -71,6 +72,7 @@ Partial Public Class Form4
         Else
             DownloadService.OpenLink(String.Format(UiText.dbs, AppConstants.k3))
         End If
+        e.Cancel = True
     End Sub
 
     ''' <summary>
@@ -149,6 +151,8 @@ Partial Public Class Form4
         Try
             p.Start()
             _skippedTasks = p.Id
+            ' Standard output is drained unread, so a full pipe never blocks the converter.
+            p.StandardOutput.BaseStream.CopyToAsync(Stream.Null)
         Catch ex As Exception
             If InStr(ex.Message, UiText.yF) Then
                 DownloadService.RecordEventAsync(AppConstants.n, UiText.zF, False, UiText.AF)
@@ -295,6 +299,11 @@ Partial Public Class Form4
                     If InStr(txt, UiText.cG) <> 0 OrElse InStr(txt, UiText.dG) <> 0 OrElse
                             InStr(txt, UiText.eG) <> 0 OrElse InStr(txt, UiText.fG) <> 0 Then
                         If InStr(options, UiText.gG) <> 0 Then
+                            ' This converter stops before its output is deleted or retried.
+                            Try
+                                p.Kill()
+                            Catch ex As Exception
+                            End Try
                             If MsgBox(UiText.hG, MsgBoxStyle.OkCancel, UiText.iG) = MsgBoxResult.Ok Then
                                 ' Both paths must have exactly three characters after their last
                                 ' separator; a length of 10 with the last one at 7 gives 3.
@@ -304,13 +313,14 @@ Partial Public Class Form4
                                     outputPath = outputPath.Replace(AppConstants.Q1, UiText.kG)
                                 End If
                                 ' The retry is started without being awaited, so this call returns
-                                ' at once; Exit Sub skips the finishing steps below, which the
-                                ' retry runs itself.
+                                ' at once; Exit Sub skips the finishing steps below (this
+                                ' converter was stopped above), which the retry runs itself.
                                 Call RunProcess(inputPath, outputPath, argumentPrefix & UiText.lG, options.Replace(UiText.mG, UiText.nG) & UiText.oG)
                             Else
                                 My.Computer.FileSystem.DeleteFile(outputPath)
                                 Me.素材変換_Label.Text = UiText.pG
                             End If
+                            p.Dispose()
                             Exit Sub
                         End If
                     End If
@@ -336,6 +346,7 @@ Partial Public Class Form4
             p.Kill()
         Catch ex As Exception
         End Try
+        p.Dispose()
 
         ' The converter is killed first, so it is no longer writing the file when it is deleted
         ' here.

@@ -29,6 +29,8 @@ Partial Public Class Form4
         Try
             down_var.Start()
             _skippedTasks = down_var.Id
+            ' Standard output is drained unread, so a full pipe never blocks the converter.
+            down_var.StandardOutput.BaseStream.CopyToAsync(Stream.Null)
         Catch ex As Exception
             ' A start failure whose message contains UiText.vG means the converter is missing. The
             ' user is told and the help page opens. Any other failure only shows the exception
@@ -139,6 +141,7 @@ Partial Public Class Form4
         Catch ex3 As Exception
 
         End Try
+        down_var.Dispose()
 
     End Sub
 
@@ -227,8 +230,17 @@ Partial Public Class Form4
                     DownloadService.RecordEventAsync(AppConstants.n, UiText.dck, False, UiText.dcl)
                     MsgBox(String.Format(UiText.dcm, AppConstants.k3), CType(UiText.dcn, MsgBoxStyle), String.Format(UiText.aH, AppConstants.n))
                     DownloadService.OpenLink(String.Format(UiText.bH, AppConstants.k3))
-                    Exit Sub
+                Else
+                    DownloadService.RecordEventAsync(AppConstants.n, UiText.CG & ex.Message, False, UiText.DG)
+                    MsgBox(UiText.EG & ex.Message)
                 End If
+                ' Nothing runs: the button goes back to its start text and the list file goes.
+                Button4.Text = UiText.ZG
+                Try
+                    My.Computer.FileSystem.DeleteFile(targetFolder & AppConstants.ceb)
+                Catch ex2 As Exception
+                End Try
+                Exit Sub
             End Try
 
             Try

@@ -64,9 +64,9 @@ Public Class Select_res
                         ' A non-numeric length throws here. The outer Catch then closes the dialog
                         ' with the unchanged list as the result.
                         Dim las As Double = Double.Parse(DownloadService.ShortenName(elem(AppConstants.i1).ToString, True))
-                        Dim hour As Long
-                        Dim minut As Long
-                        Dim sec As Long
+                        Dim hour As Long = 0
+                        Dim minut As Long = 0
+                        Dim sec As Long = 0
                         ' su grows only when all three parts parse, so the total leaves out
                         ' unparsable lengths.
                         Try
@@ -256,9 +256,10 @@ Public Class Select_res
             Dim h_2 = textBoxM(0)
             Dim m_2 = textBoxM(1)
             Dim s_2 As Integer = textBoxM(2)
-            ' Range length in seconds, end minus start. A range longer than the item is reset.
+            ' Range length in seconds, end minus start. A range longer than the item, ending before
+            ' its start or ending past the item is reset.
             Dim fine_s1_2 As Integer = (h_2 - h_1) * MessageTexts.qA2_ + (m_2 - m_1) * MessageTexts.rA2_ + (s_2 - s_1)
-            If fine_s1_2 > oi Then
+            If fine_s1_2 > oi OrElse fine_s1_2 < 0 OrElse h_2 * MessageTexts.qA2_ + m_2 * MessageTexts.rA2_ + s_2 > oi Then
                 TextBoxes(rN).Text = String.Format(AppConstants.E1, Hour, Minut, sec)
                 Exit Sub
             End If
@@ -270,6 +271,7 @@ Public Class Select_res
     End Sub
     Private Sub cnt(sender As Object, e As CancelEventArgs) Handles MyBase.HelpButtonClicked
         DownloadService.OpenLink(String.Format(MessageTexts.uA2, AppConstants.k3))
+        e.Cancel = True
     End Sub
     Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
 
@@ -294,7 +296,8 @@ Public Class Select_res
                         If IsNothing(ComboBox.selecteditem) Then
                             ComboBox.SelectedItem = it
                         Else
-                            If Разреш(ComboBox.SelectedItem) < Разреш(it) Then
+                            ' The entries that setup skips have no number to compare.
+                            If ComboBox.SelectedItem.ToString <> MessageTexts.Iz2 AndAlso it.ToString <> MessageTexts.Jz2 AndAlso Разреш(ComboBox.SelectedItem) < Разреш(it) Then
                                 ComboBox.SelectedItem = it
                             End If
                         End If
@@ -303,7 +306,7 @@ Public Class Select_res
                         If IsNothing(ComboBox.selecteditem) Then
                             ComboBox.SelectedItem = it
                         Else
-                            If Разреш(ComboBox.SelectedItem) > Разреш(it) Then
+                            If ComboBox.SelectedItem.ToString <> MessageTexts.Iz2 AndAlso it.ToString <> MessageTexts.Jz2 AndAlso Разреш(ComboBox.SelectedItem) > Разреш(it) Then
                                 ComboBox.SelectedItem = it
                             End If
                         End If

@@ -181,7 +181,7 @@ Public Class Sett
                     MsgBox(MessageTexts.ResetDone)
 
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Critical)
                 End Try
 
             End If
@@ -200,7 +200,7 @@ Public Class Sett
                     MsgBox(MessageTexts.HistoryDone)
 
                 Catch ex As Exception
-
+                    MsgBox(ex.Message, MsgBoxStyle.Critical)
                 End Try
 
             End If
@@ -251,6 +251,7 @@ Public Class Sett
 
     Private Sub Form6_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         String.Format(AppConstants.HelpPageFormat, AppConstants.WikiServer).OpenLink()
+        e.Cancel = True
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
@@ -310,18 +311,31 @@ Public Class Sett
                             UseOldModule.Checked = False
                             zw(AppConstants.OldModuleKey) = UseOldModule.Checked
                             MsgBox(MessageTexts.OldModuleFailed)
+                            RuntimeState.ToolBusy = False
+                            client.Dispose()
                             Exit Sub
                         End Try
                     End Try
                     Dim archive As New IO.FileInfo(Application.StartupPath & AppConstants.OldModuleArchive)
                     AppConstants.DownloadLog.RecordEventAsync(String.Format(MessageTexts.ModuleExtractLog, AppConstants.AppName), False, MessageTexts.OldModuleTitle)
-                    Using source As IO.FileStream = archive.OpenRead()
-                        Using target As IO.FileStream = IO.File.Create(Application.StartupPath & AppConstants.OldModuleFile)
-                            Using gzip As New IO.Compression.GZipStream(source, IO.Compression.CompressionMode.Decompress)
-                                gzip.CopyTo(target)
+                    client.Dispose()
+                    Try
+                        Using source As IO.FileStream = archive.OpenRead()
+                            Using target As IO.FileStream = IO.File.Create(Application.StartupPath & AppConstants.OldModuleFile)
+                                Using gzip As New IO.Compression.GZipStream(source, IO.Compression.CompressionMode.Decompress)
+                                    gzip.CopyTo(target)
+                                End Using
                             End Using
                         End Using
-                    End Using
+                    Catch ex As Exception
+                        ' A broken archive is reported like a failed download, and the setting goes back.
+                        AppConstants.DownloadLog.RecordEventAsync(String.Format(MessageTexts.ModuleDownloadFailedLog, AppConstants.AppName), False, MessageTexts.OldModuleTitle)
+                        RuntimeState.ToolBusy = False
+                        UseOldModule.Checked = False
+                        zw(AppConstants.OldModuleKey) = UseOldModule.Checked
+                        MsgBox(MessageTexts.OldModuleFailed)
+                        Exit Sub
+                    End Try
                     RuntimeState.ToolBusy = False
                     AppConstants.DownloadLog.RecordEventAsync(String.Format(MessageTexts.ModuleExtractedLog, AppConstants.AppName), False, MessageTexts.OldModuleTitle)
                     My.Computer.FileSystem.DeleteFile(Application.StartupPath & AppConstants.OldModuleArchive)
@@ -384,6 +398,7 @@ Public Class Sett
             e.Graphics.ResetTransform()
             bshier.Dispose()
             bshier2.Dispose()
+            fm.Dispose()
         End If
 
     End Sub
@@ -409,6 +424,8 @@ Public Class Sett
                     RuntimeState.FfmpegVersion = TextCodec.ComputeHash(IO.File.ReadAllBytes(Application.StartupPath & AppConstants.FfmpegPath))
                     MsgBox(MessageTexts.FfmpegUpdated, MsgBoxStyle.Information)
                     FFmpegNew.Visible = False
+                    RuntimeState.ToolBusy = False
+                    client.Dispose()
                     Exit Sub
                 Catch ex As Exception
                     Try
@@ -418,6 +435,8 @@ Public Class Sett
                         RuntimeState.FfmpegVersion = TextCodec.ComputeHash(IO.File.ReadAllBytes(Application.StartupPath & AppConstants.FfmpegPath))
                         MsgBox(MessageTexts.FfmpegUpdated, MsgBoxStyle.Information)
                         FFmpegNew.Visible = False
+                        RuntimeState.ToolBusy = False
+                        client.Dispose()
                         Exit Sub
                     Catch ex2 As Exception
 
@@ -457,6 +476,7 @@ Public Class Sett
                 String.Format(MessageTexts.FfmpegFailedLog, AppConstants.AppName).RecordEventAsync(ex.Message, False, MessageTexts.FfmpegTitle)
                 MsgBox(MessageTexts.FfmpegUpdateFailed, MsgBoxStyle.Critical)
             End Try
+            client.Dispose()
         Else
             MsgBox(MessageTexts.OfflineNotice)
         End If

@@ -89,6 +89,8 @@ Partial Public Class front
                 attempts += 1
             End Try
         End While
+        ' The rest of the output is drained unread, so the engine never blocks on a full pipe.
+        reader.BaseStream.CopyToAsync(Stream.Null)
         ' Only the last line read decides the outcome. Every error branch returns before any slot,
         ' panel or process list changes.
         If InStr(line, p.by) Then
@@ -201,8 +203,8 @@ Partial Public Class front
                     End If
                     For slotIndex = 0 To downloadIds.Length - 1
                         ' Sets the slot's n.i control to its Maximum once its process has been
-                        ' stopped.
-                        If ad.Id = downloadIds(slotIndex) Then n.i(slotIndex).Value = n.i(slotIndex).Maximum
+                        ' stopped, on the window's thread (a row's worker calls this too).
+                        If ad.Id = downloadIds(slotIndex) Then Invoke(Sub() n.i(slotIndex).Value = n.i(slotIndex).Maximum)
                     Next
                 End If
             Next
@@ -279,6 +281,8 @@ Partial Public Class front
         slotsFull = False
         Dim outputReader As New StreamReader(engine.StandardOutput.BaseStream)
         Dim errorReader As New StreamReader(engine.StandardError.BaseStream)
+        ' Standard error is read to its end alongside, so the engine never blocks on it.
+        Dim errorText As Task(Of String) = errorReader.ReadToEndAsync()
         Dim index As Integer
         ' previousSlot is kept to tell whether the search below managed to claim a new slot.
         Dim previousSlot As Integer = Me.currentSlot
@@ -301,9 +305,9 @@ Partial Public Class front
         Dim errorLine As String = p.ez
         Dim lineCount As Integer = 0
         Try
-            ' At end of stream ReadLine gives Nothing, and InStr treats that as empty and returns
-            ' 0, so nothing is stored.
-            While Not engine.HasExited
+            ' Reads to the end of the output, so lines still buffered when the engine exits are
+            ' counted too.
+            While Not outputReader.EndOfStream
                 outputLine = outputReader.ReadLine
                 If InStr(outputLine, p.fz) Then
                     ' If more lines match than the slot's second dimension holds, the store
@@ -314,7 +318,7 @@ Partial Public Class front
                 End If
             End While
             Try
-                errorLine = errorReader.ReadLine
+                errorLine = New StringReader(errorText.Result).ReadLine
                 If errorLine <> p.gz Then
                     If InStr(errorLine, p.hz) Then
                         Me.engineBusy = True

@@ -384,7 +384,7 @@ Partial Public Class front
 
                     Dim markerPos As Integer = InStr(response, p.XE)
 
-                    If markerPos And InStr(response, p.YE) = -1 Then
+                    If markerPos And InStr(response, p.YE) = 0 Then
                         Console.WriteLine(p.ZE)
 
                         CallByName(http, p.boo, CallType.Method, p.bop, ano)
@@ -1250,8 +1250,8 @@ Partial Public Class front
                 Try
                     Dim durationText As String = clipJson.SelectToken(p.HP).SelectToken(p.IP).SelectToken(p.JP).ToString
                     ' Digits are read as SS, MMSS or HHMMSS, so "012345" gives 1, 23 and 45.
-                    ' For any other length no case runs, and any, anz and aoa keep the
-                    ' previous address's values, because the reset above does not clear them.
+                    ' For any other length no case runs, and the parts stay at the 0 set here.
+                    any = 0 : anz = 0 : aoa = 0
                     Select Case Len(durationText)
                         Case 2
                             any = 0

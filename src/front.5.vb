@@ -217,7 +217,8 @@ Partial Public Class front
                                     n.k(kk).Text = DupDoneBtn2
                                     n.i(kk).Value = n.i(kk).Maximum
                                 Catch ex As Exception
-
+                                    ' A1 keeps the error text and A2 is not filled.
+                                    Exit Sub
                                 End Try
                                 ' A2 is filled only if ano did not change while aox ran.
                                 If dupUrl = ano Then
@@ -376,9 +377,6 @@ Partial Public Class front
     End Sub
 
     Private Sub dirgetvoid(ByVal aa As Object, ByVal ab As DoWorkEventArgs)
-        ' This setting is global for the whole process. It lets this worker thread set the control
-        ' texts below.
-        Control.CheckForIllegalCrossThreadCalls = False
         Dim hi As aaq = CType(ab.Argument, aaq)
 
         Dim kmax As String = hi.apz
@@ -386,21 +384,26 @@ Partial Public Class front
         Try
             ' The loop polls until the process whose id is stored for this slot exits. If that
             ' process is already gone, GetProcessById throws, and the wait ends straight away.
-            Do Until Diagnostics.Process.GetProcessById(CInt(downloadIds(nym))).HasExited
-                Application.DoEvents()
-                Thread.Sleep(WaitBeMs)
-            Loop
+            Using slotProcess As Process = Diagnostics.Process.GetProcessById(CInt(downloadIds(nym)))
+                Do Until slotProcess.HasExited
+                    Application.DoEvents()
+                    Thread.Sleep(WaitBeMs)
+                Loop
+            End Using
         Catch ex As Exception
 
         End Try
-        A1.Text = DirGetEnd
-        n.l(nym).Text = DirGetEndBtn
-        n.k(nym).Text = DirGetEndBtn2
-        n.i(nym).Value = n.i(nym).Maximum
-        ' A2 is filled only if the form still shows the URL this job started with.
-        If kmax = ano Then
-            A2.Value = A2.Maximum
-        End If
+        ' The row and the main bar are set on the window's own thread.
+        Invoke(Sub()
+                   A1.Text = DirGetEnd
+                   n.l(nym).Text = DirGetEndBtn
+                   n.k(nym).Text = DirGetEndBtn2
+                   n.i(nym).Value = n.i(nym).Maximum
+                   ' A2 is filled only if the form still shows the URL this job started with.
+                   If kmax = ano Then
+                       A2.Value = A2.Maximum
+                   End If
+               End Sub)
         n.o(nym).Dispose()
 
     End Sub

@@ -7,9 +7,8 @@ Partial Public Class front
 
 
     Private Sub JoinWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
-        ' Turning off the cross-thread check lets this background worker set control text
-        ' directly. Those writes are not marshalled to the UI thread.
-        Control.CheckForIllegalCrossThreadCalls = False
+        ' This runs on a background worker, so every control is read and set through Invoke on the
+        ' window's own thread.
         Dim part As Object
         Dim args As aaq = e.Argument
         Dim source As String = args.apy
@@ -26,13 +25,13 @@ Partial Public Class front
         ' Parts are numbered from 1, but the columns of ank are 0-based, so each part is looked up
         ' at part - 1.
         For part = 1 To partCount
-            If itemKey = ano Then A1.Text = p.bvi
-            n.k(rowIndex).Text = part & p.bvj & partCount & p.bvk
+            If itemKey = ano Then Invoke(Sub() A1.Text = p.bvi)
+            Invoke(Sub() n.k(rowIndex).Text = part & p.bvj & partCount & p.bvk)
             ' On cancel the loop stops early, but the join below still runs. It uses only the
             ' parts listed so far.
-            If n.l(rowIndex).Text = p.bvl Then
+            If Invoke(Function() n.l(rowIndex).Text) = p.bvl Then
                 MsgBox(p.aW)
-                A1.Text = p.bW
+                Invoke(Sub() A1.Text = p.bW)
                 Exit For
             End If
             ' A part whose entry equals p.cW is neither downloaded nor added to the join list.
@@ -57,11 +56,13 @@ Partial Public Class front
                 Try
                     ' GetProcessById throws when the process has already exited. The catch treats
                     ' that the same as a finished part.
-                    Do Until Process.GetProcessById(slotLines(slot, CInt(part - 1))).HasExited
-                        Application.DoEvents()
-                        Thread.Sleep(p.qW)
-                        If itemKey = ano Then A1.Text = p.rW
-                    Loop
+                    Using partProcess As Process = Process.GetProcessById(slotLines(slot, CInt(part - 1)))
+                        Do Until partProcess.HasExited
+                            Application.DoEvents()
+                            Thread.Sleep(p.qW)
+                            If itemKey = ano Then Invoke(Sub() A1.Text = p.rW)
+                        Loop
+                    End Using
                 Catch ex As Exception
                     Console.WriteLine(p.sW)
                 End Try
@@ -85,7 +86,7 @@ Partial Public Class front
             merger.StartInfo.UseShellExecute = False
             merger.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             merger.Start()
-            n.k(rowIndex).Text = p.GW
+            Invoke(Sub() n.k(rowIndex).Text = p.GW)
             Try
                 Do Until merger.HasExited
                     Application.DoEvents()
@@ -93,6 +94,7 @@ Partial Public Class front
                 Loop
             Catch ex As Exception
             End Try
+            merger.Dispose()
             Try
                 My.Computer.FileSystem.DeleteFile(folder & p.IW)
             Catch ex As Exception
@@ -110,20 +112,21 @@ Partial Public Class front
         End If
         ' The steps from here run after both a cancel and a normal finish.
         slotUsed(slot) = 0
-        n.k(rowIndex).Text = p.TW
-        n.i(rowIndex).Value = n.i(rowIndex).Maximum
-        n.l(rowIndex).Text = p.UW
-        If itemKey = ano Then
-            ProgressLabel.Text = p.VW
-            A2.Value = A2.Maximum
-            A1.Text = p.WW
-        End If
+        Invoke(Sub()
+                   n.k(rowIndex).Text = p.TW
+                   n.i(rowIndex).Value = n.i(rowIndex).Maximum
+                   n.l(rowIndex).Text = p.UW
+                   If itemKey = ano Then
+                       ProgressLabel.Text = p.VW
+                       A2.Value = A2.Maximum
+                       A1.Text = p.WW
+                   End If
+               End Sub)
         n.o(rowIndex).Dispose()
 
     End Sub
 
     Private Sub WatchWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
-        Control.CheckForIllegalCrossThreadCalls = False
         Dim args As aaq = e.Argument
         Dim source As String = args.apy
         Dim itemKey As String = args.apz
@@ -155,29 +158,34 @@ Partial Public Class front
                 ' The scaled value is checked against A2.Maximum, not the row bar's own maximum.
                 ' Reaching it pins the row at its maximum, which ends the loop.
                 If CallByName(counter, p.aX, CallType.Get) / p.bX < A2.Maximum Then
-                    n.i(rowIndex).Value = CInt(CallByName(counter, p.cX, CallType.Get) / p.dX)
-                    If itemKey = ano Then A2.Value = n.i(rowIndex).Value
+                    Invoke(Sub() n.i(rowIndex).Value = CInt(CallByName(counter, p.cX, CallType.Get) / p.dX))
+                    If itemKey = ano Then Invoke(Sub() A2.Value = n.i(rowIndex).Value)
                 Else
-                    n.i(rowIndex).Value = n.i(rowIndex).Maximum
-                    If itemKey = ano Then A2.Value = A2.Maximum
+                    Invoke(Sub() n.i(rowIndex).Value = n.i(rowIndex).Maximum)
+                    If itemKey = ano Then Invoke(Sub() A2.Value = A2.Maximum)
                 End If
                 If n.i(rowIndex).Value = n.i(rowIndex).Maximum Then
-                    A1.Text = p.eX
-                    n.l(rowIndex).Text = p.fX
+                    Invoke(Sub()
+                               A1.Text = p.eX
+                               n.l(rowIndex).Text = p.fX
+                           End Sub)
                     Exit Do
                 End If
             Catch ex As Exception
                 Console.WriteLine(p.gX)
-                If itemKey = ano Then A2.Value = A2.Maximum
-                n.i(rowIndex).Value = n.i(rowIndex).Maximum
-                A1.Text = p.hX
-                n.l(rowIndex).Text = p.iX
+                Invoke(Sub()
+                           If itemKey = ano Then A2.Value = A2.Maximum
+                           n.i(rowIndex).Value = n.i(rowIndex).Maximum
+                           A1.Text = p.hX
+                           n.l(rowIndex).Text = p.iX
+                       End Sub)
                 Exit Do
             End Try
             Application.DoEvents()
             Thread.Sleep(p.jX)
         Loop
         Console.WriteLine(p.kX)
+        counter.Dispose()
         ' Closing the reader also closes the stream. The file must be released before it can be
         ' deleted or moved below.
         reader.Close()
@@ -230,14 +238,16 @@ Partial Public Class front
         Catch ex As Exception
             Console.WriteLine(p.OX)
         End Try
-        ProgressLabel.Text = p.PX
-        n.k(rowIndex).Text = p.QX
-        n.i(rowIndex).Value = n.i(rowIndex).Maximum
-        n.l(rowIndex).Text = p.RX
-        If itemKey = ano Then
-            A2.Value = A2.Maximum
-            A1.Text = p.SX
-        End If
+        Invoke(Sub()
+                   ProgressLabel.Text = p.PX
+                   n.k(rowIndex).Text = p.QX
+                   n.i(rowIndex).Value = n.i(rowIndex).Maximum
+                   n.l(rowIndex).Text = p.RX
+                   If itemKey = ano Then
+                       A2.Value = A2.Maximum
+                       A1.Text = p.SX
+                   End If
+               End Sub)
         n.o(rowIndex).Dispose()
     End Sub
 End Class

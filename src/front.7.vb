@@ -94,7 +94,13 @@ Partial Public Class front
                     ' text is numeric.
                     If IsNumeric(n.k(index).Text) Then
                         Dim oFile As New FileInfo(objJson.SelectToken(p.bxi).SelectToken(p.bxj).ToString & p.a11 & tmpFilename)
-                        oFile.MoveTo(tmpPath & p.b11 & tmpFilename)
+                        ' As in the path above, a failed move is only logged and the row stays.
+                        Try
+                            oFile.MoveTo(tmpPath & p.b11 & tmpFilename)
+                        Catch ex2 As Exception
+                            Console.WriteLine(p.O01)
+                            Exit Sub
+                        End Try
                         n.m(index).Enabled = False
                         n.k(index).Text = p.c11
                         n.i(index).Value = n.i(index).Maximum
@@ -212,9 +218,11 @@ Partial Public Class front
                     End If
                 End If
                 ' Repeats until the file exists at the target. A failed move is logged and
-                ' retried after the sleep, so the loop ends only once a move succeeds or the
-                ' file appears there another way.
+                ' retried after the sleep, up to p.FX times, as the capture's own move is.
+                Dim moveTries As Integer = 0
                 Do While Not My.aac.abb().FileSystem.FileExists(tmpPath & p.Y11 & tmpFilename)
+                    moveTries += 1
+                    If moveTries > p.FX Then Exit Do
                     Application.DoEvents()
                     System.Threading.Thread.Sleep(p.S11)
                     Try
@@ -236,7 +244,7 @@ Partial Public Class front
         End If
     End Sub
 
-    Private Sub apd(ByVal sender As Object, e As System.EventArgs)
+    Private Async Sub apd(ByVal sender As Object, e As System.EventArgs)
         Me.HistoryPanel.Visible = True
         Me.OptionsPanel.Visible = False
         Me.SamplePanel.Visible = False
@@ -249,11 +257,15 @@ Partial Public Class front
         ' call after it.
         Me.aof += 1
         If Me.aof >= 3 Then
-            Dim aag As New System.Net.WebClient
-            aag.Headers.Add(CType(p.bxm, System.Net.HttpRequestHeader), p.bxn)
-            ' DownloadString blocks the UI thread until the response arrives, and a network
-            ' error propagates out of this handler.
-            Me.HistoryRichTextBox.Text = aag.DownloadString(p.bxo).TrimEnd()
+            Using aag As New System.Net.WebClient
+                aag.Headers.Add(CType(p.bxm, System.Net.HttpRequestHeader), p.bxn)
+                ' The notice is awaited, so the window stays responsive; a network error leaves
+                ' the text as it was.
+                Try
+                    Me.HistoryRichTextBox.Text = (Await aag.DownloadStringTaskAsync(p.bxo)).TrimEnd()
+                Catch ex As Exception
+                End Try
+            End Using
         End If
     End Sub
 

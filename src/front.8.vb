@@ -30,6 +30,8 @@ Partial Public Class front
         downloader.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
         Dim processCount As Integer = Process.GetProcessesByName(Global.p.oe1).Count
         downloader.Start()
+        ' Only standard error is read; standard output is drained unread.
+        downloader.StandardOutput.BaseStream.CopyToAsync(Stream.Null)
         Dim reader = New StreamReader(downloader.StandardError.BaseStream)
         Dim durationFound As Boolean = False
         Dim startCount As Integer = processCount
@@ -86,26 +88,38 @@ Partial Public Class front
 
                 If Not durationFound Then
                     If InStr(line, Global.p.ze1) <> 0 Then
-                        Dim parts As Object() = Mid(line, InStr(line, Global.p.Ae1) + Global.p.Be1, 8).Split(ChrW(Global.p.Ce1))
-                        n.i(rowIndex).Maximum = (Global.p.De1 * parts(0)) + (CInt(Global.p.Ee1) * parts(1)) + parts(2)
+                        ' A duration that is no time (a live stream's) fails here, and a later
+                        ' line is still tried.
+                        Try
+                            Dim parts As Object() = Mid(line, InStr(line, Global.p.Ae1) + Global.p.Be1, 8).Split(ChrW(Global.p.Ce1))
+                            n.i(rowIndex).Maximum = (Global.p.De1 * parts(0)) + (CInt(Global.p.Ee1) * parts(1)) + parts(2)
 
-                        A2().Maximum = n.i(rowIndex).Maximum
-                        durationFound = True
+                            A2().Maximum = n.i(rowIndex).Maximum
+                            durationFound = True
+                        Catch ex As Exception
+                        End Try
                     End If
                 Else
                     If InStr(line, Global.p.Fe1) <> 0 Then
-                        Dim parts As Object() = Mid(line, InStr(line, Global.p.Ge1) + 5, 8).Split(ChrW(Global.p.He1))
-                        n.i(rowIndex).Value = (Global.p.Ie1 * parts(0)) + (CInt(Global.p.Je1) * parts(1)) + parts(2)
-                        If selectedName = ano Then
-                            A2().Value = n.i(rowIndex).Value
-                        End If
+                        ' A position that is no time is skipped; the bar keeps its last value.
+                        Try
+                            Dim parts As Object() = Mid(line, InStr(line, Global.p.Ge1) + 5, 8).Split(ChrW(Global.p.He1))
+                            n.i(rowIndex).Value = (Global.p.Ie1 * parts(0)) + (CInt(Global.p.Je1) * parts(1)) + parts(2)
+                            If selectedName = ano Then
+                                A2().Value = n.i(rowIndex).Value
+                            End If
+                        Catch ex As Exception
+                        End Try
                     End If
                 End If
 
             End While
             n.l(rowIndex).Text = Global.p.Ke1
+            downloader.Dispose()
 
-
+        Else
+            ' Untracked, nothing reads standard error either, so it is drained unread.
+            reader.BaseStream.CopyToAsync(Stream.Null)
         End If
     End Sub
 End Class

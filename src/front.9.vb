@@ -124,6 +124,8 @@ Partial Public Class front
 
 
             If procCount = baseCount + 1 Then
+                ' This branch reads only standard error; standard output is drained unread.
+                reader.BaseStream.CopyToAsync(IO.Stream.Null)
                 Dim i2 As Byte
                 For i2 = 0 To CByte(procCount - 1)
 
@@ -215,7 +217,10 @@ Partial Public Class front
                 Catch ex As Exception
                     Console.WriteLine(p.wg1)
                 End Try
+                topProcess1.Dispose()
             Else
+                ' This branch reads only standard output; standard error is drained unread.
+                reader2.BaseStream.CopyToAsync(IO.Stream.Null)
                 If title = p.xg1 Then
                     AddDownload(n.p, K2.Text, topProcess1.Id, p.yg1)
                 Else

@@ -297,6 +297,25 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub ThePickersSmallestChoiceSkipsAnOptionWithoutANumber()
+        RuntimeState.N = PickerItems("first", "second")
+        For Each item In RuntimeState.N
+            CType(item(MessageTexts.eva), Newtonsoft.Json.Linq.JArray).Add(New Newtonsoft.Json.Linq.JObject From {{MessageTexts.evb, MessageTexts.Jz2}, {MessageTexts.QA2, MessageTexts.Jz2}, {AppConstants.h1, "audio"}})
+        Next
+        Dim picker = Global.down.My.MyProject.Forms.j
+        Dim failure As Exception = Nothing
+        Dim chosen As List(Of Object) = Nothing
+        WhileOpen(Sub() picker.ShowDialog(),
+                  Sub()
+                      failure = Record.Exception(Sub() picker.ComboBox1.SelectedItem = MessageTexts.CA2)
+                      chosen = picker.Panel1.Controls.OfType(Of GroupBox)().Select(Function(row) row.Controls.OfType(Of ComboBox)().Single().SelectedItem).ToList()
+                      picker.Close()
+                  End Sub)
+        Assert.Null(failure)
+        Assert.Equal({"480", "480"}, chosen.Select(Function(item) CStr(item)))
+    End Sub
+
+    <Fact>
     Public Sub TheEditedTitleLandsOnTheMainWindowsTitleLabel()
         Dim main = MainWindow()
         main.K2.Text = "first title"

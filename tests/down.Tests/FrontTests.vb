@@ -76,6 +76,11 @@ Public Class FrontTests
             ClickLink(main.VideoLinkLabel)
             Assert.True(main.HistoryPanel.Visible)
             Assert.False(main.ListPanel.Visible)
+            ' From the third click on the notice is fetched; a failed fetch keeps the window going.
+            ClickLink(main.VideoLinkLabel)
+            ClickLink(main.VideoLinkLabel)
+            Application.DoEvents()
+            Assert.True(main.HistoryPanel.Visible)
         Finally
             main.Close()
         End Try
@@ -124,6 +129,36 @@ Public Class FrontTests
             Assert.Equal(Hidden("MergeStart"), main.A1.Text)
         Finally
             running.Kill()
+            main.Close()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A joined row's worker (through S, as AddDownload joins it) and a fetched row's worker (dirgetvoid,
+    ''' as the fetch paths swap it in) finish their rows on the window's thread, with the cross-thread
+    ''' check left on.
+    ''' </summary>
+    <Fact>
+    Public Sub RowWorkersFinishTheirRowsOnTheWindowsThread()
+        Dim main = Shown()
+        Dim saved = Control.CheckForIllegalCrossThreadCalls
+        Control.CheckForIllegalCrossThreadCalls = True
+        Try
+            Dim joined = n.p
+            main.AddDownload(joined, "joined", -1, "tag")
+            Dim settings As New Newtonsoft.Json.Linq.JObject From {{p.tW, New Newtonsoft.Json.Linq.JObject From {{p.uW, False}}}}
+            n.o(joined).RunWorkerAsync(New aaq With {.apz = "joined", .aqa = joined, .aqb = settings, .aqe = "0", .aqf = 0})
+            Dim fetched = n.p
+            main.AddDownload(fetched, "fetched", Integer.MaxValue, "tag")
+            Dim doWork = GetType(ComponentModel.BackgroundWorker).GetEvent("DoWork")
+            doWork.RemoveEventHandler(n.o(fetched), [Delegate].CreateDelegate(GetType(ComponentModel.DoWorkEventHandler), main, "S"))
+            doWork.AddEventHandler(n.o(fetched), [Delegate].CreateDelegate(GetType(ComponentModel.DoWorkEventHandler), main, "dirgetvoid"))
+            n.o(fetched).RunWorkerAsync(New aaq With {.apz = "fetched", .aqa = fetched})
+            Assert.True(Eventually(Function() n.l(joined).Text = p.UW AndAlso n.i(joined).Value = n.i(joined).Maximum))
+            Assert.True(Eventually(Function() n.i(fetched).Value = n.i(fetched).Maximum))
+            Assert.True(Control.CheckForIllegalCrossThreadCalls)
+        Finally
+            Control.CheckForIllegalCrossThreadCalls = saved
             main.Close()
         End Try
     End Sub

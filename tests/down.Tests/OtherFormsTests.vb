@@ -113,11 +113,11 @@ Public Class OtherFormsTests
 
     ''' <summary>
     ''' The merge button, with a file in the list and an output name: it takes the download folder from
-    ''' the settings, writes the tool's list file there and removes it once the (hidden) tool is done,
-    ''' and shows the done state.
+    ''' the settings and writes the tool's list file there; the (hidden) tool can't start, which is
+    ''' shown, and the button and list file go back to how they were.
     ''' </summary>
     <Fact>
-    Public Sub Form4MergeRunsThroughToDone()
+    Public Sub Form4MergeThatCannotStartSaysSoAndResets()
         Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName & "/"
         Dim media = folder & "part1.bin"
         File.WriteAllBytes(media, New Byte(1023) {})
@@ -134,9 +134,10 @@ Public Class OtherFormsTests
                     form.TextBox1.Text = "joined"
                     form.Button4.Text = down.UiText.TG
                     Dim dialogs = Answering(Sub() form.Button4.PerformClick())
-                    Assert.Empty(dialogs)
+                    Assert.Single(dialogs)
+                    Assert.StartsWith(down.UiText.EG, dialogs(0))
                     Assert.Equal(folder, form.Label10.Text)
-                    Assert.Equal(down.AppConstants.A, form.Button4.Text)
+                    Assert.Equal(down.UiText.ZG, form.Button4.Text)
                     Assert.False(File.Exists(folder & down.AppConstants.ceb))
                 Finally
                     form.Close()

@@ -120,6 +120,12 @@ Public Class ServicesTests
     End Sub
 
     <Fact>
+    Public Sub FetchMediaInfoNamesAnUnnamedKindAfterTheAddress()
+        Dim info = DownloadService.FetchMediaInfo("http://127.0.0.1:9/dir/clip", kind:=MessageTexts.eO2, pageText:="# no entries")
+        Assert.Contains(MessageTexts.fO2, CStr(info(AppConstants.Q)))
+    End Sub
+
+    <Fact>
     Public Sub CheckDownloadStatusQueuesTheEntryWhenThePageFails()
         Assert.Equal(2, DownloadService.CheckDownloadStatus("name", "http://127.0.0.1:9/none"))
     End Sub
