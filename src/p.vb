@@ -819,13 +819,13 @@ Namespace Global
         Public Const tX As String = "10"
         Public Const ty As String = NameOf(ty)
         Public Const Tz As String = "80"
-        Public Const u01 As String = NameOf(u01)
+        Public Const u01 As String = "0"
         Public Const u11 As String = NameOf(u11)
         Public Const UA As String = NameOf(UA)
         Public Const uB As String = NameOf(uB)
         Public Const uC As String = NameOf(uC)
         Public Const uD As String = "0"
-        Public Const Ud1 As String = NameOf(Ud1)
+        Public Const Ud1 As String = "0"
         Public Const uE As String = NameOf(uE)
         Public Const ue1 As String = "100"
         Public Const uF As String = NameOf(uF)

@@ -125,10 +125,38 @@ Public Class ServicesTests
         Assert.Contains(MessageTexts.fO2, CStr(info(AppConstants.Q)))
     End Sub
 
+    ''' <summary>
+    ''' The queued entry's download (an Async Sub) stops at the downloader, whose name is hidden; that
+    ''' failure reaches the context the call ran in, caught here.
+    ''' </summary>
     <Fact>
     Public Sub CheckDownloadStatusQueuesTheEntryWhenThePageFails()
-        Assert.Equal(2, DownloadService.CheckDownloadStatus("name", "http://127.0.0.1:9/none"))
+        ' The main window, which takes the entry, exists first: making a window puts the window
+        ' system's own context in place.
+        Assert.NotNull(Global.down.My.MyProject.Forms.d)
+        Dim context As New CatchingContext()
+        Dim saved = Threading.SynchronizationContext.Current
+        Threading.SynchronizationContext.SetSynchronizationContext(context)
+        Try
+            Assert.Equal(2, DownloadService.CheckDownloadStatus("name", "http://127.0.0.1:9/none"))
+        Finally
+            Threading.SynchronizationContext.SetSynchronizationContext(saved)
+        End Try
+        Assert.IsType(Of ComponentModel.Win32Exception)(context.Failures.Single())
     End Sub
+
+    Private NotInheritable Class CatchingContext
+        Inherits Threading.SynchronizationContext
+        Public ReadOnly Failures As New List(Of Exception)
+
+        Public Overrides Sub Post(callback As Threading.SendOrPostCallback, state As Object)
+            Try
+                callback(state)
+            Catch ex As Exception
+                Failures.Add(ex)
+            End Try
+        End Sub
+    End Class
 
     <Fact>
     Public Sub DownloadPlaylistFromTextAddsARow()
