@@ -52,7 +52,7 @@ Friend NotInheritable Class acz
     ''' shows it for three levels the same way).
     ''' </summary>
     Public Shared Sub w()
-        My.Forms.acf.Show()
+        My.Forms.DownloadNotice.Show()
     End Sub
 
     ''' <summary>
@@ -142,7 +142,7 @@ Friend NotInheritable Class acs
             Return RuntimeState.OsName
         End Get
     End Property
-    ' The account level (front.3's StartDownload compares n.axn, the same value, with three levels).
+    ' The account level (front.3's StartDownload compares FrontState.AccountLevel, the same value, with three levels).
     Public Shared ReadOnly Property cid As String
         Get
             Return RuntimeState.m_level
@@ -173,22 +173,22 @@ End Class
 Friend NotInheritable Class Main
     Public Shared ReadOnly Property Label14 As Label
         Get
-            Return My.Forms.d.ChangesLabel
+            Return My.Forms.front.ChangesLabel
         End Get
     End Property
     Public Shared ReadOnly Property Label39 As Label
         Get
-            Return My.Forms.d.VersionLabel
+            Return My.Forms.front.VersionLabel
         End Get
     End Property
     Public Shared ReadOnly Property Timer1 As Timer
         Get
-            Return My.Forms.d.Timer7
+            Return My.Forms.front.Timer7
         End Get
     End Property
     Public Shared ReadOnly Property ComboBox1 As ComboBox
         Get
-            Return My.Forms.d.QualityComboBox
+            Return My.Forms.front.QualityComboBox
         End Get
     End Property
 End Class

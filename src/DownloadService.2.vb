@@ -88,7 +88,7 @@ Partial Module DownloadService
             Return False
         End Try
         Dim i3 As Integer = RuntimeState.cfq
-        My.Forms.d.AddDownload(i3, path, 0L, MessageTexts.fam)
+        My.Forms.front.AddDownload(i3, path, 0L, MessageTexts.fam)
         Try
             ' With no segments this is -1; any exception from setting it is ignored.
             RuntimeState.cfk(i3).Maximum = url1s.Count - 1
@@ -400,7 +400,7 @@ Partial Module DownloadService
             flv1 = wc.DownloadString(url)
         Catch ex As Exception
             RecordEventAsync(AppConstants.cdk, MessageTexts.rO2, False, MessageTexts.sO2)
-            My.Forms.d.QueueEntry(name, url, type, String.Format(MessageTexts.tO2, flv), False, chks, cook, ref, exts, MessageTexts.uO2)
+            My.Forms.front.QueueEntry(name, url, type, String.Format(MessageTexts.tO2, flv), False, chks, cook, ref, exts, MessageTexts.uO2)
             Return 2
 
         End Try
@@ -410,13 +410,13 @@ Partial Module DownloadService
                 StartFailureReport(name, url, type, flv, flv1, chks, cook, ref, exts)
             Else
                 MsgBox(MessageTexts.yO2, CType(MessageTexts.zO2, MsgBoxStyle), MessageTexts.AO2)
-                My.Forms.d.QueueEntry(name, url, type, flv, False, chks, cook, ref, exts, MessageTexts.BO2)
+                My.Forms.front.QueueEntry(name, url, type, flv, False, chks, cook, ref, exts, MessageTexts.BO2)
             End If
             Return 1
         End If
 
         RecordEventAsync(AppConstants.cdk, String.Format(MessageTexts.CO2, chks, name), False, MessageTexts.DO2)
-        My.Forms.d.QueueEntry(name, url, type, flv, False, chks, cook, ref, exts, MessageTexts.EO2)
+        My.Forms.front.QueueEntry(name, url, type, flv, False, chks, cook, ref, exts, MessageTexts.EO2)
 
         Return 0
 

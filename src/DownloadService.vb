@@ -285,18 +285,18 @@ Partial Module DownloadService
                         ' Either limit shows the warning. For example, 50 GB free of 1000 GB gives
                         ' a ratio of 0.05.
                         If driver.AvailableFreeSpace <= MessageTexts.AL2 OrElse CDbl(driver.AvailableFreeSpace / driver.TotalSize) <= MessageTexts.BL2 Then
-                            My.MyForms.GetFormInstances().d().HistoryNoteLabel.Visible = True
+                            My.Forms.front.HistoryNoteLabel.Visible = True
 
                         Else
-                            My.MyForms.GetFormInstances().d().HistoryNoteLabel.Visible = False
+                            My.Forms.front.HistoryNoteLabel.Visible = False
 
                         End If
                         ' Checked after the space test, so a format match shows the label and sets
                         ' its text whatever the free space.
                         If driver.DriveFormat = MessageTexts.CL2 Then
-                            My.MyForms.GetFormInstances().d().HistoryNoteLabel.Visible = True
+                            My.Forms.front.HistoryNoteLabel.Visible = True
 
-                            My.MyForms.GetFormInstances().d().HistoryNoteLabel.Text = MessageTexts.DL2
+                            My.Forms.front.HistoryNoteLabel.Text = MessageTexts.DL2
 
                         End If
 
@@ -734,7 +734,7 @@ Partial Module DownloadService
     ''' </summary>
     Public Sub StartFailureReport(name As String, url As String, type As String, flv As String, pageText As String, chks As String, cook As String, ref As String, exts As String)
         RecordEventAsync(AppConstants.cdk, pageText, True, name)
-        My.Forms.d.QueueEntry(name, url, type, flv, False, chks, cook, ref, exts, MessageTexts.BO2)
+        My.Forms.front.QueueEntry(name, url, type, flv, False, chks, cook, ref, exts, MessageTexts.BO2)
     End Sub
 
 End Module

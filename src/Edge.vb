@@ -297,9 +297,9 @@ Partial Class Edge
     ''' </summary>
     Private Sub Edge_Load(sender As Object, e As EventArgs) Handles Me.Load
         If RuntimeState.ForbidDownloadLog = False Then
-            My.Forms.d.g3.Enabled = False
-            My.Forms.d.Timer4.Enabled = False
-            My.Forms.d.Timer5.Enabled = False
+            My.Forms.front.DownloadTimer.Enabled = False
+            My.Forms.front.Timer4.Enabled = False
+            My.Forms.front.Timer5.Enabled = False
         End If
         LastLoadTime = DownloadService.UnixSecondsNow()
     End Sub
@@ -333,7 +333,7 @@ Partial Class Edge
         ' If LastProc was never set, the error is caught and closing goes on.
         Try
             If LastProc.HasExited Then
-                My.Forms.d.ProcessInput(LastProc.Id)
+                My.Forms.front.ProcessInput(LastProc.Id)
             End If
         Catch ex As Exception
         End Try

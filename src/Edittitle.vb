@@ -9,7 +9,7 @@ Public Class Edittitle
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        My.Forms.MainForm.K2.Text = Titletext.Text
+        My.Forms.front.ContentTitleLabel.Text = Titletext.Text
         Me.Close()
 
     End Sub
@@ -34,7 +34,7 @@ Public Class Edittitle
     ''' </summary>
     Private Sub Edittitle_HandleCreated(sender As Object, e As EventArgs) Handles Me.HandleCreated
         If RuntimeState.darkMode Then
-            My.Forms.MainForm.applyDarkMode(Me.Handle, Me.Controls)
+            My.Forms.front.applyDarkMode(Me.Handle, Me.Controls)
         End If
     End Sub
 End Class

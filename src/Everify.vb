@@ -4,8 +4,8 @@ Public Class Everify
     Dim ok As Boolean = False
     Private Sub Everify_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.Focus()
-        ' MainForm stays disabled until verification succeeds.
-        My.Forms.MainForm.Enabled = False
+        ' The main window stays disabled until verification succeeds.
+        My.Forms.front.Enabled = False
         If hash <> "" Then
             Me.Text = "?v=" + hash
         End If
@@ -34,15 +34,15 @@ Public Class Everify
         getver.Headers.Add(Net.HttpRequestHeader.UserAgent, userAgent)
         getver.Headers.Add(Net.HttpRequestHeader.Referer, acript)
         Dim verifystring = getver.DownloadString(updatecheck & splitKey & accountKey + ".cc&hash=" & TextBox1.Text)
-        ' Only an exact "Success" reply unlocks MainForm. Any other text keeps the dialog open.
+        ' Only an exact "Success" reply unlocks the main window. Any other text keeps the dialog open.
         If verifystring = "Success" Then
-            My.Forms.MainForm.Enabled = True
+            My.Forms.front.Enabled = True
             ' ok must be set before Me.Close, or the Closing handler would cancel this close and
             ' ask the user to confirm.
             ok = True
             MsgBox("인증 성공")
             authHash = ""
-            My.Forms.MainForm.IdLabel.Text = "내 정보"
+            My.Forms.front.IdLabel.Text = "내 정보"
             Me.Close()
         Else
             MsgBox("인증 실패", MsgBoxStyle.Information)

@@ -19,8 +19,8 @@ Module FileUtils
             If cachedConfigText = MessageTexts.eqo Then
                 DownloadService.RecordEventAsync(MessageTexts.eqp, MessageTexts.eqq, False, MessageTexts.eqr)
                 MsgBox(MessageTexts.eqs)
-                My.Forms.e.Visible = False
-                My.Forms.e.ShowDialog()
+                My.Forms.Closeinfo.Visible = False
+                My.Forms.Closeinfo.ShowDialog()
                 End
             Else
                 DownloadService.RecordEventAsync(MessageTexts.eqt, MessageTexts.equ, False, MessageTexts.eqv)
@@ -34,8 +34,8 @@ Module FileUtils
         Catch ex As Exception
             DownloadService.RecordEventAsync(MessageTexts.eqw, MessageTexts.eqx, False, MessageTexts.ao2)
             MsgBox(MessageTexts.bo2)
-            My.Forms.e.Visible = False
-            My.Forms.e.ShowDialog()
+            My.Forms.Closeinfo.Visible = False
+            My.Forms.Closeinfo.ShowDialog()
             End
         End Try
         Return config
@@ -96,13 +96,13 @@ Module FileUtils
                 RuntimeState.h1 = True
                 DownloadService.RecordEventAsync(methodName, MessageTexts.uo2, False, MessageTexts.vo2)
                 MsgBox(MessageTexts.wo2, MessageTexts.xo2, MessageTexts.yo2)
-                DownloadService.ForceExit(My.Forms.d)
+                DownloadService.ForceExit(My.Forms.front)
             ElseIf InStr(ex.Message, MessageTexts.zo2) <> 0 Then
                 DownloadService.RecordEventAsync(methodName, MessageTexts.Ao2, False, MessageTexts.Bo2)
                 If showMessage = True Then
                     MsgBox(MessageTexts.Co2, MessageTexts.Do2, MessageTexts.Eo2)
                 End If
-                DownloadService.ForceExit(My.Forms.d)
+                DownloadService.ForceExit(My.Forms.front)
             ElseIf InStr(ex.Message, MessageTexts.Fo2) <> 0 Then
                 DownloadService.RecordEventAsync(methodName, MessageTexts.Go2, False, MessageTexts.Ho2)
                 If showMessage = True Then
@@ -165,17 +165,17 @@ Module FileUtils
                     MsgBox(ex.Message + MessageTexts.Qp2, MessageTexts.Rp2, MessageTexts.Sp2)
                 End If
             End If
-            ' Once silent failures pass this limit, form bwa is shown modally and End stops the
+            ' Once silent failures pass this limit, Closeinfo is shown modally and End stops the
             ' process. Close and ShowDialog each swallow their own errors, so End runs even if the
             ' dialog cannot open.
             If directoryErrorCount > MessageTexts.Tp2 Then
-                My.Forms.bwa.Visible = False
+                My.Forms.Closeinfo.Visible = False
                 Try
-                    My.Forms.bwa.Close()
+                    My.Forms.Closeinfo.Close()
                 Catch ex2 As Exception
                 End Try
                 Try
-                    My.Forms.bwa.ShowDialog()
+                    My.Forms.Closeinfo.ShowDialog()
                 Catch ex2 As Exception
                 End Try
                 End
@@ -274,7 +274,7 @@ Module FileUtils
                 RuntimeState.h1 = True
                 DownloadService.RecordEventAsync(methodName, MessageTexts.Zp2, False, MessageTexts.eri)
                 MsgBox(MessageTexts.erj, MessageTexts.erk, MessageTexts.erl)
-                DownloadService.ForceExit(My.Forms.d)
+                DownloadService.ForceExit(My.Forms.front)
             ElseIf InStr(ex.Message, MessageTexts.erm) <> 0 Then
                 DownloadService.RecordEventAsync(methodName, MessageTexts.ern, False, MessageTexts.ero)
                 If showMessage = True Then
@@ -300,7 +300,7 @@ Module FileUtils
                 If showMessage = True Then
                     MsgBox(MessageTexts.sq2, MessageTexts.tq2, MessageTexts.uq2)
                 End If
-                DownloadService.ForceExit(My.Forms.d)
+                DownloadService.ForceExit(My.Forms.front)
             ElseIf InStr(ex.Message, MessageTexts.vq2) <> 0 Then
                 DownloadService.RecordEventAsync(methodName, MessageTexts.wq2, False, MessageTexts.xq2)
                 If showMessage = True Then
@@ -368,10 +368,10 @@ Module FileUtils
                     MsgBox(ex.Message + MessageTexts.Br2, MessageTexts.Cr2, MessageTexts.Dr2)
                 End If
             End If
-            ' After too many silent failures, form bwa is shown modally and End terminates the
+            ' After too many silent failures, Closeinfo is shown modally and End terminates the
             ' process, so the Return below is never reached.
             If writeErrorCount > MessageTexts.Er2 Then
-                My.Forms.bwa.ShowDialog()
+                My.Forms.Closeinfo.ShowDialog()
                 End
             End If
             Return False

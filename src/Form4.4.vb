@@ -261,7 +261,7 @@ Partial Public Class Form4
             Button4.Text = AppConstants.A
         ElseIf Button4.Text = AppConstants.E Then
             Try
-                My.Forms.d.SendCtrlC(_downloadProcess)
+                My.Forms.front.SendCtrlC(_downloadProcess)
             Catch ex As Exception
 
             End Try

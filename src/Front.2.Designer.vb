@@ -13,8 +13,8 @@ Partial Class front
         Me.StatusLinePanel = New System.Windows.Forms.Panel()
         Me.StatusLabel = New System.Windows.Forms.Label()
         Me.ProgressLabel = New System.Windows.Forms.Label()
-        Me.A2 = New System.Windows.Forms.ProgressBar()
-        Me.A1 = New System.Windows.Forms.Button()
+        Me.DownloadProgressBar = New System.Windows.Forms.ProgressBar()
+        Me.ActionButton = New System.Windows.Forms.Button()
         Me.TopPanel = New System.Windows.Forms.Panel()
         Me.TopLinkLabel = New System.Windows.Forms.LinkLabel()
         Me.IconPictureBox = New System.Windows.Forms.PictureBox()
@@ -40,10 +40,10 @@ Partial Class front
         Me.UpdateLinkLabel = New System.Windows.Forms.LinkLabel()
         Me.ProgressPanel = New System.Windows.Forms.Panel()
         Me.OptionsPanel = New System.Windows.Forms.Panel()
-        Me.G2 = New System.Windows.Forms.PictureBox()
+        Me.PreviewPictureBox = New System.Windows.Forms.PictureBox()
         Me.QualityPanel = New System.Windows.Forms.Panel()
         Me.NoticeLabel = New System.Windows.Forms.Label()
-        Me.Y2 = New System.Windows.Forms.Panel()
+        Me.RangePanel = New System.Windows.Forms.Panel()
         Me.RangeNumericUpDown1 = New System.Windows.Forms.NumericUpDown()
         Me.RangeNumericUpDown2 = New System.Windows.Forms.NumericUpDown()
         Me.RangeNumericUpDown3 = New System.Windows.Forms.NumericUpDown()
@@ -53,22 +53,22 @@ Partial Class front
         Me.RangeLabel = New System.Windows.Forms.Label()
         Me.RangeTitleLabel = New System.Windows.Forms.Label()
         Me.QualityComboBox = New System.Windows.Forms.ComboBox()
-        Me.S2 = New System.Windows.Forms.Label()
+        Me.ResolutionLabel = New System.Windows.Forms.Label()
         Me.OptionTitleLabel1 = New System.Windows.Forms.Label()
-        Me.U2 = New System.Windows.Forms.Label()
-        Me.W2 = New System.Windows.Forms.Label()
+        Me.ViewCountLabel = New System.Windows.Forms.Label()
+        Me.CategoryLabel = New System.Windows.Forms.Label()
         Me.OptionTitleLabel2 = New System.Windows.Forms.Label()
         Me.SavePanel = New System.Windows.Forms.Panel()
         Me.SaveCheckBox = New System.Windows.Forms.CheckBox()
         Me.SaveLinkLabel = New System.Windows.Forms.LinkLabel()
         Me.OpenFolderLinkLabel = New System.Windows.Forms.LinkLabel()
         Me.FolderPictureBox = New System.Windows.Forms.PictureBox()
-        Me.K2 = New System.Windows.Forms.Label()
+        Me.ContentTitleLabel = New System.Windows.Forms.Label()
         Me.SaveTitleLabel1 = New System.Windows.Forms.Label()
         Me.SaveLabel2 = New System.Windows.Forms.Label()
         Me.SaveTitleLabel2 = New System.Windows.Forms.Label()
-        Me.g3 = New System.Windows.Forms.Timer(Me.components)
-        Me.i3 = New System.Windows.Forms.Timer(Me.components)
+        Me.DownloadTimer = New System.Windows.Forms.Timer(Me.components)
+        Me.ElapsedTimer = New System.Windows.Forms.Timer(Me.components)
         Me.SamplePanel = New System.Windows.Forms.Panel()
         Me.SampleCheckBox = New System.Windows.Forms.CheckBox()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
@@ -99,9 +99,9 @@ Partial Class front
         Me.SideMenuPanel.SuspendLayout()
         Me.ProgressPanel.SuspendLayout()
         Me.OptionsPanel.SuspendLayout()
-        CType(Me.G2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PreviewPictureBox, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.QualityPanel.SuspendLayout()
-        Me.Y2.SuspendLayout()
+        Me.RangePanel.SuspendLayout()
         CType(Me.RangeNumericUpDown1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.RangeNumericUpDown2, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.RangeNumericUpDown3, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -173,19 +173,19 @@ Partial Class front
         '
         'DownloadProgressBar
         '
-        Me.A2.Location = New System.Drawing.Point(CInt(DesignValues.DownloadProgressBarX), 6)
-        Me.A2.Name = DesignValues.DownloadProgressBarName
-        Me.A2.Size = New System.Drawing.Size(DesignValues.DownloadProgressBarWidth, CInt(DesignValues.DownloadProgressBarHeight))
-        Me.A2.TabIndex = CInt(DesignValues.DownloadProgressBarTabIndex)
+        Me.DownloadProgressBar.Location = New System.Drawing.Point(CInt(DesignValues.DownloadProgressBarX), 6)
+        Me.DownloadProgressBar.Name = DesignValues.DownloadProgressBarName
+        Me.DownloadProgressBar.Size = New System.Drawing.Size(DesignValues.DownloadProgressBarWidth, CInt(DesignValues.DownloadProgressBarHeight))
+        Me.DownloadProgressBar.TabIndex = CInt(DesignValues.DownloadProgressBarTabIndex)
         '
         'ActionButton
         '
-        Me.A1.Location = New System.Drawing.Point(DesignValues.ActionButtonX, 1)
-        Me.A1.Name = DesignValues.ActionButtonName
-        Me.A1.Size = New System.Drawing.Size(CInt(DesignValues.ActionButtonWidth), CInt(DesignValues.ActionButtonHeight))
-        Me.A1.TabIndex = CInt(DesignValues.ActionButtonTabIndex)
-        Me.A1.Text = DesignValues.ActionButtonText
-        Me.A1.UseVisualStyleBackColor = True
+        Me.ActionButton.Location = New System.Drawing.Point(DesignValues.ActionButtonX, 1)
+        Me.ActionButton.Name = DesignValues.ActionButtonName
+        Me.ActionButton.Size = New System.Drawing.Size(CInt(DesignValues.ActionButtonWidth), CInt(DesignValues.ActionButtonHeight))
+        Me.ActionButton.TabIndex = CInt(DesignValues.ActionButtonTabIndex)
+        Me.ActionButton.Text = DesignValues.ActionButtonText
+        Me.ActionButton.UseVisualStyleBackColor = True
         '
         'TopPanel
         '
@@ -504,8 +504,8 @@ Partial Class front
         '
         'ProgressPanel
         '
-        Me.ProgressPanel.Controls.Add(Me.A2)
-        Me.ProgressPanel.Controls.Add(Me.A1)
+        Me.ProgressPanel.Controls.Add(Me.DownloadProgressBar)
+        Me.ProgressPanel.Controls.Add(Me.ActionButton)
         Me.ProgressPanel.Controls.Add(Me.ProgressLabel)
         Me.ProgressPanel.Location = New System.Drawing.Point(0, DesignValues.ProgressPanelY)
         Me.ProgressPanel.Name = DesignValues.ProgressPanelName
@@ -516,7 +516,7 @@ Partial Class front
         '
         Me.OptionsPanel.BackColor = System.Drawing.Color.White
         Me.OptionsPanel.Controls.Add(Me.ProgressPanel)
-        Me.OptionsPanel.Controls.Add(Me.G2)
+        Me.OptionsPanel.Controls.Add(Me.PreviewPictureBox)
         Me.OptionsPanel.Controls.Add(Me.QualityPanel)
         Me.OptionsPanel.Controls.Add(Me.SavePanel)
         Me.OptionsPanel.Location = New System.Drawing.Point(CInt(DesignValues.OptionsPanelX), CInt(DesignValues.OptionsPanelY))
@@ -527,28 +527,28 @@ Partial Class front
         '
         'PreviewPictureBox
         '
-        Me.G2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.G2.ErrorImage = Nothing
-        Me.G2.InitialImage = Nothing
-        Me.G2.Location = New System.Drawing.Point(6, CInt(DesignValues.PreviewPictureBoxY))
-        Me.G2.MaximumSize = New System.Drawing.Size(DesignValues.PreviewPictureBoxMaxWidth, DesignValues.PreviewPictureBoxMaxHeight)
-        Me.G2.MinimumSize = New System.Drawing.Size(DesignValues.PreviewPictureBoxMinWidth, CInt(DesignValues.PreviewPictureBoxMinHeight))
-        Me.G2.Name = DesignValues.PreviewPictureBoxName
-        Me.G2.Size = New System.Drawing.Size(DesignValues.PreviewPictureBoxWidth, CInt(DesignValues.PreviewPictureBoxHeight))
-        Me.G2.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
-        Me.G2.TabIndex = CInt(DesignValues.PreviewPictureBoxTabIndex)
-        Me.G2.TabStop = False
+        Me.PreviewPictureBox.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.PreviewPictureBox.ErrorImage = Nothing
+        Me.PreviewPictureBox.InitialImage = Nothing
+        Me.PreviewPictureBox.Location = New System.Drawing.Point(6, CInt(DesignValues.PreviewPictureBoxY))
+        Me.PreviewPictureBox.MaximumSize = New System.Drawing.Size(DesignValues.PreviewPictureBoxMaxWidth, DesignValues.PreviewPictureBoxMaxHeight)
+        Me.PreviewPictureBox.MinimumSize = New System.Drawing.Size(DesignValues.PreviewPictureBoxMinWidth, CInt(DesignValues.PreviewPictureBoxMinHeight))
+        Me.PreviewPictureBox.Name = DesignValues.PreviewPictureBoxName
+        Me.PreviewPictureBox.Size = New System.Drawing.Size(DesignValues.PreviewPictureBoxWidth, CInt(DesignValues.PreviewPictureBoxHeight))
+        Me.PreviewPictureBox.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.PreviewPictureBox.TabIndex = CInt(DesignValues.PreviewPictureBoxTabIndex)
+        Me.PreviewPictureBox.TabStop = False
         '
         'QualityPanel
         '
         Me.QualityPanel.BackColor = System.Drawing.Color.Transparent
         Me.QualityPanel.Controls.Add(Me.NoticeLabel)
-        Me.QualityPanel.Controls.Add(Me.Y2)
+        Me.QualityPanel.Controls.Add(Me.RangePanel)
         Me.QualityPanel.Controls.Add(Me.QualityComboBox)
-        Me.QualityPanel.Controls.Add(Me.S2)
+        Me.QualityPanel.Controls.Add(Me.ResolutionLabel)
         Me.QualityPanel.Controls.Add(Me.OptionTitleLabel1)
-        Me.QualityPanel.Controls.Add(Me.U2)
-        Me.QualityPanel.Controls.Add(Me.W2)
+        Me.QualityPanel.Controls.Add(Me.ViewCountLabel)
+        Me.QualityPanel.Controls.Add(Me.CategoryLabel)
         Me.QualityPanel.Controls.Add(Me.OptionTitleLabel2)
         Me.QualityPanel.Location = New System.Drawing.Point(6, CInt(DesignValues.QualityPanelY))
         Me.QualityPanel.Name = DesignValues.QualityPanelName
@@ -568,19 +568,19 @@ Partial Class front
         '
         'RangePanel
         '
-        Me.Y2.Controls.Add(Me.RangeNumericUpDown1)
-        Me.Y2.Controls.Add(Me.RangeNumericUpDown2)
-        Me.Y2.Controls.Add(Me.RangeNumericUpDown3)
-        Me.Y2.Controls.Add(Me.durationHours)
-        Me.Y2.Controls.Add(Me.durationMinutes)
-        Me.Y2.Controls.Add(Me.durationSeconds)
-        Me.Y2.Controls.Add(Me.RangeLabel)
-        Me.Y2.Controls.Add(Me.RangeTitleLabel)
-        Me.Y2.Location = New System.Drawing.Point(3, CInt(DesignValues.RangePanelY))
-        Me.Y2.Name = DesignValues.RangePanelName
-        Me.Y2.Size = New System.Drawing.Size(DesignValues.RangePanelWidth, CInt(DesignValues.RangePanelHeight))
-        Me.Y2.TabIndex = CInt(DesignValues.RangePanelTabIndex)
-        Me.Y2.Visible = False
+        Me.RangePanel.Controls.Add(Me.RangeNumericUpDown1)
+        Me.RangePanel.Controls.Add(Me.RangeNumericUpDown2)
+        Me.RangePanel.Controls.Add(Me.RangeNumericUpDown3)
+        Me.RangePanel.Controls.Add(Me.durationHours)
+        Me.RangePanel.Controls.Add(Me.durationMinutes)
+        Me.RangePanel.Controls.Add(Me.durationSeconds)
+        Me.RangePanel.Controls.Add(Me.RangeLabel)
+        Me.RangePanel.Controls.Add(Me.RangeTitleLabel)
+        Me.RangePanel.Location = New System.Drawing.Point(3, CInt(DesignValues.RangePanelY))
+        Me.RangePanel.Name = DesignValues.RangePanelName
+        Me.RangePanel.Size = New System.Drawing.Size(DesignValues.RangePanelWidth, CInt(DesignValues.RangePanelHeight))
+        Me.RangePanel.TabIndex = CInt(DesignValues.RangePanelTabIndex)
+        Me.RangePanel.Visible = False
         '
         'RangeNumericUpDown1
         '
@@ -668,15 +668,15 @@ Partial Class front
         '
         'OptionLabel1
         '
-        Me.S2.AutoSize = True
-        Me.S2.Font = New System.Drawing.Font(DesignValues.OptionLabel1FontName, DesignValues.OptionLabel1FontSize, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CByte(DesignValues.OptionLabel1FontCharset))
-        Me.S2.Location = New System.Drawing.Point(3, CInt(DesignValues.OptionLabel1Y))
-        Me.S2.Name = DesignValues.OptionLabel1Name
-        Me.S2.Size = New System.Drawing.Size(CInt(DesignValues.OptionLabel1Width), CInt(DesignValues.OptionLabel1Height))
-        Me.S2.TabIndex = CInt(DesignValues.OptionLabel1TabIndex)
-        Me.S2.Text = DesignValues.OptionLabel1Text
-        Me.S2.TextAlign = CType(CInt(DesignValues.OptionLabel1TextAlign), System.Drawing.ContentAlignment)
-        Me.ToolTip1.SetToolTip(Me.S2, DesignValues.OptionLabel1ToolTip)
+        Me.ResolutionLabel.AutoSize = True
+        Me.ResolutionLabel.Font = New System.Drawing.Font(DesignValues.OptionLabel1FontName, DesignValues.OptionLabel1FontSize, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CByte(DesignValues.OptionLabel1FontCharset))
+        Me.ResolutionLabel.Location = New System.Drawing.Point(3, CInt(DesignValues.OptionLabel1Y))
+        Me.ResolutionLabel.Name = DesignValues.OptionLabel1Name
+        Me.ResolutionLabel.Size = New System.Drawing.Size(CInt(DesignValues.OptionLabel1Width), CInt(DesignValues.OptionLabel1Height))
+        Me.ResolutionLabel.TabIndex = CInt(DesignValues.OptionLabel1TabIndex)
+        Me.ResolutionLabel.Text = DesignValues.OptionLabel1Text
+        Me.ResolutionLabel.TextAlign = CType(CInt(DesignValues.OptionLabel1TextAlign), System.Drawing.ContentAlignment)
+        Me.ToolTip1.SetToolTip(Me.ResolutionLabel, DesignValues.OptionLabel1ToolTip)
         '
         'OptionTitleLabel1
         '
@@ -690,22 +690,22 @@ Partial Class front
         '
         'OptionLabel2
         '
-        Me.U2.AutoSize = True
-        Me.U2.Location = New System.Drawing.Point(CInt(DesignValues.OptionLabel2X), CInt(DesignValues.OptionLabel2Y))
-        Me.U2.Name = DesignValues.OptionLabel2Name
-        Me.U2.Size = New System.Drawing.Size(CInt(DesignValues.OptionLabel2Width), CInt(DesignValues.OptionLabel2Height))
-        Me.U2.TabIndex = CInt(DesignValues.OptionLabel2TabIndex)
-        Me.U2.Text = DesignValues.OptionLabel2Text
+        Me.ViewCountLabel.AutoSize = True
+        Me.ViewCountLabel.Location = New System.Drawing.Point(CInt(DesignValues.OptionLabel2X), CInt(DesignValues.OptionLabel2Y))
+        Me.ViewCountLabel.Name = DesignValues.OptionLabel2Name
+        Me.ViewCountLabel.Size = New System.Drawing.Size(CInt(DesignValues.OptionLabel2Width), CInt(DesignValues.OptionLabel2Height))
+        Me.ViewCountLabel.TabIndex = CInt(DesignValues.OptionLabel2TabIndex)
+        Me.ViewCountLabel.Text = DesignValues.OptionLabel2Text
         '
         'OptionLabel3
         '
-        Me.W2.AutoSize = True
-        Me.W2.Font = New System.Drawing.Font(DesignValues.OptionLabel3FontName, DesignValues.OptionLabel3FontSize, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CByte(DesignValues.OptionLabel3FontCharset))
-        Me.W2.Location = New System.Drawing.Point(CInt(DesignValues.OptionLabel3X), CInt(DesignValues.OptionLabel3Y))
-        Me.W2.Name = DesignValues.OptionLabel3Name
-        Me.W2.Size = New System.Drawing.Size(CInt(DesignValues.OptionLabel3Width), CInt(DesignValues.OptionLabel3Height))
-        Me.W2.TabIndex = CInt(DesignValues.OptionLabel3TabIndex)
-        Me.W2.Text = DesignValues.OptionLabel3Text
+        Me.CategoryLabel.AutoSize = True
+        Me.CategoryLabel.Font = New System.Drawing.Font(DesignValues.OptionLabel3FontName, DesignValues.OptionLabel3FontSize, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CByte(DesignValues.OptionLabel3FontCharset))
+        Me.CategoryLabel.Location = New System.Drawing.Point(CInt(DesignValues.OptionLabel3X), CInt(DesignValues.OptionLabel3Y))
+        Me.CategoryLabel.Name = DesignValues.OptionLabel3Name
+        Me.CategoryLabel.Size = New System.Drawing.Size(CInt(DesignValues.OptionLabel3Width), CInt(DesignValues.OptionLabel3Height))
+        Me.CategoryLabel.TabIndex = CInt(DesignValues.OptionLabel3TabIndex)
+        Me.CategoryLabel.Text = DesignValues.OptionLabel3Text
         '
         'OptionTitleLabel2
         '
@@ -724,7 +724,7 @@ Partial Class front
         Me.SavePanel.Controls.Add(Me.SaveLinkLabel)
         Me.SavePanel.Controls.Add(Me.OpenFolderLinkLabel)
         Me.SavePanel.Controls.Add(Me.FolderPictureBox)
-        Me.SavePanel.Controls.Add(Me.K2)
+        Me.SavePanel.Controls.Add(Me.ContentTitleLabel)
         Me.SavePanel.Controls.Add(Me.SaveTitleLabel1)
         Me.SavePanel.Controls.Add(Me.SaveLabel2)
         Me.SavePanel.Controls.Add(Me.SaveTitleLabel2)
@@ -785,13 +785,13 @@ Partial Class front
         '
         'SaveLabel1
         '
-        Me.K2.AutoSize = True
-        Me.K2.Font = New System.Drawing.Font(DesignValues.SaveLabel1FontName, DesignValues.SaveLabel1FontSize, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CByte(DesignValues.SaveLabel1FontCharset))
-        Me.K2.Location = New System.Drawing.Point(CInt(DesignValues.SaveLabel1X), CInt(DesignValues.SaveLabel1Y))
-        Me.K2.Name = DesignValues.SaveLabel1Name
-        Me.K2.Size = New System.Drawing.Size(CInt(DesignValues.SaveLabel1Width), CInt(DesignValues.SaveLabel1Height))
-        Me.K2.TabIndex = CInt(DesignValues.SaveLabel1TabIndex)
-        Me.K2.Text = DesignValues.SaveLabel1Text
+        Me.ContentTitleLabel.AutoSize = True
+        Me.ContentTitleLabel.Font = New System.Drawing.Font(DesignValues.SaveLabel1FontName, DesignValues.SaveLabel1FontSize, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CByte(DesignValues.SaveLabel1FontCharset))
+        Me.ContentTitleLabel.Location = New System.Drawing.Point(CInt(DesignValues.SaveLabel1X), CInt(DesignValues.SaveLabel1Y))
+        Me.ContentTitleLabel.Name = DesignValues.SaveLabel1Name
+        Me.ContentTitleLabel.Size = New System.Drawing.Size(CInt(DesignValues.SaveLabel1Width), CInt(DesignValues.SaveLabel1Height))
+        Me.ContentTitleLabel.TabIndex = CInt(DesignValues.SaveLabel1TabIndex)
+        Me.ContentTitleLabel.Text = DesignValues.SaveLabel1Text
         '
         'SaveTitleLabel1
         '
@@ -825,11 +825,11 @@ Partial Class front
         '
         'Timer1
         '
-        Me.g3.Interval = DesignValues.Timer1Interval
+        Me.DownloadTimer.Interval = DesignValues.Timer1Interval
         '
         'Timer2
         '
-        Me.i3.Interval = DesignValues.Timer2Interval
+        Me.ElapsedTimer.Interval = DesignValues.Timer2Interval
         '
         'SamplePanel
         '
@@ -1038,11 +1038,11 @@ Partial Class front
         Me.ProgressPanel.ResumeLayout(False)
         Me.ProgressPanel.PerformLayout()
         Me.OptionsPanel.ResumeLayout(False)
-        CType(Me.G2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PreviewPictureBox, System.ComponentModel.ISupportInitialize).EndInit()
         Me.QualityPanel.ResumeLayout(False)
         Me.QualityPanel.PerformLayout()
-        Me.Y2.ResumeLayout(False)
-        Me.Y2.PerformLayout()
+        Me.RangePanel.ResumeLayout(False)
+        Me.RangePanel.PerformLayout()
         CType(Me.RangeNumericUpDown1, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.RangeNumericUpDown2, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.RangeNumericUpDown3, System.ComponentModel.ISupportInitialize).EndInit()

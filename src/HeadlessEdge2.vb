@@ -463,8 +463,8 @@ Public Class HeadlessEdge2
 
                 Dim my_arr1 As JArray = acs.O
 
-                My.Forms.j.Visible = False
-                My.Forms.j.ShowDialog()
+                My.Forms.Select_res.Visible = False
+                My.Forms.Select_res.ShowDialog()
 
                 If acs.P.Count > 0 Then
                     If myUtf8 Then

@@ -110,27 +110,27 @@ Public NotInheritable Class RuntimeState
     Public Shared cfo(-1) As Timer
     Public Shared ReadOnly Property cfk As ProgressBar()
         Get
-            Return Global.down.n.i
+            Return Global.down.FrontState.DownloadProgressBars
         End Get
     End Property
     Public Shared ReadOnly Property cfq As Integer
         Get
-            Return Global.down.n.p
+            Return Global.down.FrontState.DownloadCount
         End Get
     End Property
     Public Shared ReadOnly Property DownloadCount As Integer
         Get
-            Return Global.down.n.p
+            Return Global.down.FrontState.DownloadCount
         End Get
     End Property
     Public Shared ReadOnly Property DownloadStates As Label()
         Get
-            Return Global.down.n.l
+            Return Global.down.FrontState.DownloadStateLabels
         End Get
     End Property
     Public Shared ReadOnly Property DownloadGrids As Panel()
         Get
-            Return Global.down.n.h
+            Return Global.down.FrontState.DownloadPanels
         End Get
     End Property
 

@@ -72,7 +72,7 @@ Public Class Sett
 
         Catch ex As Exception
             MsgBox("환경 설정 파일을 읽는데 오류가 있습니다. 해당 현상을 막으려면 1.0.2 버전 이상의 프로그램으로 설정 파일을 만들어주세요. 프로그램을 종료합니다.")
-            My.Forms.ResetForm.ShowDialog()
+            My.Forms.Closeinfo.ShowDialog()
             Me.Close()
 
         End Try
@@ -230,9 +230,9 @@ Public Class Sett
             settings(AppConstants.SettingKey)(AppConstants.UiMsgKey) = CType(uimsg.Checked, Boolean)
             AppConstants.SettingLog.RecordEventAsync(MessageTexts.UiMsgChanged & CStr(uimsg.Checked), False, MessageTexts.SettingTitle)
             If uimsg.Checked Then
-                My.Forms.MainForm.ToolTip1.Active = False
+                My.Forms.front.ToolTip1.Active = False
             Else
-                My.Forms.MainForm.ToolTip1.Active = True
+                My.Forms.front.ToolTip1.Active = True
             End If
             Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
 
@@ -406,7 +406,7 @@ Public Class Sett
 
     Private Sub FFmpegNew_Click(sender As Object, e As EventArgs) Handles FFmpegNew.Click
         RuntimeState.ToolBusy = True
-        If My.Forms.NetworkForm.IsOnline() Then
+        If My.Forms.front.IsOnline() Then
             Dim client As Net.WebClient
             If RuntimeState.OsName = AppConstants.OsNameUnset Then
                 Try
@@ -601,7 +601,7 @@ Public Class Sett
 
     Private Sub Sett_HandleCreated(sender As Object, e As EventArgs) Handles MyBase.HandleCreated
         If RuntimeState.DarkMode Then
-            My.Forms.MainForm.ApplyDarkMode(Me.Handle, Me.Controls)
+            My.Forms.front.ApplyDarkMode(Me.Handle, Me.Controls)
 
         End If
     End Sub

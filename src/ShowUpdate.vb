@@ -21,7 +21,7 @@ Public Class ShowUpdate
     End Sub
 
     Private Sub UpdateButton2(sender As Object, e As EventArgs) Handles Button1.Click
-        My.Forms.MainForm.Updatecounter = 0
+        My.Forms.front.Updatecounter = 0
         Me.Close()
     End Sub
 
@@ -43,7 +43,7 @@ Public Class ShowUpdate
 
     Private Sub ShowUpdate_HandleCreated(sender As Object, e As EventArgs) Handles MyBase.HandleCreated
         If RuntimeState.UseWindowRegion Then
-            My.Forms.MainForm.SetWindowRgn(Me.Handle, Me.Controls)
+            My.Forms.front.SetWindowRgn(Me.Handle, Me.Controls)
         End If
     End Sub
 End Class

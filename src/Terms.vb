@@ -44,7 +44,7 @@ Public Class Terms
         MsgBox((DateTime.Now.ToString(AppConstants.DateTimeNow).Trim()) & MessageTexts.TermsAcceptedMessage, CType(MessageTexts.TermsAcceptedStyle, MsgBoxStyle), MessageTexts.TermsAcceptedTitle)
         ' The main form's default button is clicked only after this form has closed.
         Me.Close()
-        My.Forms.MainForm.A1.PerformClick()
+        My.Forms.front.ActionButton.PerformClick()
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click

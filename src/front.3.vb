@@ -17,27 +17,27 @@ Partial Public Class front
         Dim firstSetting As String = settings.SelectToken(p.Tw).SelectToken(p.Uw)
         Dim options As String = p.Vw
         If offset = 0 Then
-            If n.axn = p.Ww Or n.axn = p.Xw Or n.axn = p.Yw Or QualityComboBox.SelectedIndex = 1 Then
+            If FrontState.AccountLevel = p.Ww Or FrontState.AccountLevel = p.Xw Or FrontState.AccountLevel = p.Yw Or QualityComboBox.SelectedIndex = 1 Then
                 options = p.Zw
-                If n.axn = p.blm Or n.axn = p.bln Or n.axn = p.blo Then
-                    My.Forms.acf.Show()
-                    My.Forms.acf.G.Left = p.blp
-                    My.Forms.acf.Width = p.blq
-                    My.Forms.acf.C.Interval = p.blr
-                    My.Forms.acf.MessageLabel.Text = p.bls
+                If FrontState.AccountLevel = p.blm Or FrontState.AccountLevel = p.bln Or FrontState.AccountLevel = p.blo Then
+                    My.Forms.DownloadNotice.Show()
+                    My.Forms.DownloadNotice.MovingBar.Left = p.blp
+                    My.Forms.DownloadNotice.Width = p.blq
+                    My.Forms.DownloadNotice.CloseTimer.Interval = p.blr
+                    My.Forms.DownloadNotice.MessageLabel.Text = p.bls
                 End If
             End If
         Else
-            If n.axn = p.blt Then
-                ' An offset below p.blu is passed through ham. From p.blu upward, no time value is
+            If FrontState.AccountLevel = p.blt Then
+                ' An offset below p.blu is passed through FormatSeconds. From p.blu upward, no time value is
                 ' added.
                 If offset < p.blu Then
-                    If Y2.Visible Then options = p.blv & RangeNumericUpDown1.Value & p.ax & RangeNumericUpDown2.Value & p.bx & RangeNumericUpDown3.Value & p.cx & ham(offset) Else options = p.dx & ham(offset)
+                    If RangePanel.Visible Then options = p.blv & RangeNumericUpDown1.Value & p.ax & RangeNumericUpDown2.Value & p.bx & RangeNumericUpDown3.Value & p.cx & FormatSeconds(offset) Else options = p.dx & FormatSeconds(offset)
                 Else
-                    If Y2.Visible Then options = p.ex & RangeNumericUpDown1.Value & p.fx & RangeNumericUpDown2.Value & p.gx & RangeNumericUpDown3.Value & p.hx Else options = p.ix
+                    If RangePanel.Visible Then options = p.ex & RangeNumericUpDown1.Value & p.fx & RangeNumericUpDown2.Value & p.gx & RangeNumericUpDown3.Value & p.hx Else options = p.ix
                 End If
             Else
-                If Y2.Visible Then options = p.jx & RangeNumericUpDown1.Value & p.kx & RangeNumericUpDown2.Value & p.lx & RangeNumericUpDown3.Value & p.mx & ham(offset) Else options = p.nx & ham(offset)
+                If RangePanel.Visible Then options = p.jx & RangeNumericUpDown1.Value & p.kx & RangeNumericUpDown2.Value & p.lx & RangeNumericUpDown3.Value & p.mx & FormatSeconds(offset) Else options = p.nx & FormatSeconds(offset)
             End If
         End If
         ' The settings values are added only when the address contains p.ox and the settings flag
@@ -48,11 +48,11 @@ Partial Public Class front
         Dim startTime As String = DateTime.Now.ToString(p.zx)
         Dim secondSetting As String = settings.SelectToken(p.Ax).SelectToken(p.Bx).ToString
         If settings.SelectToken(p.Cx).SelectToken(p.Dx).ToString = p.Ex Then
-            engine.StartInfo.Arguments = QuoteArgument(address) & p.Gx & firstSetting & p.Hx & secondSetting & p.Ix & startTime & p.Jx & options & p.Lx & n.b & p.Ox
+            engine.StartInfo.Arguments = QuoteArgument(address) & p.Gx & firstSetting & p.Hx & secondSetting & p.Ix & startTime & p.Jx & options & p.Lx & FrontState.UserAgent & p.Ox
         Else
             ' This layout adds an item from form i's list, chosen by an index held in settings.
             ' CInt throws if that value is not numeric.
-            engine.StartInfo.Arguments = QuoteArgument(address) & p.Qx & firstSetting & p.Rx & secondSetting & p.Sx & startTime & My.Forms.i.ts.Items(CInt(settings.SelectToken(p.Tx).SelectToken(p.Ux).ToString)).ToString & p.Vx & options & p.Yx & n.b & p.blx
+            engine.StartInfo.Arguments = QuoteArgument(address) & p.Qx & firstSetting & p.Rx & secondSetting & p.Sx & startTime & My.Forms.Sett.ts.Items(CInt(settings.SelectToken(p.Tx).SelectToken(p.Ux).ToString)).ToString & p.Vx & options & p.Yx & FrontState.UserAgent & p.blx
         End If
         engine.StartInfo.CreateNoWindow = True
         ' Redirecting output requires UseShellExecute to be False. Otherwise Start throws.
@@ -106,7 +106,7 @@ Partial Public Class front
             loginSection(p.ly) = p.my
             loginSection(p.ny) = False
             File.WriteAllText(Application.StartupPath & p.oy, config.ToString)
-            My.Forms.g.Show()
+            My.Forms.Joinform.Show()
             Return p.py
         ElseIf InStr(line, p.qy) Then
             MsgBox(p.ry, p.sy)
@@ -143,7 +143,7 @@ Partial Public Class front
                             ' slot -1 means a new download entry. Otherwise the child PID replaces
                             ' the PID in the given slot.
                             If slot = -1 Then
-                                If title = p.Cy Then AddDownload(n.p, K2.Text, info.UniqueProcessId.ToString, tag) Else AddDownload(n.p, title, info.UniqueProcessId.ToString, tag)
+                                If title = p.Cy Then AddDownload(FrontState.DownloadCount, ContentTitleLabel.Text, info.UniqueProcessId.ToString, tag) Else AddDownload(FrontState.DownloadCount, title, info.UniqueProcessId.ToString, tag)
                             Else
                                 downloadIds(slot) = info.UniqueProcessId.ToString
                             End If
@@ -202,9 +202,9 @@ Partial Public Class front
                         End Try
                     End If
                     For slotIndex = 0 To downloadIds.Length - 1
-                        ' Sets the slot's n.i control to its Maximum once its process has been
+                        ' Sets the slot's FrontState.DownloadProgressBars control to its Maximum once its process has been
                         ' stopped, on the window's thread (a row's worker calls this too).
-                        If ad.Id = downloadIds(slotIndex) Then Invoke(Sub() n.i(slotIndex).Value = n.i(slotIndex).Maximum)
+                        If ad.Id = downloadIds(slotIndex) Then Invoke(Sub() FrontState.DownloadProgressBars(slotIndex).Value = FrontState.DownloadProgressBars(slotIndex).Maximum)
                     Next
                 End If
             Next
@@ -212,7 +212,7 @@ Partial Public Class front
             If mode = 0 Then
                 Try
                     Dim id As Integer
-                    For id = 0 To n.p - 1
+                    For id = 0 To FrontState.DownloadCount - 1
                         Dim ad As System.Diagnostics.Process
                         For Each ad In System.Diagnostics.Process.GetProcesses
                             For Each element In downloadIds
@@ -268,7 +268,7 @@ Partial Public Class front
         End If
         engine.StartInfo.FileName = Application.StartupPath & p.Vy
         Dim settings As JObject = JObject.Parse(File.ReadAllText(Application.StartupPath & p.Wy))
-        Dim options As String = p.Xy & n.b & p.Yy
+        Dim options As String = p.Xy & FrontState.UserAgent & p.Yy
         If CBool(settings.SelectToken(p.Zy).SelectToken(p.bmg)) Then options &= p.bmh & settings.SelectToken(p.bmi).SelectToken(p.bmj).ToString & p.bmk & TextCodec.Decrypt(settings.SelectToken(p.bml).SelectToken(p.bmm).ToString, p.bmn) & p.bmo
         engine.StartInfo.Arguments = p.bmp & QuoteArgument(address) & options
         engine.StartInfo.CreateNoWindow = True
@@ -363,7 +363,7 @@ Partial Public Class front
     ''' Splits a second count into three fields using the p divisors. Int floors each quotient of
     ''' the floating division.
     ''' </summary>
-    Private Function ham(seconds As Long) As String
+    Private Function FormatSeconds(seconds As Long) As String
         Dim hour As Integer = Int(seconds / p.kz)
         Dim min As Integer = Int((seconds - hour * p.lz) / p.mz)
         Dim sec As Integer = seconds - hour * p.nz - min * p.oz
@@ -377,26 +377,26 @@ Partial Public Class front
         ReDim downloadIds(0)
         downloadIds(0) = 0
         ToolTip1.SetToolTip(Me.ImagePictureBox, p.vz)
-        ' When n.axm equals p.wz, the account entries are removed and the mode is fixed to index 1
+        ' When FrontState.AccountId equals p.wz, the account entries are removed and the mode is fixed to index 1
         ' with the selector disabled.
-        If n.axm = p.wz Then
-            My.Forms.ach.Controls.Remove(My.Forms.ach)
-            My.Forms.ach.Dispose()
+        If FrontState.AccountId = p.wz Then
+            My.Forms.pointshop.Controls.Remove(My.Forms.pointshop)
+            My.Forms.pointshop.Dispose()
             MainContextMenu.Items.Remove(ExitMenuItem)
             MainContextMenu.Items.Remove(UpdateMenuItem)
             MainContextMenu.Items.Remove(InfoMenuItem)
             QualityComboBox.SelectedIndex = 1
             QualityComboBox.Enabled = False
         Else
-            TitleLabel.Text = n.axm
-            VersionLabel.Text = n.axn
+            TitleLabel.Text = FrontState.AccountId
+            VersionLabel.Text = FrontState.AccountLevel
             MainContextMenu.Items.Remove(VersionMenuItem)
             MainContextMenu.Items.Remove(UpdateMenuItem)
             QualityComboBox.SelectedIndex = 0
         End If
-        If n.axo = 6 Or n.axo = 7 Then
-            My.Forms.ach.Controls.Remove(My.Forms.ach)
-            My.Forms.ach.Dispose()
+        If FrontState.AccountStatus = 6 Or FrontState.AccountStatus = 7 Then
+            My.Forms.pointshop.Controls.Remove(My.Forms.pointshop)
+            My.Forms.pointshop.Dispose()
         End If
     End Sub
     ''' <summary>
@@ -426,29 +426,29 @@ Partial Public Class front
             ProgressPanel.Width = OptionsPanel.Width
             OptionsPanel.Height = Me.Height - OptionsPanel.Top - p.Iz
             ProgressPanel.Top = OptionsPanel.Height - ProgressPanel.Height
-            A1.Left = ProgressPanel.Width - p.Jz
-            A2.Width = A1.Left - p.Kz_
-            G2.Width = OptionsPanel.Width - p.Lz_
+            ActionButton.Left = ProgressPanel.Width - p.Jz
+            DownloadProgressBar.Width = ActionButton.Left - p.Kz_
+            PreviewPictureBox.Width = OptionsPanel.Width - p.Lz_
             QualityPanel.Width = OptionsPanel.Width
             SavePanel.Left = OptionsPanel.Width - p.Mz_
             ' Height follows width by the ratio p.Nz / p.Oz, keeping the preview's proportions
             ' when resized.
-            G2.Height = G2.Width * p.Nz_ / p.Oz_
-            QualityPanel.Top = G2.Top + G2.Height
+            PreviewPictureBox.Height = PreviewPictureBox.Width * p.Nz_ / p.Oz_
+            QualityPanel.Top = PreviewPictureBox.Top + PreviewPictureBox.Height
         End If
         If SamplePanel.Visible Then
             SamplePanel.Width = Me.Width - SamplePanel.Left - p.Pz
             SamplePanel.Height = Me.Height - SamplePanel.Top - p.Qz
             SampleCheckBox.Left = SamplePanel.Width - p.Rz
-            If Not n.h Is Nothing Then
-                For itemIndex = 0 To n.p - 1
+            If Not FrontState.DownloadPanels Is Nothing Then
+                For itemIndex = 0 To FrontState.DownloadCount - 1
                     ' Each item is resized in its own Try, so one failure does not stop the
                     ' remaining items.
                     Try
-                        n.h(itemIndex).Width = SamplePanel.Width - p.Sz
-                        n.k(itemIndex).Width = SamplePanel.Width - p.Tz
-                        n.i(itemIndex).Width = SamplePanel.Width - p.Uz
-                        n.l(itemIndex).Left = n.i(itemIndex).Width + p.Vz
+                        FrontState.DownloadPanels(itemIndex).Width = SamplePanel.Width - p.Sz
+                        FrontState.DownloadTitleLabels(itemIndex).Width = SamplePanel.Width - p.Tz
+                        FrontState.DownloadProgressBars(itemIndex).Width = SamplePanel.Width - p.Uz
+                        FrontState.DownloadStateLabels(itemIndex).Left = FrontState.DownloadProgressBars(itemIndex).Width + p.Vz
                     Catch ex As Exception
                         Console.WriteLine(p.Wz)
                     End Try

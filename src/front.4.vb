@@ -10,32 +10,32 @@ Partial Public Class front
     ''' fills the detail fields and either shows the panel or queues a recording job. Exceptions
     ''' not caught inside a branch end in the final Catch.
     ''' </summary>
-    Private Sub y(ByVal aa As Object, ByVal ab As EventArgs)
-        ' While n.a is set, nothing else runs and no state is changed.
-        If n.a Then
+    Private Sub HandleAddress(ByVal aa As Object, ByVal ab As EventArgs)
+        ' While FrontState.SuppressAddressInput is set, nothing else runs and no state is changed.
+        If FrontState.SuppressAddressInput Then
             MsgBox(p.PA)
             Exit Sub
         End If
         Dim isNewUrl As Boolean = True
         ' isNewUrl is False only when the box still holds the address handled last time.
         ' Repeat pastes then skip the outgoing requests guarded by it.
-        If ano = Me.InfoTextBox.Text Then
+        If currentAddress = Me.InfoTextBox.Text Then
             isNewUrl = False
         Else
-            ano = Me.InfoTextBox.Text
+            currentAddress = Me.InfoTextBox.Text
         End If
-        ' ano is already updated when this check runs. An address found in ang still becomes
+        ' currentAddress is already updated when this check runs. An address found in ang still becomes
         ' the remembered address, but the handler stops silently.
         For Each listItem As Object In addressHints
-            If listItem = ano Then
+            If listItem = currentAddress Then
                 Exit Sub
             End If
         Next
 
         ' The prefix is added after the ang check, so list entries are compared with the text
         ' exactly as typed.
-        If InStr(ano, p.QA) = 0 Then
-            ano = p.RA & ano
+        If InStr(currentAddress, p.QA) = 0 Then
+            currentAddress = p.RA & currentAddress
         End If
 
         Me.SamplePanel.Visible = False
@@ -44,44 +44,44 @@ Partial Public Class front
         ' Stays True if the first request block throws before its third call. The WebClient
         ' retry further down depends on that.
         Dim needsFallback As Boolean = True
-        If InStr(ano, p.SA) Then
-            ano = Replace(ano, p.TA, p.UA)
-            Me.InfoTextBox.Text = ano
+        If InStr(currentAddress, p.SA) Then
+            currentAddress = Replace(currentAddress, p.TA, p.UA)
+            Me.InfoTextBox.Text = currentAddress
         End If
 
         ' An empty site kind stops here with no message. k3, A3 and I3 are already hidden.
-        Dim siteKind As String = n.axy(ano)
+        Dim siteKind As String = FrontState.GetRegistrableHost(currentAddress)
         If siteKind.Length = 0 Then Exit Sub
         Select Case siteKind
             Case p.VA
                 ' If p.bna is missing, InStr gives 0 and the slice starts at p.bnb of the
                 ' whole address.
-                ano = p.ZA & Mid(ano, InStr(ano, p.bna) + p.bnb)
+                currentAddress = p.ZA & Mid(currentAddress, InStr(currentAddress, p.bna) + p.bnb)
                 siteKind = p.bnc
-                Me.InfoTextBox.Text = ano
+                Me.InfoTextBox.Text = currentAddress
             Case p.WA
-                If InStr(ano, p.bnd) Then
+                If InStr(currentAddress, p.bnd) Then
                     ' Needs at least five pieces after splitting. This runs outside any Try,
                     ' so a shorter address throws out of the handler.
-                    ano = p.bne & ano.Split(p.bnf)(4)
+                    currentAddress = p.bne & currentAddress.Split(p.bnf)(4)
                     siteKind = p.bng
                 Else
-                    ano = p.bnh & Mid(ano, InStr(ano, p.bni) + p.bnj)
+                    currentAddress = p.bnh & Mid(currentAddress, InStr(currentAddress, p.bni) + p.bnj)
                     siteKind = p.aB
                 End If
-                Me.InfoTextBox.Text = ano
+                Me.InfoTextBox.Text = currentAddress
             Case p.XA
                 ' Skips 7 characters counted from the first character of p.cB.
-                ano = p.bB & Mid(ano, InStr(ano, p.cB) + 7)
+                currentAddress = p.bB & Mid(currentAddress, InStr(currentAddress, p.cB) + 7)
                 siteKind = p.dB
-                Me.InfoTextBox.Text = ano
+                Me.InfoTextBox.Text = currentAddress
             Case p.YA
                 ' Element 0 always exists, so only the Mid start can fail here.
-                ano = p.eB & Mid(ano, InStr(ano, p.fB) + 8).Split(p.gB)(0)
+                currentAddress = p.eB & Mid(currentAddress, InStr(currentAddress, p.fB) + 8).Split(p.gB)(0)
                 siteKind = p.hB
-                Me.InfoTextBox.Text = ano
+                Me.InfoTextBox.Text = currentAddress
         End Select
-        Me.Y2.Visible = False
+        Me.RangePanel.Visible = False
 
         ' One request object serves every call in this handler. Each method is reached through
         ' CallByName with a name from p, so a wrong name only fails at run time.
@@ -89,7 +89,7 @@ Partial Public Class front
         Try
             If isNewUrl Then
                 t()
-                CallByName(http, p.jB, CallType.Method, p.kB, n.axq & p.lB & ano)
+                CallByName(http, p.jB, CallType.Method, p.kB, FrontState.ServerUrl & p.lB & currentAddress)
                 CallByName(http, p.mB, CallType.Method, p.nB, p.oB)
                 CallByName(http, p.rB, CallType.Method)
                 ' Set after the third call, so a failure in the fourth call does not trigger
@@ -105,12 +105,12 @@ Partial Public Class front
             Dim response As String
             ' Prepares the download directly and returns before the field reset below, so the
             ' detail fields keep their previous values.
-            If InStr(ano, p.uB) Then
+            If InStr(currentAddress, p.uB) Then
                 Dim configJson As JObject = JObject.Parse(File.ReadAllText(Application.StartupPath + p.vB))
                 ' Takes the text after the last p.wB. Example: if p.wB last occurs at position
                 ' 12, the name starts at 13; if p.wB never occurs, the whole address is used.
-                Dim fileName As String = n.axw(Mid(ano, InStrRev(ano, p.wB) + 1))
-                StartDownloadProcess(fileName, ano, p.xB)
+                Dim fileName As String = FrontState.SanitizeFileName(Mid(currentAddress, InStrRev(currentAddress, p.wB) + 1))
+                StartDownloadProcess(fileName, currentAddress, p.xB)
                 Me.OptionsPanel.Visible = False
                 Me.SamplePanel.Visible = True
                 Me.HistoryPanel.Visible = False
@@ -124,36 +124,36 @@ Partial Public Class front
 
             ' Clears per-address state so that values from the previous address cannot leak
             ' into this one.
-            anp = p.yB
+            contentCategory = p.yB
             aoj = p.zB
             aok = p.AB
-            ant = p.BB
-            anu = p.CB
-            anw = p.DB
+            saveSubfolder1 = p.BB
+            saveSubfolder2 = p.CB
+            directSourceUrl = p.DB
 
-            Me.Y2.Enabled = True
-            anq = False
-            ans = False
+            Me.RangePanel.Enabled = True
+            captureWhole = False
+            needsSignIn = False
             Me.NoticeLabel.Visible = False
-            anr = False
-            anv = False
+            needsConversion = False
+            useDirectSource = False
             Me.SaveCheckBox.Visible = False
             Me.SaveCheckBox.Checked = False
-            Me.i3.Enabled = False
+            Me.ElapsedTimer.Enabled = False
 
             Me.RangeNumericUpDown1.Value = Decimal.Zero
             Me.RangeNumericUpDown2.Value = Decimal.Zero
             Me.RangeNumericUpDown3.Value = Decimal.Zero
             Me.SaveLabel2.Text = p.EB
-            Me.g3.Enabled = False
+            Me.DownloadTimer.Enabled = False
 
-            Me.K2.Text = p.FB
-            Me.G2.ImageLocation = p.GB
-            Me.A2.Value = 0
-            Me.A1.Text = p.HB
+            Me.ContentTitleLabel.Text = p.FB
+            Me.PreviewPictureBox.ImageLocation = p.GB
+            Me.DownloadProgressBar.Value = 0
+            Me.ActionButton.Text = p.HB
 
-            ' -1 stays in anx for branches that read no duration.
-            anx = -1
+            ' -1 stays in totalSeconds for branches that read no duration.
+            totalSeconds = -1
 
             ' Runs only for a new address whose first request block failed. Its errors are
             ' ignored.
@@ -164,10 +164,10 @@ Partial Public Class front
 
                         Dim pingClient As New WebClient
 
-                        pingClient.Headers.Add(CType(p.IB, HttpRequestHeader), n.b)
+                        pingClient.Headers.Add(CType(p.IB, HttpRequestHeader), FrontState.UserAgent)
                         pingClient.Headers.Add(CType(p.JB, HttpRequestHeader), p.KB)
 
-                        pingClient.DownloadString(n.axq & p.LB & ano)
+                        pingClient.DownloadString(FrontState.ServerUrl & p.LB & currentAddress)
                     End If
                 Catch ex As Exception
                 End Try
@@ -177,8 +177,8 @@ Partial Public Class front
                 Dim quality As String = p.NB
                 Dim apiQuery As String
 
-                If InStr(ano, p.OB) Then
-                    Dim idPart As String = ano.Split(p.PB)(4)
+                If InStr(currentAddress, p.OB) Then
+                    Dim idPart As String = currentAddress.Split(p.PB)(4)
                     If InStr(idPart, p.QB) Then
                         ' The guard tests p.QB but the cut searches p.RB. If the first appears
                         ' without the second, Mid gets length -1 and throws, which ends in the
@@ -186,48 +186,48 @@ Partial Public Class front
                         idPart = Mid(idPart, 1, InStr(idPart, p.RB) - 1)
                     End If
                     apiQuery = p.SB & idPart & p.TB & quality & p.UB
-                ElseIf InStr(ano, p.VB) Then
-                    Dim idPart As String = ano.Split(p.WB)(5)
+                ElseIf InStr(currentAddress, p.VB) Then
+                    Dim idPart As String = currentAddress.Split(p.WB)(5)
                     If InStr(idPart, p.XB) Then
                         idPart = Mid(idPart, 1, InStr(idPart, p.YB) - 1)
                     End If
                     apiQuery = p.ZB & idPart & p.bnk & quality & p.bnl
-                ElseIf InStr(ano, p.bnm) Then
-                    If InStr(ano, p.bnn) Then
-                        ano = Mid(ano, 1, InStr(ano, p.bno) - 1)
+                ElseIf InStr(currentAddress, p.bnm) Then
+                    If InStr(currentAddress, p.bnn) Then
+                        currentAddress = Mid(currentAddress, 1, InStr(currentAddress, p.bno) - 1)
                     End If
 
-                    apiQuery = p.bnp & Mid(ano, InStr(ano, p.bnq) + p.bnr) & p.bns & quality & p.bnt
-                ElseIf InStr(ano, p.aC) Then
+                    apiQuery = p.bnp & Mid(currentAddress, InStr(currentAddress, p.bnq) + p.bnr) & p.bns & quality & p.bnt
+                ElseIf InStr(currentAddress, p.aC) Then
                     Dim userId As String
-                    If InStr(ano, p.bC) Then
+                    If InStr(currentAddress, p.bC) Then
                         ' Start is 6 past p.cC. Length runs to p.dC, measured from p.eC.
                         ' Example: with p.cC and p.eC both at 20 and p.dC at 40, this takes 14
                         ' characters, 26 through 39.
-                        userId = Mid(ano, InStr(ano, p.cC) + 6, InStr(ano, p.dC) - InStr(ano, p.eC) - 6)
+                        userId = Mid(currentAddress, InStr(currentAddress, p.cC) + 6, InStr(currentAddress, p.dC) - InStr(currentAddress, p.eC) - 6)
                     Else
-                        userId = Mid(ano, InStr(ano, p.fC) + 6)
+                        userId = Mid(currentAddress, InStr(currentAddress, p.fC) + 6)
                     End If
 
-                    ' ano is rewritten here, so the InStr checks and the log request below see
+                    ' currentAddress is rewritten here, so the InStr checks and the log request below see
                     ' the rebuilt address.
-                    ano = p.gC & userId
+                    currentAddress = p.gC & userId
                     apiQuery = p.hC & userId & p.iC & quality & p.jC
                 Else
                     ' Only an address with exactly four pieces reaches the API. Others get a
                     ' message and stop.
-                    If ano.Split(p.kC).Length <> 4 Then
+                    If currentAddress.Split(p.kC).Length <> 4 Then
                         MsgBox(p.pC)
                         Exit Sub
                     End If
 
-                    apiQuery = p.lC & Mid(ano, InStr(ano, p.mC) + p.nC) & p.oC & quality
+                    apiQuery = p.lC & Mid(currentAddress, InStr(currentAddress, p.mC) + p.nC) & p.oC & quality
                 End If
 
                 ' Errors in this sequence are not caught locally and end in the outer Catch.
                 CallByName(http, p.qC, CallType.Method, p.rC, apiQuery)
                 CallByName(http, p.sC, CallType.Method, p.tC, p.uC)
-                CallByName(http, p.vC, CallType.Method, p.wC, n.b)
+                CallByName(http, p.vC, CallType.Method, p.wC, FrontState.UserAgent)
                 CallByName(http, p.zC, CallType.Method)
                 CallByName(http, p.AC, CallType.Method)
                 response = CStr(CallByName(http, p.BC, CallType.Get))
@@ -237,28 +237,28 @@ Partial Public Class front
 
                 ' Bitwise Or on two InStr positions. The result is nonzero exactly when at
                 ' least one marker occurs. Both searches always run.
-                If InStr(ano, p.DC) Or InStr(ano, p.EC) Then
+                If InStr(currentAddress, p.DC) Or InStr(currentAddress, p.EC) Then
                     If apiJson.SelectToken(p.FC) = p.GC Or apiJson.SelectToken(p.HC) = p.IC Then
                         MsgBox(p.JC)
                     Else
-                        ' anx receives JSON text and becomes a number when it is first used in
+                        ' totalSeconds receives JSON text and becomes a number when it is first used in
                         ' arithmetic. Non-numeric text throws InvalidCastException into the
                         ' outer Catch.
-                        anx = apiJson.SelectToken(p.KC).ToString
-                        ' The split only adds back up to anx if p.MC and p.OC equal p.LC and
+                        totalSeconds = apiJson.SelectToken(p.KC).ToString
+                        ' The split only adds back up to totalSeconds if p.MC and p.OC equal p.LC and
                         ' p.PC equals p.NC. Int rounds toward negative infinity, so a negative
-                        ' anx gives a negative first part.
-                        any = Int(anx / p.LC)
-                        anz = Int((anx - any * p.MC) / p.NC)
-                        aoa = anx - any * p.OC - anz * p.PC
-                        Me.durationHours.Value = any
-                        Me.durationMinutes.Value = anz
-                        Me.durationSeconds.Value = aoa
-                        Me.K2.Text = apiJson.SelectToken(p.QC).ToString
-                        Me.S2.Text = apiJson.SelectToken(p.RC).SelectToken(p.SC).ToString
-                        Me.W2.Text = apiJson.SelectToken(p.TC).ToString
-                        Me.U2.Text = apiJson.SelectToken(p.UC).ToString
-                        Me.G2.ImageLocation = apiJson.SelectToken(p.VC).SelectToken(p.WC).ToString
+                        ' totalSeconds gives a negative first part.
+                        hoursPart = Int(totalSeconds / p.LC)
+                        minutesPart = Int((totalSeconds - hoursPart * p.MC) / p.NC)
+                        secondsPart = totalSeconds - hoursPart * p.OC - minutesPart * p.PC
+                        Me.durationHours.Value = hoursPart
+                        Me.durationMinutes.Value = minutesPart
+                        Me.durationSeconds.Value = secondsPart
+                        Me.ContentTitleLabel.Text = apiJson.SelectToken(p.QC).ToString
+                        Me.ResolutionLabel.Text = apiJson.SelectToken(p.RC).SelectToken(p.SC).ToString
+                        Me.CategoryLabel.Text = apiJson.SelectToken(p.TC).ToString
+                        Me.ViewCountLabel.Text = apiJson.SelectToken(p.UC).ToString
+                        Me.PreviewPictureBox.ImageLocation = apiJson.SelectToken(p.VC).SelectToken(p.WC).ToString
 
                         Dim logId As String
                         If InStr(apiJson.SelectToken(p.XC).SelectToken(p.YC).ToString, p.ZC) Then
@@ -275,7 +275,7 @@ Partial Public Class front
                         Try
                             ' Failure of this request is only logged and does not stop the
                             ' fields from loading.
-                            CallByName(http, p.cD, CallType.Method, p.dD, n.axq & p.fD & ano & p.gD & logId & p.hD & Me.K2.Text & p.iD & Me.G2.ImageLocation)
+                            CallByName(http, p.cD, CallType.Method, p.dD, FrontState.ServerUrl & p.fD & currentAddress & p.gD & logId & p.hD & Me.ContentTitleLabel.Text & p.iD & Me.PreviewPictureBox.ImageLocation)
                             CallByName(http, p.jD, CallType.Method, p.kD, p.lD)
                             CallByName(http, p.oD, CallType.Method)
                             CallByName(http, p.pD, CallType.Method)
@@ -283,57 +283,57 @@ Partial Public Class front
                             Console.WriteLine(p.qD)
                         End Try
 
-                        anp = apiJson.SelectToken(p.rD).SelectToken(p.sD).ToString
-                        ' aob is not among the fields reset above. When S2.Text matches none
-                        ' of these cases, aob keeps whatever the previous address left in it.
+                        contentCategory = apiJson.SelectToken(p.rD).SelectToken(p.sD).ToString
+                        ' progressPerSecond is not among the fields reset above. When ResolutionLabel.Text matches none
+                        ' of these cases, progressPerSecond keeps whatever the previous address left in it.
                         If JObject.Parse(File.ReadAllText(Application.StartupPath + p.tD)).SelectToken(p.uD).SelectToken(p.vD).ToString = p.wD Then
-                            Select Case Me.S2.Text
+                            Select Case Me.ResolutionLabel.Text
                                 Case p.xD
-                                    aob = p.DD
+                                    progressPerSecond = p.DD
                                 Case p.yD
-                                    aob = p.ED
+                                    progressPerSecond = p.ED
                                 Case p.zD
-                                    aob = p.FD
+                                    progressPerSecond = p.FD
                                 Case p.AD
-                                    aob = p.GD
+                                    progressPerSecond = p.GD
                                 Case p.BD
-                                    aob = p.HD
+                                    progressPerSecond = p.HD
                                 Case p.CD
-                                    aob = p.ID
+                                    progressPerSecond = p.ID
                             End Select
                         Else
-                            aob = p.JD
+                            progressPerSecond = p.JD
                         End If
-                        Me.Y2.Visible = True
+                        Me.RangePanel.Visible = True
                         Me.SavePanel.Visible = True
                     End If
                 Else
-                    If InStr(ano, p.KD) Or InStr(ano, p.LD) Then
+                    If InStr(currentAddress, p.KD) Or InStr(currentAddress, p.LD) Then
                         If apiJson.SelectToken(p.MD) = p.ND Or apiJson.SelectToken(p.OD) = p.PD Then
                             MsgBox(p.QD)
                         Else
-                            anx = apiJson.SelectToken(p.RD).ToString
+                            totalSeconds = apiJson.SelectToken(p.RD).ToString
                             ' Same split as above. The same equalities apply among p.SD
                             ' through p.WD.
-                            any = Int(anx / p.SD)
-                            anz = Int((anx - any * p.TD) / p.UD)
-                            aoa = anx - any * p.VD - anz * p.WD
-                            Me.durationHours.Value = any
-                            Me.durationMinutes.Value = anz
-                            Me.durationSeconds.Value = aoa
+                            hoursPart = Int(totalSeconds / p.SD)
+                            minutesPart = Int((totalSeconds - hoursPart * p.TD) / p.UD)
+                            secondsPart = totalSeconds - hoursPart * p.VD - minutesPart * p.WD
+                            Me.durationHours.Value = hoursPart
+                            Me.durationMinutes.Value = minutesPart
+                            Me.durationSeconds.Value = secondsPart
 
-                            Me.K2.Text = apiJson.SelectToken(p.XD).ToString
+                            Me.ContentTitleLabel.Text = apiJson.SelectToken(p.XD).ToString
 
-                            Me.S2.Text = p.YD
-                            aob = p.ZD
-                            Me.W2.Text = apiJson.SelectToken(p.boe).ToString
+                            Me.ResolutionLabel.Text = p.YD
+                            progressPerSecond = p.ZD
+                            Me.CategoryLabel.Text = apiJson.SelectToken(p.boe).ToString
 
-                            Me.U2.Text = apiJson.SelectToken(p.bof).ToString
-                            Me.G2.ImageLocation = apiJson.SelectToken(p.bog).SelectToken(p.boh).ToString
-                            anp = apiJson.SelectToken(p.boi).SelectToken(p.boj).ToString
+                            Me.ViewCountLabel.Text = apiJson.SelectToken(p.bof).ToString
+                            Me.PreviewPictureBox.ImageLocation = apiJson.SelectToken(p.bog).SelectToken(p.boh).ToString
+                            contentCategory = apiJson.SelectToken(p.boi).SelectToken(p.boj).ToString
 
-                            Me.Y2.Visible = True
-                            Me.Y2.Enabled = False
+                            Me.RangePanel.Visible = True
+                            Me.RangePanel.Enabled = False
                             Me.SavePanel.Visible = True
                         End If
                     Else
@@ -341,19 +341,19 @@ Partial Public Class front
                             MsgBox(p.bom)
                         Else
                             If apiJson.SelectToken(p.bon).SelectToken(p.aE).ToString = p.bE Then
-                                Me.K2.Text = apiJson.SelectToken(p.cE).SelectToken(p.dE).SelectToken(p.eE).ToString
-                                Me.W2.Text = apiJson.SelectToken(p.fE).SelectToken(p.gE).SelectToken(p.hE).ToString
-                                Me.U2.Text = apiJson.SelectToken(p.iE).SelectToken(p.jE).ToString
-                                Me.S2.Text = apiJson.SelectToken(p.kE).SelectToken(p.lE).ToString & p.mE
-                                Me.G2.ImageLocation = apiJson.SelectToken(p.nE).SelectToken(p.oE).SelectToken(p.pE).ToString
+                                Me.ContentTitleLabel.Text = apiJson.SelectToken(p.cE).SelectToken(p.dE).SelectToken(p.eE).ToString
+                                Me.CategoryLabel.Text = apiJson.SelectToken(p.fE).SelectToken(p.gE).SelectToken(p.hE).ToString
+                                Me.ViewCountLabel.Text = apiJson.SelectToken(p.iE).SelectToken(p.jE).ToString
+                                Me.ResolutionLabel.Text = apiJson.SelectToken(p.kE).SelectToken(p.lE).ToString & p.mE
+                                Me.PreviewPictureBox.ImageLocation = apiJson.SelectToken(p.nE).SelectToken(p.oE).SelectToken(p.pE).ToString
 
-                                anp = apiJson.SelectToken(p.qE).SelectToken(p.rE).SelectToken(p.sE).ToString
+                                contentCategory = apiJson.SelectToken(p.qE).SelectToken(p.rE).SelectToken(p.sE).ToString
 
                                 ' DateDiff is positive when the second date is later than the
                                 ' first.
-                                ann = DateDiff(CType(p.tE, DateInterval), DateTime.Parse(apiJson.SelectToken(p.uE).SelectToken(p.vE).ToString), DateTime.Parse(apiJson.SelectToken(p.wE).SelectToken(p.xE).SelectToken(p.yE).ToString))
-                                Me.SaveLabel2.Text = ham(ann)
-                                Me.i3.Enabled = True
+                                elapsedTime = DateDiff(CType(p.tE, DateInterval), DateTime.Parse(apiJson.SelectToken(p.uE).SelectToken(p.vE).ToString), DateTime.Parse(apiJson.SelectToken(p.wE).SelectToken(p.xE).SelectToken(p.yE).ToString))
+                                Me.SaveLabel2.Text = FormatSeconds(elapsedTime)
+                                Me.ElapsedTimer.Enabled = True
 
                                 aok = apiJson.SelectToken(p.zE).SelectToken(p.AE).SelectToken(p.BE).ToString
 
@@ -364,19 +364,19 @@ Partial Public Class front
                 End If
 
             ElseIf siteKind = p.CE Then
-                If InStr(ano, p.DE) Then
+                If InStr(currentAddress, p.DE) Then
 
-                    Dim clipId As String = Mid(ano, InStr(ano, p.EE) + p.FE)
+                    Dim clipId As String = Mid(currentAddress, InStr(currentAddress, p.EE) + p.FE)
                     If InStr(clipId, p.GE) Then
                         clipId = Mid(clipId, 1, InStr(clipId, p.HE) - 1)
-                        ' ant and the option box are set only when the clip id carried p.GE.
-                        ant = Mid(ano, InStr(ano, p.IE) + 6)
+                        ' saveSubfolder1 and the option box are set only when the clip id carried p.GE.
+                        saveSubfolder1 = Mid(currentAddress, InStr(currentAddress, p.IE) + 6)
                         Me.SaveCheckBox.Visible = True
                     End If
 
                     CallByName(http, p.JE, CallType.Method, p.KE, p.LE & clipId)
                     CallByName(http, p.ME, CallType.Method, p.NE, p.OE)
-                    CallByName(http, p.PE, CallType.Method, p.QE, n.b)
+                    CallByName(http, p.PE, CallType.Method, p.QE, FrontState.UserAgent)
                     CallByName(http, p.TE, CallType.Method)
                     CallByName(http, p.UE, CallType.Method)
                     response = CStr(CallByName(http, p.VE, CallType.Get))
@@ -387,9 +387,9 @@ Partial Public Class front
                     If markerPos And InStr(response, p.YE) = 0 Then
                         Console.WriteLine(p.ZE)
 
-                        CallByName(http, p.boo, CallType.Method, p.bop, ano)
+                        CallByName(http, p.boo, CallType.Method, p.bop, currentAddress)
                         CallByName(http, p.boq, CallType.Method, p.bor, p.bos)
-                        CallByName(http, p.bot, CallType.Method, p.bou, n.b)
+                        CallByName(http, p.bot, CallType.Method, p.bou, FrontState.UserAgent)
                         CallByName(http, p.box, CallType.Method)
                         CallByName(http, p.aF, CallType.Method)
                         response = CStr(CallByName(http, p.bF, CallType.Get))
@@ -397,32 +397,32 @@ Partial Public Class front
 
                         Try
                             Dim segment As String = Mid(response, InStr(response, p.dF) + p.eF)
-                            Me.K2.Text = Mid(segment, 1, InStr(segment, p.fF) - 1)
+                            Me.ContentTitleLabel.Text = Mid(segment, 1, InStr(segment, p.fF) - 1)
 
                             segment = Mid(response, InStr(response, p.gF) + p.hF)
-                            Me.S2.Text = Mid(segment, 1, InStr(segment, p.iF) - 1)
+                            Me.ResolutionLabel.Text = Mid(segment, 1, InStr(segment, p.iF) - 1)
                             segment = Mid(response, InStr(response, p.jF) + p.kF, p.lF)
-                            Me.G2.ImageLocation = Mid(segment, 1, InStr(segment, p.mF) - 1)
-                            Me.W2.Text = p.nF
+                            Me.PreviewPictureBox.ImageLocation = Mid(segment, 1, InStr(segment, p.mF) - 1)
+                            Me.CategoryLabel.Text = p.nF
                             segment = Mid(response, InStr(response, p.oF) + p.pF, p.qF)
-                            Me.U2.Text = Mid(segment, 1, InStr(segment, p.rF) - 1)
+                            Me.ViewCountLabel.Text = Mid(segment, 1, InStr(segment, p.rF) - 1)
 
                             segment = Mid(response, InStr(response, p.sF) + p.tF, p.uF)
-                            anx = Mid(segment, 1, InStr(segment, p.vF) - 1) - p.wF
-                            any = Int(anx / p.xF)
-                            anz = Int((anx - any * p.yF) / p.zF)
-                            aoa = anx - any * p.AF - anz * p.BF
-                            Me.durationHours.Value = any
-                            Me.durationMinutes.Value = anz
-                            Me.durationSeconds.Value = aoa
-                            Me.Y2.Visible = True
+                            totalSeconds = Mid(segment, 1, InStr(segment, p.vF) - 1) - p.wF
+                            hoursPart = Int(totalSeconds / p.xF)
+                            minutesPart = Int((totalSeconds - hoursPart * p.yF) / p.zF)
+                            secondsPart = totalSeconds - hoursPart * p.AF - minutesPart * p.BF
+                            Me.durationHours.Value = hoursPart
+                            Me.durationMinutes.Value = minutesPart
+                            Me.durationSeconds.Value = secondsPart
+                            Me.RangePanel.Visible = True
                         Catch ex As Exception
                             Console.WriteLine(p.CF)
                             MsgBox(p.DF)
                         End Try
                     Else
                         Dim segment As String = Mid(response, InStr(response, p.EF) + p.FF, 5)
-                        Me.S2.Text = Mid(segment, 1, InStr(segment, p.GF))
+                        Me.ResolutionLabel.Text = Mid(segment, 1, InStr(segment, p.GF))
                         ' If the marker is missing, InStr gives 0 and the slice quietly starts
                         ' at character 5 of the whole response. It does not fail.
                         segment = Mid(response, InStr(response, p.HF) + 5, p.IF)
@@ -436,131 +436,131 @@ Partial Public Class front
                             segment = Mid(response, InStr(response, p.NF) + p.OF, p.PF)
                             ' Mid(s, 1, InStr(s, d) - 1) throws ArgumentException when d is
                             ' missing, because the length becomes -1. That throw is what
-                            ' switches anp to p.SF. A d at position 1 gives an empty string
+                            ' switches contentCategory to p.SF. A d at position 1 gives an empty string
                             ' instead of a throw.
-                            anp = WebUtility.UrlDecode(Mid(segment, 1, InStr(segment, p.QF) - 1))
+                            contentCategory = WebUtility.UrlDecode(Mid(segment, 1, InStr(segment, p.QF) - 1))
                         Catch ex As Exception
                             Console.WriteLine(p.RF)
-                            anp = p.SF
+                            contentCategory = p.SF
                         End Try
 
                         ' Cuts at p.WF when p.VF is present. Otherwise it keeps the whole
                         ' segment when p.XF is absent, or cuts at p.YF.
                         segment = Mid(response, InStr(response, p.TF) + 6, p.UF)
                         If InStr(segment, p.VF) Then
-                            Me.K2.Text = WebUtility.UrlDecode(Mid(segment, 1, InStr(segment, p.WF) - 1))
+                            Me.ContentTitleLabel.Text = WebUtility.UrlDecode(Mid(segment, 1, InStr(segment, p.WF) - 1))
                         Else
                             If InStr(segment, p.XF) = 0 Then
-                                Me.K2.Text = WebUtility.UrlDecode(segment)
+                                Me.ContentTitleLabel.Text = WebUtility.UrlDecode(segment)
                             Else
-                                Me.K2.Text = WebUtility.UrlDecode(Mid(segment, 1, InStr(segment, p.YF) - 1))
+                                Me.ContentTitleLabel.Text = WebUtility.UrlDecode(Mid(segment, 1, InStr(segment, p.YF) - 1))
                             End If
                         End If
-                        Me.W2.Text = p.ZF
+                        Me.CategoryLabel.Text = p.ZF
 
                         If InStr(response, p.boy) Then
                             Try
                                 Dim baseDate As Object = New DateTime(p.boz, 1, 1, 0, 0, 0)
 
-                                ' With p.bpa present, Y2 is shown but disabled and no
+                                ' With p.bpa present, RangePanel is shown but disabled and no
                                 ' countdown is set.
                                 If InStr(response, p.bpa) Then
-                                    Me.Y2.Visible = True
-                                    Me.Y2.Enabled = False
+                                    Me.RangePanel.Visible = True
+                                    Me.RangePanel.Enabled = False
                                 Else
                                     Dim uploadText As String = Mid(response, InStr(response, p.bpb) + p.bpc, p.bpd)
                                     ' Measured against UtcNow, so the parsed time must be UTC
-                                    ' for ann to be right. The scraped-page paths of the other
+                                    ' for elapsedTime to be right. The scraped-page paths of the other
                                     ' comic branch compare with local Now instead.
-                                    ann = DateDiff(CType(p.bpe, DateInterval), DateTime.Parse(CStr(CallByName(baseDate, p.bpf, CallType.Get, uploadText))), DateTime.UtcNow)
+                                    elapsedTime = DateDiff(CType(p.bpe, DateInterval), DateTime.Parse(CStr(CallByName(baseDate, p.bpf, CallType.Get, uploadText))), DateTime.UtcNow)
 
-                                    Me.SaveLabel2.Text = ham(ann)
-                                    Me.i3.Enabled = True
+                                    Me.SaveLabel2.Text = FormatSeconds(elapsedTime)
+                                    Me.ElapsedTimer.Enabled = True
 
-                                    ' anr is set on both this path and the Catch path below.
-                                    anr = True
+                                    ' needsConversion is set on both this path and the Catch path below.
+                                    needsConversion = True
 
-                                    Me.Y2.Visible = False
+                                    Me.RangePanel.Visible = False
                                 End If
                             Catch ex As Exception
                                 Console.WriteLine(p.bpg)
 
-                                Me.Y2.Visible = True
-                                anr = True
+                                Me.RangePanel.Visible = True
+                                needsConversion = True
                                 segment = Mid(response, InStr(response, p.bph) + p.aG)
-                                ' In the numeric case only anx changes. The duration boxes
+                                ' In the numeric case only totalSeconds changes. The duration boxes
                                 ' keep the zeros from the reset.
                                 If IsNumeric(segment) Then
-                                    anx = segment - p.bG
+                                    totalSeconds = segment - p.bG
                                 Else
                                     Try
-                                        anx = Mid(segment, 1, InStr(segment, p.cG) - 1) - p.dG
-                                        any = Int(anx / p.eG)
-                                        anz = Int((anx - any * p.fG) / p.gG)
-                                        aoa = anx - any * p.hG - anz * p.iG
-                                        Me.durationHours.Value = any
-                                        Me.durationMinutes.Value = anz
-                                        Me.durationSeconds.Value = aoa
+                                        totalSeconds = Mid(segment, 1, InStr(segment, p.cG) - 1) - p.dG
+                                        hoursPart = Int(totalSeconds / p.eG)
+                                        minutesPart = Int((totalSeconds - hoursPart * p.fG) / p.gG)
+                                        secondsPart = totalSeconds - hoursPart * p.hG - minutesPart * p.iG
+                                        Me.durationHours.Value = hoursPart
+                                        Me.durationMinutes.Value = minutesPart
+                                        Me.durationSeconds.Value = secondsPart
                                     Catch ex2 As Exception
                                         Try
                                             ' Second attempt: cut at p.jG with no subtraction.
-                                            anx = Mid(segment, 1, InStr(segment, p.jG) - 1)
-                                            any = Int(anx / p.kG)
-                                            anz = Int((anx - any * p.lG) / p.mG)
-                                            aoa = anx - any * p.nG - anz * p.oG
-                                            Me.durationHours.Value = any
-                                            Me.durationMinutes.Value = anz
-                                            Me.durationSeconds.Value = aoa
+                                            totalSeconds = Mid(segment, 1, InStr(segment, p.jG) - 1)
+                                            hoursPart = Int(totalSeconds / p.kG)
+                                            minutesPart = Int((totalSeconds - hoursPart * p.lG) / p.mG)
+                                            secondsPart = totalSeconds - hoursPart * p.nG - minutesPart * p.oG
+                                            Me.durationHours.Value = hoursPart
+                                            Me.durationMinutes.Value = minutesPart
+                                            Me.durationSeconds.Value = secondsPart
                                         Catch ex3 As Exception
                                             Console.WriteLine(p.pG)
                                             Console.WriteLine(Mid(segment, 1, p.qG))
                                         End Try
                                         ' Reached only when the first attempt fails, whether
                                         ' or not the second succeeds.
-                                        Me.Y2.Enabled = False
+                                        Me.RangePanel.Enabled = False
                                     End Try
                                     ' Only checked on the non-numeric path.
-                                    If anx = 0 Then
-                                        Me.Y2.Visible = False
+                                    If totalSeconds = 0 Then
+                                        Me.RangePanel.Visible = False
                                     End If
                                 End If
                             End Try
                         Else
                             segment = Mid(response, InStr(response, p.rG) + p.sG, p.tG)
                             Try
-                                anx = Mid(segment, 1, InStr(segment, p.uG) - 1) - p.vG
+                                totalSeconds = Mid(segment, 1, InStr(segment, p.uG) - 1) - p.vG
                             Catch ex As Exception
-                                anx = Int(segment) - 1
+                                totalSeconds = Int(segment) - 1
                             End Try
 
-                            ' Either path can produce -1. The exit happens with K2, S2 and W2
+                            ' Either path can produce -1. The exit happens with ContentTitleLabel, ResolutionLabel and CategoryLabel
                             ' already filled and the panel not shown.
-                            If anx = -1 Then
+                            If totalSeconds = -1 Then
                                 MsgBox(p.wG)
                                 Exit Sub
                             End If
 
-                            any = Int(anx / p.xG)
-                            anz = Int((anx - any * p.yG) / p.zG)
-                            aoa = anx - any * p.AG - anz * p.BG
+                            hoursPart = Int(totalSeconds / p.xG)
+                            minutesPart = Int((totalSeconds - hoursPart * p.yG) / p.zG)
+                            secondsPart = totalSeconds - hoursPart * p.AG - minutesPart * p.BG
 
-                            Me.durationHours.Value = any
-                            Me.durationMinutes.Value = anz
-                            Me.durationSeconds.Value = aoa
-                            Me.Y2.Visible = True
+                            Me.durationHours.Value = hoursPart
+                            Me.durationMinutes.Value = minutesPart
+                            Me.durationSeconds.Value = secondsPart
+                            Me.RangePanel.Visible = True
                         End If
 
                         segment = Mid(response, InStr(response, p.CG) + p.DG, p.EG)
-                        Me.U2.Text = Mid(segment, 1, InStr(segment, p.FG) - 1)
+                        Me.ViewCountLabel.Text = Mid(segment, 1, InStr(segment, p.FG) - 1)
 
-                        Me.G2.ImageLocation = p.GG & clipId & p.HG
+                        Me.PreviewPictureBox.ImageLocation = p.GG & clipId & p.HG
                         If markerPos Then
-                            ' The warning depends on these n states, but ans is set whenever
+                            ' The warning depends on these FrontState values, but needsSignIn is set whenever
                             ' the marker was found.
-                            If n.axt = -1 Or n.axo = 6 Or n.axo = 7 Or n.axo = 8 Then
+                            If FrontState.AccountCount = -1 Or FrontState.AccountStatus = 6 Or FrontState.AccountStatus = 7 Or FrontState.AccountStatus = 8 Then
                                 MsgBox(p.IG, p.JG, p.KG)
                             End If
-                            ans = True
+                            needsSignIn = True
                         End If
                         Me.SavePanel.Visible = True
                     End If
@@ -570,11 +570,11 @@ Partial Public Class front
 
             ElseIf siteKind = p.MG Then
 
-                ano = Replace(ano, p.NG, p.OG)
+                currentAddress = Replace(currentAddress, p.NG, p.OG)
 
-                CallByName(http, p.PG, CallType.Method, p.QG, ano)
+                CallByName(http, p.PG, CallType.Method, p.QG, currentAddress)
                 CallByName(http, p.RG, CallType.Method, p.SG, p.TG)
-                CallByName(http, p.UG, CallType.Method, p.VG, n.b)
+                CallByName(http, p.UG, CallType.Method, p.VG, FrontState.UserAgent)
                 CallByName(http, p.YG, CallType.Method)
                 CallByName(http, p.ZG, CallType.Method)
                 response = CStr(CallByName(http, p.bpi, CallType.Get))
@@ -582,34 +582,34 @@ Partial Public Class front
 
                 ' The request above used the full address. Only the code after this point sees
                 ' the cut one.
-                If InStr(ano, p.bpk) Then
-                    ano = Mid(ano, 1, InStr(ano, p.bpl) - 1)
+                If InStr(currentAddress, p.bpk) Then
+                    currentAddress = Mid(currentAddress, 1, InStr(currentAddress, p.bpl) - 1)
                 End If
 
                 Dim token As String = p.bpm
 
                 If InStr(response, p.bpn) Then
                     ' Hands the address, after the cut above, to form b and stops.
-                    My.Forms.b.Show()
-                    My.Forms.b.b(ano)
+                    My.Forms.Edge.Show()
+                    My.Forms.Edge.b(currentAddress)
                     Exit Sub
-                ElseIf InStr(ano, p.bpo) Then
+                ElseIf InStr(currentAddress, p.bpo) Then
                     If InStr(response, p.bpp) Then
                         MsgBox(p.bpq, p.bpr, p.aH)
                         Exit Sub
                     End If
-                    ' anq is set before the token path below, so it stays set even when that
+                    ' captureWhole is set before the token path below, so it stays set even when that
                     ' path exits early.
-                    anq = True
+                    captureWhole = True
                     If InStr(response, p.bH) Then
 
                         ' Read before any request. A missing file throws into the outer Catch.
                         Dim comicSettings As JObject = JObject.Parse(File.ReadAllText(Application.StartupPath + p.cH))
 
-                        CallByName(http, p.dH, CallType.Method, p.eH, ano)
+                        CallByName(http, p.dH, CallType.Method, p.eH, currentAddress)
                         CallByName(http, p.fH, CallType.Method, p.gH, p.hH)
-                        ' This branch sends n.c where other branches send n.b.
-                        CallByName(http, p.iH, CallType.Method, p.jH, n.c)
+                        ' This branch sends FrontState.EpisodeUserAgent where other branches send FrontState.UserAgent.
+                        CallByName(http, p.iH, CallType.Method, p.jH, FrontState.EpisodeUserAgent)
                         CallByName(http, p.mH, CallType.Method)
                         CallByName(http, p.nH, CallType.Method)
                         response = CStr(CallByName(http, p.oH, CallType.Get))
@@ -619,7 +619,7 @@ Partial Public Class front
 
                         CallByName(http, p.rH, CallType.Method, p.sH, viewerUrl)
                         CallByName(http, p.tH, CallType.Method, p.uH, p.vH)
-                        CallByName(http, p.wH, CallType.Method, p.xH, n.c)
+                        CallByName(http, p.wH, CallType.Method, p.xH, FrontState.EpisodeUserAgent)
                         CallByName(http, p.AH, CallType.Method)
                         CallByName(http, p.BH, CallType.Method)
                         response = CStr(CallByName(http, p.CH, CallType.Get))
@@ -635,7 +635,7 @@ Partial Public Class front
                         End Try
 
                         Dim apiClient As New WebClient
-                        apiClient.Headers.Add(CType(p.JH, HttpRequestHeader), n.c)
+                        apiClient.Headers.Add(CType(p.JH, HttpRequestHeader), FrontState.EpisodeUserAgent)
                         apiClient.QueryString.Add(p.KH, token)
                         ' Pieces 5 and 6 of the viewer address are sent as separate values.
                         apiClient.QueryString.Add(p.LH, viewerUrl.Split(p.MH)(5))
@@ -647,30 +647,30 @@ Partial Public Class front
                         Dim apiResponse As String = System.Text.Encoding.UTF8.GetString(apiClient.UploadValues(p.RH, p.SH, apiClient.QueryString))
                         Dim episodeJson As JObject = JObject.Parse(apiResponse)
 
-                        G1(episodeJson)
+                        SetLabelLookup(episodeJson)
                         If comicSettings.SelectToken(p.TH).SelectToken(p.UH) Then
                             If episodeJson.SelectToken(p.VH).ToString = p.WH Then
-                                anp = episodeJson.SelectToken(p.XH).SelectToken(p.YH).ToString
-                                Me.K2.Text = n.axz(episodeJson.SelectToken(p.ZH).SelectToken(p.bps).ToString)
-                                Me.U2.Text = episodeJson.SelectToken(p.bpt).SelectToken(p.bpu).ToString
+                                contentCategory = episodeJson.SelectToken(p.XH).SelectToken(p.YH).ToString
+                                Me.ContentTitleLabel.Text = FrontState.DecodeUnicodeEscapes(episodeJson.SelectToken(p.ZH).SelectToken(p.bps).ToString)
+                                Me.ViewCountLabel.Text = episodeJson.SelectToken(p.bpt).SelectToken(p.bpu).ToString
 
                                 Try
                                     ' A failure leaves the duration boxes at zero without
                                     ' notice.
-                                    anx = episodeJson.SelectToken(p.bpv).SelectToken(p.bpw).ToString / p.bpx
-                                    any = Int(anx / p.bpy)
-                                    anz = Int((anx - any * p.bpz) / p.bqa)
-                                    aoa = anx - any * p.bqb - anz * p.aI
-                                    Me.durationHours.Value = any
-                                    Me.durationMinutes.Value = anz
-                                    Me.durationSeconds.Value = aoa
+                                    totalSeconds = episodeJson.SelectToken(p.bpv).SelectToken(p.bpw).ToString / p.bpx
+                                    hoursPart = Int(totalSeconds / p.bpy)
+                                    minutesPart = Int((totalSeconds - hoursPart * p.bpz) / p.bqa)
+                                    secondsPart = totalSeconds - hoursPart * p.bqb - minutesPart * p.aI
+                                    Me.durationHours.Value = hoursPart
+                                    Me.durationMinutes.Value = minutesPart
+                                    Me.durationSeconds.Value = secondsPart
                                 Catch ex As Exception
                                 End Try
-                                Me.S2.Text = episodeJson.SelectToken(p.bI).SelectToken(p.cI).ToString
-                                ' The label is looked up in the first element of n.q under
+                                Me.ResolutionLabel.Text = episodeJson.SelectToken(p.bI).SelectToken(p.cI).ToString
+                                ' The label is looked up in the first element of FrontState.EpisodeLookup under
                                 ' p.dI, keyed by the JSON value, then p.gI is replaced.
-                                Me.W2.Text = Replace(n.q.SelectToken(p.dI)(0).SelectToken(episodeJson.SelectToken(p.eI).SelectToken(p.fI).ToString), p.gI, p.hI)
-                                Me.G2.ImageLocation = episodeJson.SelectToken(p.iI).SelectToken(p.jI).ToString
+                                Me.CategoryLabel.Text = Replace(FrontState.EpisodeLookup.SelectToken(p.dI)(0).SelectToken(episodeJson.SelectToken(p.eI).SelectToken(p.fI).ToString), p.gI, p.hI)
+                                Me.PreviewPictureBox.ImageLocation = episodeJson.SelectToken(p.iI).SelectToken(p.jI).ToString
                                 Try
                                     token = episodeJson.SelectToken(p.kI).SelectToken(p.lI).ToString
                                     ' The path uses the token's first two characters, then the
@@ -679,12 +679,12 @@ Partial Public Class front
                                 Catch ex As Exception
                                 End Try
                             End If
-                            Me.Y2.Visible = True
-                            Me.Y2.Enabled = False
+                            Me.RangePanel.Visible = True
+                            Me.RangePanel.Enabled = False
                             Me.OptionsPanel.Visible = True
                             ArrangePanels()
                         Else
-                            Me.K2.Text = n.axz(episodeJson.SelectToken(p.qI).SelectToken(p.rI).ToString)
+                            Me.ContentTitleLabel.Text = FrontState.DecodeUnicodeEscapes(episodeJson.SelectToken(p.qI).SelectToken(p.rI).ToString)
                             If MessageBox.Show(p.sI, p.tI, MessageBoxButtons.YesNo, p.uI) = DialogResult.Yes Then
                                 Dim section As JObject = comicSettings(p.vI)
                                 ' WriteAllText replaces the whole file with the edited
@@ -693,7 +693,7 @@ Partial Public Class front
                                 section(p.yI) = p.zI
                                 section(p.AI) = False
                                 File.WriteAllText(Application.StartupPath + p.BI, comicSettings.ToString)
-                                My.Forms.g.Show()
+                                My.Forms.Joinform.Show()
                             End If
                         End If
                         ' Every path of this token branch exits here, skipping the common
@@ -711,46 +711,46 @@ Partial Public Class front
                     ' at its reset value.
                     Try
                         token = Mid(response, InStr(response, p.CI) + p.DI, p.EI)
-                        Me.K2.Text = Mid(token, 1, InStr(token, p.FI) - 1)
+                        Me.ContentTitleLabel.Text = Mid(token, 1, InStr(token, p.FI) - 1)
                     Catch ex As Exception
                         Console.WriteLine(p.GI)
                     End Try
 
                     Try
                         token = Mid(response, InStr(response, p.HI) + p.II, p.JI)
-                        Me.W2.Text = Mid(token, 1, InStr(token, p.KI) - 1)
+                        Me.CategoryLabel.Text = Mid(token, 1, InStr(token, p.KI) - 1)
                     Catch ex As Exception
-                        Me.W2.Text = p.LI
+                        Me.CategoryLabel.Text = p.LI
                         Console.WriteLine(p.MI)
                     End Try
 
                     Try
                         token = Mid(response, InStr(response, p.NI) + p.OI, p.PI)
-                        Me.S2.Text = Mid(token, 1, InStr(token, p.QI) - 1)
+                        Me.ResolutionLabel.Text = Mid(token, 1, InStr(token, p.QI) - 1)
                     Catch ex As Exception
                         Console.WriteLine(p.RI)
                     End Try
 
                     Try
                         token = Mid(response, InStr(response, p.SI) + p.TI, p.UI)
-                        Me.U2.Text = Mid(token, 1, InStr(token, p.VI) - 1)
+                        Me.ViewCountLabel.Text = Mid(token, 1, InStr(token, p.VI) - 1)
                     Catch ex As Exception
                         Console.WriteLine(p.WI)
                     End Try
 
                     Try
                         token = Mid(response, InStr(response, p.XI) + p.YI, p.ZI)
-                        anp = Mid(token, 1, InStr(token, p.bqc) - 1)
+                        contentCategory = Mid(token, 1, InStr(token, p.bqc) - 1)
                     Catch ex As Exception
                         ' The fallback has no Try of its own. If it fails too, the outer Catch
                         ' takes over.
                         token = Mid(response, InStr(response, p.bqd) + p.bqe, p.bqf)
-                        anp = Mid(token, 1, InStr(token, p.bqg) - 1)
+                        contentCategory = Mid(token, 1, InStr(token, p.bqg) - 1)
                     End Try
 
                     Try
                         token = Mid(response, InStr(response, p.bqh) + p.bqi, p.bqj)
-                        Me.G2.ImageLocation = Mid(token, 1, InStr(token, p.bqk) - 1)
+                        Me.PreviewPictureBox.ImageLocation = Mid(token, 1, InStr(token, p.bqk) - 1)
                     Catch ex As Exception
                     End Try
 
@@ -764,29 +764,29 @@ Partial Public Class front
 
                     Try
                         ' Start is the text before p.eJ, end is the text from 3 past p.fJ.
-                        anx = DateDiff(CType(p.dJ, DateInterval), DateTime.Parse(Mid(token, 1, InStr(token, p.eJ) - 1)), DateTime.Parse(Mid(token, InStr(token, p.fJ) + 3)))
-                        any = Int(anx / p.gJ)
-                        anz = Int((anx - any * p.hJ) / p.iJ)
-                        aoa = anx - any * p.jJ - anz * p.kJ
+                        totalSeconds = DateDiff(CType(p.dJ, DateInterval), DateTime.Parse(Mid(token, 1, InStr(token, p.eJ) - 1)), DateTime.Parse(Mid(token, InStr(token, p.fJ) + 3)))
+                        hoursPart = Int(totalSeconds / p.gJ)
+                        minutesPart = Int((totalSeconds - hoursPart * p.hJ) / p.iJ)
+                        secondsPart = totalSeconds - hoursPart * p.jJ - minutesPart * p.kJ
 
-                        Me.durationHours.Value = any
-                        Me.durationMinutes.Value = anz
-                        Me.durationSeconds.Value = aoa
+                        Me.durationHours.Value = hoursPart
+                        Me.durationMinutes.Value = minutesPart
+                        Me.durationSeconds.Value = secondsPart
                     Catch ex As Exception
                     End Try
-                    Me.Y2.Visible = True
-                    Me.Y2.Enabled = False
-                ElseIf InStr(ano, p.lJ) Then
+                    Me.RangePanel.Visible = True
+                    Me.RangePanel.Enabled = False
+                ElseIf InStr(currentAddress, p.lJ) Then
                     Me.NoticeLabel.Visible = True
-                    Dim contentId As String = Split(ano, p.mJ)(3)
-                    ' When V1 returns True, nothing is requested.
-                    If V1(contentId) Then
+                    Dim contentId As String = Split(currentAddress, p.mJ)(3)
+                    ' When IsAlreadyListed returns True, nothing is requested.
+                    If IsAlreadyListed(contentId) Then
                         MsgBox(p.nJ)
                         Exit Sub
                     End If
                     Try
                         Dim client As New WebClient
-                        client.Headers.Add(CType(p.oJ, HttpRequestHeader), n.b)
+                        client.Headers.Add(CType(p.oJ, HttpRequestHeader), FrontState.UserAgent)
                         client.QueryString.Add(p.pJ, contentId)
                         Dim resultText As String = System.Text.Encoding.UTF8.GetString(client.UploadValues(p.qJ, p.rJ, client.QueryString))
 
@@ -797,12 +797,12 @@ Partial Public Class front
                                 Exit Sub
                             End If
 
-                            Me.K2.Text = n.axz(resultJson.SelectToken(p.AJ).SelectToken(p.BJ).ToString)
-                            Me.W2.Text = Replace(n.q.SelectToken(p.CJ)(0).SelectToken(resultJson.SelectToken(p.DJ).SelectToken(p.EJ).ToString), p.FJ, p.GJ)
-                            Me.S2.Text = resultJson.SelectToken(p.HJ).SelectToken(p.IJ).ToString
-                            anp = n.axz(resultJson.SelectToken(p.JJ).SelectToken(p.KJ).ToString)
+                            Me.ContentTitleLabel.Text = FrontState.DecodeUnicodeEscapes(resultJson.SelectToken(p.AJ).SelectToken(p.BJ).ToString)
+                            Me.CategoryLabel.Text = Replace(FrontState.EpisodeLookup.SelectToken(p.CJ)(0).SelectToken(resultJson.SelectToken(p.DJ).SelectToken(p.EJ).ToString), p.FJ, p.GJ)
+                            Me.ResolutionLabel.Text = resultJson.SelectToken(p.HJ).SelectToken(p.IJ).ToString
+                            contentCategory = FrontState.DecodeUnicodeEscapes(resultJson.SelectToken(p.JJ).SelectToken(p.KJ).ToString)
                             Try
-                                token = Mid(ano, InStr(ano, p.LJ) + p.MJ)
+                                token = Mid(currentAddress, InStr(currentAddress, p.LJ) + p.MJ)
                                 token = Mid(token, 1, InStr(token, p.NJ) - 1)
                                 aok = p.OJ & Mid(token, 1, 2) & p.PJ & token & p.QJ & token & p.RJ
                             Catch ex As Exception
@@ -812,65 +812,65 @@ Partial Public Class front
                             ' resultText.
                             Try
                                 token = Mid(response, InStr(response, p.SJ) + p.TJ, p.UJ)
-                                Me.G2.ImageLocation = p.VJ & Mid(token, 1, InStr(token, p.WJ) - 1)
+                                Me.PreviewPictureBox.ImageLocation = p.VJ & Mid(token, 1, InStr(token, p.WJ) - 1)
                             Catch ex As Exception
                                 Try
                                     ' Falls back to piece 4 of a five-piece address, then to a
                                     ' path built from contentId, and finally to p.bqr.
-                                    If Split(ano, p.XJ).Length = 5 Then
-                                        Me.G2.ImageLocation = p.YJ & Split(ano, p.ZJ)(4) & p.bqm
+                                    If Split(currentAddress, p.XJ).Length = 5 Then
+                                        Me.PreviewPictureBox.ImageLocation = p.YJ & Split(currentAddress, p.ZJ)(4) & p.bqm
                                     Else
-                                        Me.G2.ImageLocation = p.bqn & Mid(contentId, 1, 2) & p.bqo & contentId & p.bqp & contentId & p.bqq
+                                        Me.PreviewPictureBox.ImageLocation = p.bqn & Mid(contentId, 1, 2) & p.bqo & contentId & p.bqp & contentId & p.bqq
                                     End If
                                 Catch ex2 As Exception
-                                    Me.G2.ImageLocation = p.bqr
+                                    Me.PreviewPictureBox.ImageLocation = p.bqr
                                 End Try
                             End Try
 
-                            Me.U2.Text = p.bqs
-                            ' ann receives JSON text and is converted when aoz uses it.
-                            ann = resultJson.SelectToken(p.bqt).SelectToken(p.bqu).ToString
-                            Me.SaveLabel2.Text = ham(ann)
-                            Me.i3.Enabled = True
+                            Me.ViewCountLabel.Text = p.bqs
+                            ' elapsedTime receives JSON text and is converted when aoz uses it.
+                            elapsedTime = resultJson.SelectToken(p.bqt).SelectToken(p.bqu).ToString
+                            Me.SaveLabel2.Text = FormatSeconds(elapsedTime)
+                            Me.ElapsedTimer.Enabled = True
                         Else
                             ' Any other status with p.bK still fills the fields by scraping
                             ' the page.
                             If resultJson.SelectToken(p.bqv).SelectToken(p.aK).ToString = p.bK Then
                                 Try
                                     token = Mid(response, InStr(response, p.cK) + p.dK, p.eK)
-                                    Me.K2.Text = Mid(token, 1, InStr(token, p.fK) - 1)
+                                    Me.ContentTitleLabel.Text = Mid(token, 1, InStr(token, p.fK) - 1)
                                 Catch ex As Exception
-                                    Me.K2.Text = p.gK
+                                    Me.ContentTitleLabel.Text = p.gK
                                 End Try
 
                                 Try
                                     token = Mid(response, InStr(response, p.hK) + p.iK, p.jK)
-                                    Me.W2.Text = Mid(token, 1, InStr(token, p.kK) - 1)
+                                    Me.CategoryLabel.Text = Mid(token, 1, InStr(token, p.kK) - 1)
                                 Catch ex As Exception
-                                    Me.W2.Text = p.lK
+                                    Me.CategoryLabel.Text = p.lK
                                 End Try
 
                                 Try
                                     token = Mid(response, InStr(response, p.mK) + p.nK, p.oK)
-                                    Me.S2.Text = Mid(token, 1, InStr(token, p.pK) - 1)
+                                    Me.ResolutionLabel.Text = Mid(token, 1, InStr(token, p.pK) - 1)
                                 Catch ex As Exception
-                                    Me.S2.Text = p.qK
+                                    Me.ResolutionLabel.Text = p.qK
                                 End Try
 
                                 Try
                                     token = Mid(response, InStr(response, p.rK) + p.sK, p.tK)
-                                    anp = Mid(token, 1, InStr(token, p.uK) - 1)
+                                    contentCategory = Mid(token, 1, InStr(token, p.uK) - 1)
                                 Catch ex As Exception
                                 End Try
 
                                 Try
                                     token = Mid(response, InStr(response, p.vK) + p.wK, p.xK)
-                                    Me.G2.ImageLocation = p.yK & Mid(token, 1, InStr(token, p.zK) - 1)
+                                    Me.PreviewPictureBox.ImageLocation = p.yK & Mid(token, 1, InStr(token, p.zK) - 1)
                                 Catch ex As Exception
                                 End Try
 
                                 Try
-                                    token = Mid(ano, InStr(ano, p.AK) + p.BK)
+                                    token = Mid(currentAddress, InStr(currentAddress, p.AK) + p.BK)
                                     token = Mid(token, 1, InStr(token, p.CK) - 1)
                                     aok = p.DK & Mid(token, 1, 2) & p.EK & token & p.FK & token & p.GK
                                 Catch ex As Exception
@@ -879,24 +879,24 @@ Partial Public Class front
                                 Try
                                     token = Mid(response, InStr(response, p.HK) + p.IK, p.JK)
                                     token = Mid(token, 1, InStr(token, p.KK) - 1)
-                                    ann = DateDiff(CType(p.LK, DateInterval), DateTime.Parse(token), DateTime.Now)
-                                    Me.SaveLabel2.Text = ham(ann)
-                                    Me.i3.Enabled = True
+                                    elapsedTime = DateDiff(CType(p.LK, DateInterval), DateTime.Parse(token), DateTime.Now)
+                                    Me.SaveLabel2.Text = FormatSeconds(elapsedTime)
+                                    Me.ElapsedTimer.Enabled = True
                                 Catch ex As Exception
                                 End Try
 
                                 Try
-                                    Me.U2.Text = p.MK
+                                    Me.ViewCountLabel.Text = p.MK
                                 Catch ex As Exception
                                 End Try
                             Else
-                                If Split(ano, p.NK).Length = 4 Then
+                                If Split(currentAddress, p.NK).Length = 4 Then
                                     ' For a four-piece address with a numeric last piece, it
                                     ' opens the address in the system's default handler after
                                     ' the message.
-                                    If IsNumeric(ano.Split(p.OK)(3)) Then
-                                        MsgBox(p.PK & ano & p.QK, p.RK)
-                                        Process.Start(ano)
+                                    If IsNumeric(currentAddress.Split(p.OK)(3)) Then
+                                        MsgBox(p.PK & currentAddress & p.QK, p.RK)
+                                        Process.Start(currentAddress)
                                         Exit Sub
                                     End If
                                     MsgBox(p.SK, p.TK)
@@ -911,40 +911,40 @@ Partial Public Class front
                             ' Reached when the request, the parse or an uncaught field step
                             ' above throws. Each field falls back on its own.
                             token = Mid(response, InStr(response, p.WK) + p.XK, p.YK)
-                            Me.K2.Text = Mid(token, 1, InStr(token, p.ZK) - 1)
+                            Me.ContentTitleLabel.Text = Mid(token, 1, InStr(token, p.ZK) - 1)
                         Catch ex2 As Exception
-                            Me.K2.Text = p.bqw
+                            Me.ContentTitleLabel.Text = p.bqw
                         End Try
 
                         Try
                             token = Mid(response, InStr(response, p.bqx) + p.bqy, p.bqz)
-                            Me.W2.Text = Mid(token, 1, InStr(token, p.bra) - 1)
+                            Me.CategoryLabel.Text = Mid(token, 1, InStr(token, p.bra) - 1)
                         Catch ex2 As Exception
-                            Me.W2.Text = p.brb
+                            Me.CategoryLabel.Text = p.brb
                         End Try
 
                         Try
                             token = Mid(response, InStr(response, p.brc) + p.brd, p.bre)
-                            Me.S2.Text = Mid(token, 1, InStr(token, p.brf) - 1)
+                            Me.ResolutionLabel.Text = Mid(token, 1, InStr(token, p.brf) - 1)
                         Catch ex2 As Exception
-                            Me.S2.Text = p.aL
+                            Me.ResolutionLabel.Text = p.aL
                         End Try
 
                         Try
                             token = Mid(response, InStr(response, p.bL) + p.cL, p.dL)
-                            anp = Mid(token, 1, InStr(token, p.eL) - 1)
-                            Console.WriteLine(anp)
+                            contentCategory = Mid(token, 1, InStr(token, p.eL) - 1)
+                            Console.WriteLine(contentCategory)
                         Catch ex2 As Exception
                         End Try
 
                         Try
                             token = Mid(response, InStr(response, p.fL) + p.gL, p.hL)
-                            Me.G2.ImageLocation = p.iL & Mid(token, 1, InStr(token, p.jL) - 1)
+                            Me.PreviewPictureBox.ImageLocation = p.iL & Mid(token, 1, InStr(token, p.jL) - 1)
                         Catch ex2 As Exception
                         End Try
 
                         Try
-                            token = Mid(ano, InStr(ano, p.kL) + p.lL)
+                            token = Mid(currentAddress, InStr(currentAddress, p.kL) + p.lL)
                             token = Mid(token, 1, InStr(token, p.mL) - 1)
                             aok = p.nL & Mid(token, 1, 2) & p.oL & token & p.pL & token & p.qL
                         Catch ex2 As Exception
@@ -953,14 +953,14 @@ Partial Public Class front
                         Try
                             token = Mid(response, InStr(response, p.rL) + p.sL, p.tL)
                             token = Mid(token, 1, InStr(token, p.uL) - 1)
-                            ann = DateDiff(CType(p.vL, DateInterval), DateTime.Parse(token), DateTime.Now)
-                            Me.SaveLabel2.Text = ham(ann)
-                            Me.i3.Enabled = True
+                            elapsedTime = DateDiff(CType(p.vL, DateInterval), DateTime.Parse(token), DateTime.Now)
+                            Me.SaveLabel2.Text = FormatSeconds(elapsedTime)
+                            Me.ElapsedTimer.Enabled = True
                         Catch ex2 As Exception
                         End Try
 
                         Try
-                            Me.U2.Text = p.wL
+                            Me.ViewCountLabel.Text = p.wL
                         Catch ex2 As Exception
                         End Try
                     End Try
@@ -968,17 +968,17 @@ Partial Public Class front
 
             ElseIf siteKind = p.xL Then
                 Dim apiUrl As String
-                If InStr(ano, p.yL) Then
+                If InStr(currentAddress, p.yL) Then
                     ' Takes the text BL past p.AL, running up to EL before p.CL. Both searches
                     ' must find their marker.
-                    apiUrl = p.zL & Mid(ano, InStr(ano, p.AL) + p.BL, InStr(ano, p.CL) - InStr(ano, p.DL) - p.EL) & p.FL
+                    apiUrl = p.zL & Mid(currentAddress, InStr(currentAddress, p.AL) + p.BL, InStr(currentAddress, p.CL) - InStr(currentAddress, p.DL) - p.EL) & p.FL
                 Else
-                    apiUrl = p.GL & Mid(ano, InStr(ano, p.HL) + p.IL) & p.JL
+                    apiUrl = p.GL & Mid(currentAddress, InStr(currentAddress, p.HL) + p.IL) & p.JL
                 End If
 
                 CallByName(http, p.KL, CallType.Method, p.LL, apiUrl)
                 CallByName(http, p.ML, CallType.Method, p.NL, p.OL)
-                CallByName(http, p.PL, CallType.Method, p.QL, n.b)
+                CallByName(http, p.PL, CallType.Method, p.QL, FrontState.UserAgent)
                 CallByName(http, p.TL, CallType.Method)
                 CallByName(http, p.UL, CallType.Method)
                 response = CStr(CallByName(http, p.VL, CallType.Get))
@@ -992,43 +992,43 @@ Partial Public Class front
                     response = infoJson.SelectToken(p.XL).ToString
                     MsgBox(p.YL)
                 Catch ex As Exception
-                    anx = infoJson.SelectToken(p.ZL).ToString
-                    any = Int(anx / p.brg)
-                    anz = Int((anx - any * p.brh) / p.bri)
-                    aoa = anx - any * p.brj - anz * p.brk
-                    Me.durationHours.Value = any
-                    Me.durationMinutes.Value = anz
-                    Me.durationSeconds.Value = aoa
-                    ' The token is converted to Boolean. True hides Y2.
+                    totalSeconds = infoJson.SelectToken(p.ZL).ToString
+                    hoursPart = Int(totalSeconds / p.brg)
+                    minutesPart = Int((totalSeconds - hoursPart * p.brh) / p.bri)
+                    secondsPart = totalSeconds - hoursPart * p.brj - minutesPart * p.brk
+                    Me.durationHours.Value = hoursPart
+                    Me.durationMinutes.Value = minutesPart
+                    Me.durationSeconds.Value = secondsPart
+                    ' The token is converted to Boolean. True hides RangePanel.
                     If infoJson.SelectToken(p.brl) Then
-                        Me.Y2.Visible = False
+                        Me.RangePanel.Visible = False
                     Else
-                        Me.Y2.Visible = True
+                        Me.RangePanel.Visible = True
                     End If
-                    Me.K2.Text = infoJson.SelectToken(p.brm).ToString
-                    Me.S2.Text = infoJson.SelectToken(p.brn).ToString & p.bro
-                    Me.W2.Text = p.brp
-                    Me.U2.Text = infoJson.SelectToken(p.aM).ToString
-                    Me.G2.ImageLocation = infoJson.SelectToken(p.bM).ToString
+                    Me.ContentTitleLabel.Text = infoJson.SelectToken(p.brm).ToString
+                    Me.ResolutionLabel.Text = infoJson.SelectToken(p.brn).ToString & p.bro
+                    Me.CategoryLabel.Text = p.brp
+                    Me.ViewCountLabel.Text = infoJson.SelectToken(p.aM).ToString
+                    Me.PreviewPictureBox.ImageLocation = infoJson.SelectToken(p.bM).ToString
                 End Try
 
             ElseIf siteKind = p.cM Then
-                If InStr(ano, p.dM) Then
-                    ' anu and the option box are set only for addresses containing p.dM.
-                    anu = Mid(ano, InStr(ano, p.eM) + p.fM)
+                If InStr(currentAddress, p.dM) Then
+                    ' saveSubfolder2 and the option box are set only for addresses containing p.dM.
+                    saveSubfolder2 = Mid(currentAddress, InStr(currentAddress, p.eM) + p.fM)
                     Me.SaveCheckBox.Visible = True
                 End If
 
-                CallByName(http, p.gM, CallType.Method, p.hM, ano)
+                CallByName(http, p.gM, CallType.Method, p.hM, currentAddress)
                 CallByName(http, p.iM, CallType.Method, p.jM, p.kM)
-                CallByName(http, p.lM, CallType.Method, p.mM, n.b)
+                CallByName(http, p.lM, CallType.Method, p.mM, FrontState.UserAgent)
                 CallByName(http, p.pM, CallType.Method)
                 CallByName(http, p.qM, CallType.Method)
                 response = CStr(CallByName(http, p.rM, CallType.Get))
                 CallByName(http, p.sM, CallType.Method)
 
                 Dim client As New WebClient
-                client.Headers.Add(CType(p.tM, HttpRequestHeader), n.b)
+                client.Headers.Add(CType(p.tM, HttpRequestHeader), FrontState.UserAgent)
                 client.Headers.Add(CType(p.uM, HttpRequestHeader), p.vM)
                 Dim elapsed As TimeSpan = DateTime.UtcNow - New DateTime(p.wM, 1, 1, 0, 0, 0, 0)
                 ' Assigning TotalSeconds to an Integer rounds rather than truncates. It throws
@@ -1036,7 +1036,7 @@ Partial Public Class front
                 ' passed since the base date.
                 Dim timestamp As Integer = elapsed.TotalSeconds
                 ' Needs at least five pieces. The key is cut at the first p.zM.
-                Dim clipKey As String = ano.Split(p.xM)(4)
+                Dim clipKey As String = currentAddress.Split(p.xM)(4)
                 If InStr(clipKey, p.yM) Then
                     clipKey = clipKey.Split(p.zM)(0)
                 End If
@@ -1045,91 +1045,91 @@ Partial Public Class front
 
                 Dim segment As String = Mid(response, InStr(response, p.CM) + p.DM)
                 segment = Mid(segment, 1, InStr(segment, p.EM) - 1)
-                Me.K2.Text = segment
+                Me.ContentTitleLabel.Text = segment
                 segment = Mid(response, InStr(response, p.FM) + p.GM)
                 segment = Mid(segment, 1, InStr(segment, p.HM) - 1)
-                Me.G2.ImageLocation = segment
+                Me.PreviewPictureBox.ImageLocation = segment
                 segment = Mid(statusText, InStr(statusText, p.IM) + p.JM)
-                Me.U2.Text = Mid(segment, 1, InStr(segment, p.KM) - 1)
-                Me.W2.Text = p.LM
+                Me.ViewCountLabel.Text = Mid(segment, 1, InStr(segment, p.KM) - 1)
+                Me.CategoryLabel.Text = p.LM
                 segment = Mid(response, InStr(response, p.MM) + p.NM, p.OM)
-                Me.S2.Text = Mid(segment, 1, InStr(segment, p.PM) - 1)
+                Me.ResolutionLabel.Text = Mid(segment, 1, InStr(segment, p.PM) - 1)
                 segment = Mid(response, InStr(response, p.QM) + p.RM, p.SM)
                 segment = Mid(segment, InStr(segment, p.TM) + p.UM)
-                anp = Mid(segment, 1, InStr(segment, p.VM) - 1)
+                contentCategory = Mid(segment, 1, InStr(segment, p.VM) - 1)
 
-                ' Three outcomes: p.WM shows a disabled Y2, p.brw sets a countdown, anything
+                ' Three outcomes: p.WM shows a disabled RangePanel, p.brw sets a countdown, anything
                 ' else shows a message and stops.
                 If InStr(statusText, p.WM) Then
                     If InStr(response, p.XM) Then
                         ' Skips 3 characters from the first character of p.YM.
                         segment = Mid(response, InStr(response, p.YM) + 3, p.ZM)
-                        anx = Mid(segment, 1, InStr(segment, p.brq) - 1)
-                        any = Int(anx / p.brr)
-                        anz = Int((anx - any * p.brs) / p.brt)
-                        aoa = anx - any * p.bru - anz * p.brv
-                        Me.durationHours.Value = any
-                        Me.durationMinutes.Value = anz
-                        Me.durationSeconds.Value = aoa
+                        totalSeconds = Mid(segment, 1, InStr(segment, p.brq) - 1)
+                        hoursPart = Int(totalSeconds / p.brr)
+                        minutesPart = Int((totalSeconds - hoursPart * p.brs) / p.brt)
+                        secondsPart = totalSeconds - hoursPart * p.bru - minutesPart * p.brv
+                        Me.durationHours.Value = hoursPart
+                        Me.durationMinutes.Value = minutesPart
+                        Me.durationSeconds.Value = secondsPart
                     End If
-                    Me.Y2.Visible = True
-                    Me.Y2.Enabled = False
+                    Me.RangePanel.Visible = True
+                    Me.RangePanel.Enabled = False
                 ElseIf InStr(statusText, p.brw) Then
                     segment = Mid(statusText, InStr(statusText, p.brx) + p.bry)
                     ' CInt throws on non-numeric text, which ends in the outer Catch.
-                    ann = CInt(segment.Split(p.brz)(0))
-                    Me.SaveLabel2.Text = ham(ann)
-                    Me.i3.Enabled = True
-                    Me.Y2.Visible = False
+                    elapsedTime = CInt(segment.Split(p.brz)(0))
+                    Me.SaveLabel2.Text = FormatSeconds(elapsedTime)
+                    Me.ElapsedTimer.Enabled = True
+                    Me.RangePanel.Visible = False
                 Else
                     segment = Mid(statusText, InStr(statusText, p.aN) + p.bN)
                     MsgBox(p.cN & CInt(segment.Split(p.dN)(0)) & p.eN)
-                    ' Clearing ano makes the next paste of the same text count as a new
+                    ' Clearing currentAddress makes the next paste of the same text count as a new
                     ' address at the top of this handler.
-                    ano = p.fN
+                    currentAddress = p.fN
                     Exit Sub
                 End If
 
-            ElseIf InStr(ano, p.gN) Then
-                If InStr(ano, p.hN) Then
+            ElseIf InStr(currentAddress, p.gN) Then
+                If InStr(currentAddress, p.hN) Then
                     ' Keeps the address up to the first p.iN.
-                    ano = ano.Split(p.iN)(0)
+                    currentAddress = currentAddress.Split(p.iN)(0)
 
-                    CallByName(http, p.jN, CallType.Method, p.kN, ano)
+                    CallByName(http, p.jN, CallType.Method, p.kN, currentAddress)
                     CallByName(http, p.lN, CallType.Method, p.mN, p.nN)
-                    CallByName(http, p.oN, CallType.Method, p.pN, n.b)
+                    CallByName(http, p.oN, CallType.Method, p.pN, FrontState.UserAgent)
                     CallByName(http, p.sN, CallType.Method)
                     CallByName(http, p.tN, CallType.Method)
                     response = CStr(CallByName(http, p.uN, CallType.Get))
                     CallByName(http, p.vN, CallType.Method)
 
                     Dim segment As String = Mid(response, InStr(response, p.wN) + p.xN, p.yN)
-                    Me.K2.Text = WebUtility.UrlDecode(Mid(segment, 1, InStr(segment, p.zN) - 1))
+                    Me.ContentTitleLabel.Text = WebUtility.UrlDecode(Mid(segment, 1, InStr(segment, p.zN) - 1))
                     segment = Mid(response, InStr(response, p.AN) + p.BN)
                     segment = Mid(segment, 1, InStr(segment, p.CN) - 1)
-                    Me.G2.ImageLocation = segment
+                    Me.PreviewPictureBox.ImageLocation = segment
                     segment = Mid(response, InStr(response, p.DN) + p.EN, p.FN)
-                    Me.U2.Text = Mid(segment, 1, InStr(segment, p.GN) - 1)
+                    Me.ViewCountLabel.Text = Mid(segment, 1, InStr(segment, p.GN) - 1)
                     segment = Mid(response, InStr(response, p.HN) + p.IN, p.JN)
-                    Me.S2.Text = Mid(segment, 1, InStr(segment, p.KN) - 1)
-                    Me.W2.Text = p.LN
+                    Me.ResolutionLabel.Text = Mid(segment, 1, InStr(segment, p.KN) - 1)
+                    Me.CategoryLabel.Text = p.LN
                     segment = Mid(response, InStr(response, p.MN) + p.NN, p.ON)
                     ' This branch adds p.QN where other branches subtract.
-                    anx = Mid(segment, 1, InStr(segment, p.PN) - 1) + p.QN
-                    any = Int(anx / p.RN)
-                    anz = Int((anx - any * p.SN) / p.TN)
-                    aoa = anx - any * p.UN - anz * p.VN
-                    Me.durationHours.Value = any
-                    Me.durationMinutes.Value = anz
-                    Me.durationSeconds.Value = aoa
-                    Me.Y2.Visible = True
-                    Me.Y2.Enabled = False
-                    anq = True
-                ElseIf InStr(ano, p.WN) Then
+                    totalSeconds = Mid(segment, 1, InStr(segment, p.PN) - 1) + p.QN
+                    hoursPart = Int(totalSeconds / p.RN)
+                    minutesPart = Int((totalSeconds - hoursPart * p.SN) / p.TN)
+                    secondsPart = totalSeconds - hoursPart * p.UN - minutesPart * p.VN
+                    Me.durationHours.Value = hoursPart
+                    Me.durationMinutes.Value = minutesPart
+                    Me.durationSeconds.Value = secondsPart
+                    Me.RangePanel.Visible = True
+                    Me.RangePanel.Enabled = False
+                    captureWhole = True
+                ElseIf InStr(currentAddress, p.WN) Then
                     Dim client As New WebClient
                     client.Headers.Add(CType(p.XN, HttpRequestHeader), p.YN)
-                    client.Headers.Add(CType(p.ZN, HttpRequestHeader), n.b)
-                    response = client.DownloadString(ano)
+                    client.Headers.Add(CType(p.ZN, HttpRequestHeader), FrontState.UserAgent)
+                    response = client.DownloadString(currentAddress)
 
                     ' These defaults are only used if extraction fails, and that case exits
                     ' anyway.
@@ -1149,43 +1149,43 @@ Partial Public Class front
                     response = client.DownloadString(p.fO & keyA & p.gO & keyB)
                     Dim videoJson As JObject = JObject.Parse(response)
                     ' Reads the first element of the array.
-                    anx = videoJson.SelectToken(p.hO).SelectToken(p.iO)(0).SelectToken(p.jO).ToString
-                    any = Int(anx / p.kO)
-                    anz = Int((anx - any * p.lO) / p.mO)
-                    aoa = anx - any * p.nO - anz * p.oO
-                    Me.durationHours.Value = any
-                    Me.durationMinutes.Value = anz
-                    Me.durationSeconds.Value = aoa
-                    Me.Y2.Visible = True
-                    Me.Y2.Enabled = False
+                    totalSeconds = videoJson.SelectToken(p.hO).SelectToken(p.iO)(0).SelectToken(p.jO).ToString
+                    hoursPart = Int(totalSeconds / p.kO)
+                    minutesPart = Int((totalSeconds - hoursPart * p.lO) / p.mO)
+                    secondsPart = totalSeconds - hoursPart * p.nO - minutesPart * p.oO
+                    Me.durationHours.Value = hoursPart
+                    Me.durationMinutes.Value = minutesPart
+                    Me.durationSeconds.Value = secondsPart
+                    Me.RangePanel.Visible = True
+                    Me.RangePanel.Enabled = False
 
-                    Me.K2.Text = n.axz(videoJson.SelectToken(p.pO).SelectToken(p.qO).ToString)
+                    Me.ContentTitleLabel.Text = FrontState.DecodeUnicodeEscapes(videoJson.SelectToken(p.pO).SelectToken(p.qO).ToString)
                     ' The index is the last element of the array counted by p.tO/p.uO. An
                     ' empty array gives -1 and throws.
-                    Me.S2.Text = videoJson.SelectToken(p.rO).SelectToken(p.sO)(videoJson.SelectToken(p.tO).SelectToken(p.uO).Count - 1).SelectToken(p.vO).SelectToken(p.wO).ToString & p.xO
-                    Me.W2.Text = p.yO
-                    Me.U2.Text = videoJson.SelectToken(p.zO).SelectToken(p.AO).ToString
+                    Me.ResolutionLabel.Text = videoJson.SelectToken(p.rO).SelectToken(p.sO)(videoJson.SelectToken(p.tO).SelectToken(p.uO).Count - 1).SelectToken(p.vO).SelectToken(p.wO).ToString & p.xO
+                    Me.CategoryLabel.Text = p.yO
+                    Me.ViewCountLabel.Text = videoJson.SelectToken(p.zO).SelectToken(p.AO).ToString
 
-                    Me.G2.ImageLocation = videoJson.SelectToken(p.BO).SelectToken(p.CO).SelectToken(p.DO).ToString
-                    anw = videoJson.SelectToken(p.EO).SelectToken(p.FO)(videoJson.SelectToken(p.GO).SelectToken(p.HO).Count - 1).SelectToken(p.IO).ToString
-                    anv = True
+                    Me.PreviewPictureBox.ImageLocation = videoJson.SelectToken(p.BO).SelectToken(p.CO).SelectToken(p.DO).ToString
+                    directSourceUrl = videoJson.SelectToken(p.EO).SelectToken(p.FO)(videoJson.SelectToken(p.GO).SelectToken(p.HO).Count - 1).SelectToken(p.IO).ToString
+                    useDirectSource = True
                 Else
                     ' Needs at least five pieces, or the index throws into the outer Catch.
-                    If ano.Split(p.JO)(4) = p.KO Then
+                    If currentAddress.Split(p.JO)(4) = p.KO Then
                         MsgBox(p.LO)
                         Exit Sub
                     End If
                     ' Markers are tested in this order, and the first match wins.
-                    If InStr(ano, p.MO) Then
-                        z()
+                    If InStr(currentAddress, p.MO) Then
+                        CaptureCurrentAddress()
                         Exit Sub
                     End If
-                    If InStr(ano, p.NO) Then
-                        z()
+                    If InStr(currentAddress, p.NO) Then
+                        CaptureCurrentAddress()
                         Exit Sub
                     End If
-                    If InStr(ano, p.OO) Then
-                        z()
+                    If InStr(currentAddress, p.OO) Then
+                        CaptureCurrentAddress()
                         Exit Sub
                     End If
                     MsgBox(p.PO)
@@ -1193,178 +1193,178 @@ Partial Public Class front
                 End If
 
             ElseIf siteKind = p.QO Then
-                z()
+                CaptureCurrentAddress()
                 Exit Sub
 
             ElseIf siteKind = p.RO Then
                 ' There is no Else. Without p.SO the code falls through to the end, showing E2
                 ' with only the reset values.
-                If InStr(ano, p.SO) Then
-                    ano = ano.Split(p.TO)(0)
+                If InStr(currentAddress, p.SO) Then
+                    currentAddress = currentAddress.Split(p.TO)(0)
 
-                    CallByName(http, p.UO, CallType.Method, p.VO, ano)
+                    CallByName(http, p.UO, CallType.Method, p.VO, currentAddress)
                     CallByName(http, p.WO, CallType.Method, p.XO, p.YO)
-                    CallByName(http, p.ZO, CallType.Method, p.bsk, n.b)
+                    CallByName(http, p.ZO, CallType.Method, p.bsk, FrontState.UserAgent)
                     CallByName(http, p.bsn, CallType.Method)
                     CallByName(http, p.bso, CallType.Method)
                     response = CStr(CallByName(http, p.bsp, CallType.Get))
                     CallByName(http, p.bsq, CallType.Method)
 
                     Dim segment As String = Mid(response, InStr(response, p.bsr) + p.bss, p.bst)
-                    Me.K2.Text = WebUtility.UrlDecode(Mid(segment, 1, InStr(segment, p.aP) - 1))
+                    Me.ContentTitleLabel.Text = WebUtility.UrlDecode(Mid(segment, 1, InStr(segment, p.aP) - 1))
                     segment = Mid(response, InStr(response, p.bP) + p.cP)
                     segment = Mid(segment, 1, InStr(segment, p.dP) - 1)
-                    Me.G2.ImageLocation = segment
+                    Me.PreviewPictureBox.ImageLocation = segment
                     segment = Mid(response, InStr(response, p.eP) + p.fP, p.gP)
-                    anp = Mid(segment, 1, InStr(segment, p.hP) - 1)
+                    contentCategory = Mid(segment, 1, InStr(segment, p.hP) - 1)
                     segment = Mid(response, InStr(response, p.iP) + p.jP, p.kP)
-                    Me.U2.Text = Mid(segment, 1, InStr(segment, p.lP) - 1)
+                    Me.ViewCountLabel.Text = Mid(segment, 1, InStr(segment, p.lP) - 1)
                     segment = Mid(response, InStr(response, p.mP) + p.nP, p.oP)
-                    anx = Mid(segment, 1, InStr(segment, p.pP) - 1)
-                    any = Int(anx / p.qP)
-                    anz = Int((anx - any * p.rP) / p.sP)
-                    aoa = anx - any * p.tP - anz * p.uP
-                    Me.durationHours.Value = any
-                    Me.durationMinutes.Value = anz
-                    Me.durationSeconds.Value = aoa
-                    Me.W2.Text = p.vP
-                    Me.S2.Text = p.wP
-                    Me.Y2.Visible = True
-                    Me.Y2.Enabled = False
-                    anq = True
+                    totalSeconds = Mid(segment, 1, InStr(segment, p.pP) - 1)
+                    hoursPart = Int(totalSeconds / p.qP)
+                    minutesPart = Int((totalSeconds - hoursPart * p.rP) / p.sP)
+                    secondsPart = totalSeconds - hoursPart * p.tP - minutesPart * p.uP
+                    Me.durationHours.Value = hoursPart
+                    Me.durationMinutes.Value = minutesPart
+                    Me.durationSeconds.Value = secondsPart
+                    Me.CategoryLabel.Text = p.vP
+                    Me.ResolutionLabel.Text = p.wP
+                    Me.RangePanel.Visible = True
+                    Me.RangePanel.Enabled = False
+                    captureWhole = True
                 End If
 
-            ElseIf InStr(ano, p.xP) Then
-                If InStr(ano, p.yP) = 0 Then
+            ElseIf InStr(currentAddress, p.xP) Then
+                If InStr(currentAddress, p.yP) = 0 Then
                     MsgBox(p.zP)
                     Exit Sub
                 End If
 
                 ' Needs at least eight pieces. The key is cut at the first p.BP.
-                Dim clipKey As String = ano.Split(p.AP)(7).Split(p.BP)(0)
+                Dim clipKey As String = currentAddress.Split(p.AP)(7).Split(p.BP)(0)
                 Dim client As New WebClient
                 client.Headers.Add(CType(p.CP, HttpRequestHeader), p.DP)
-                client.Headers.Add(CType(p.EP, HttpRequestHeader), n.b)
+                client.Headers.Add(CType(p.EP, HttpRequestHeader), FrontState.UserAgent)
                 response = client.DownloadString(p.FP & clipKey & p.GP)
                 Dim clipJson As JObject = JObject.Parse(response)
                 Try
                     Dim durationText As String = clipJson.SelectToken(p.HP).SelectToken(p.IP).SelectToken(p.JP).ToString
                     ' Digits are read as SS, MMSS or HHMMSS, so "012345" gives 1, 23 and 45.
                     ' For any other length no case runs, and the parts stay at the 0 set here.
-                    any = 0 : anz = 0 : aoa = 0
+                    hoursPart = 0 : minutesPart = 0 : secondsPart = 0
                     Select Case Len(durationText)
                         Case 2
-                            any = 0
-                            anz = 0
-                            aoa = durationText
-                            Me.durationHours.Value = any
-                            Me.durationMinutes.Value = anz
-                            Me.durationSeconds.Value = aoa
+                            hoursPart = 0
+                            minutesPart = 0
+                            secondsPart = durationText
+                            Me.durationHours.Value = hoursPart
+                            Me.durationMinutes.Value = minutesPart
+                            Me.durationSeconds.Value = secondsPart
                         Case 4
-                            any = 0
-                            anz = Mid(durationText, 1, 2)
-                            aoa = Mid(durationText, 3, 2)
-                            Me.durationHours.Value = any
-                            Me.durationMinutes.Value = anz
-                            Me.durationSeconds.Value = aoa
+                            hoursPart = 0
+                            minutesPart = Mid(durationText, 1, 2)
+                            secondsPart = Mid(durationText, 3, 2)
+                            Me.durationHours.Value = hoursPart
+                            Me.durationMinutes.Value = minutesPart
+                            Me.durationSeconds.Value = secondsPart
                         Case 6
-                            any = Mid(durationText, 1, 2)
-                            anz = Mid(durationText, 3, 2)
-                            aoa = Mid(durationText, 5, 2)
-                            Me.durationHours.Value = any
-                            Me.durationMinutes.Value = anz
-                            Me.durationSeconds.Value = aoa
+                            hoursPart = Mid(durationText, 1, 2)
+                            minutesPart = Mid(durationText, 3, 2)
+                            secondsPart = Mid(durationText, 5, 2)
+                            Me.durationHours.Value = hoursPart
+                            Me.durationMinutes.Value = minutesPart
+                            Me.durationSeconds.Value = secondsPart
                     End Select
                     ' Rebuilds the total from its parts. p.KP and p.LP must be the multipliers
                     ' the other branches divide by. For "0345" this gives 3 * p.LP + 45.
-                    anx = any * p.KP + anz * p.LP + aoa
+                    totalSeconds = hoursPart * p.KP + minutesPart * p.LP + secondsPart
                 Catch ex As Exception
-                    ' Any parse failure leaves anx at 0.
-                    anx = 0
+                    ' Any parse failure leaves totalSeconds at 0.
+                    totalSeconds = 0
                 End Try
-                Me.Y2.Visible = True
-                Me.Y2.Enabled = False
-                Me.K2.Text = clipJson.SelectToken(p.MP).SelectToken(p.NP).SelectToken(p.OP).ToString
-                Me.S2.Text = clipJson.SelectToken(p.PP).SelectToken(p.QP).SelectToken(p.RP).SelectToken(p.SP).ToString
-                Me.W2.Text = p.TP
-                Me.U2.Text = clipJson.SelectToken(p.UP).SelectToken(p.VP).SelectToken(p.WP).ToString
-                Me.G2.ImageLocation = clipJson.SelectToken(p.XP).SelectToken(p.YP).SelectToken(p.ZP).ToString
-                anw = clipJson.SelectToken(p.bsu).SelectToken(p.bsv).SelectToken(p.bsw).SelectToken(p.bsx).ToString
-                anv = True
+                Me.RangePanel.Visible = True
+                Me.RangePanel.Enabled = False
+                Me.ContentTitleLabel.Text = clipJson.SelectToken(p.MP).SelectToken(p.NP).SelectToken(p.OP).ToString
+                Me.ResolutionLabel.Text = clipJson.SelectToken(p.PP).SelectToken(p.QP).SelectToken(p.RP).SelectToken(p.SP).ToString
+                Me.CategoryLabel.Text = p.TP
+                Me.ViewCountLabel.Text = clipJson.SelectToken(p.UP).SelectToken(p.VP).SelectToken(p.WP).ToString
+                Me.PreviewPictureBox.ImageLocation = clipJson.SelectToken(p.XP).SelectToken(p.YP).SelectToken(p.ZP).ToString
+                directSourceUrl = clipJson.SelectToken(p.bsu).SelectToken(p.bsv).SelectToken(p.bsw).SelectToken(p.bsx).ToString
+                useDirectSource = True
 
-            ElseIf InStr(ano, p.bsy) Then
+            ElseIf InStr(currentAddress, p.bsy) Then
                 ' There is no Else. Without p.bsz the panel is shown with the reset values
                 ' only.
-                If InStr(ano, p.bsz) Then
-                    Dim clipId As String = Mid(ano, InStr(ano, p.bta) + p.btb).Split(p.btc)(0)
+                If InStr(currentAddress, p.bsz) Then
+                    Dim clipId As String = Mid(currentAddress, InStr(currentAddress, p.bta) + p.btb).Split(p.btc)(0)
 
                     Dim client As New WebClient
                     client.Headers.Add(CType(p.btd, HttpRequestHeader), p.aQ)
-                    client.Headers.Add(CType(p.bQ, HttpRequestHeader), n.b)
+                    client.Headers.Add(CType(p.bQ, HttpRequestHeader), FrontState.UserAgent)
                     response = client.DownloadString(p.cQ & clipId)
                     Dim clipJson As JObject = JObject.Parse(response)
-                    Me.Y2.Visible = True
-                    Me.Y2.Enabled = False
-                    Me.K2.Text = clipJson.SelectToken(p.dQ).ToString
-                    Me.W2.Text = p.eQ
-                    Me.U2.Text = p.fQ
-                    Me.G2.ImageLocation = clipJson.SelectToken(p.gQ).ToString
+                    Me.RangePanel.Visible = True
+                    Me.RangePanel.Enabled = False
+                    Me.ContentTitleLabel.Text = clipJson.SelectToken(p.dQ).ToString
+                    Me.CategoryLabel.Text = p.eQ
+                    Me.ViewCountLabel.Text = p.fQ
+                    Me.PreviewPictureBox.ImageLocation = clipJson.SelectToken(p.gQ).ToString
                     ' The second request needs the key returned by the first one.
                     Dim accessKey As String = clipJson.SelectToken(p.hQ).ToString
                     response = client.DownloadString(p.iQ & clipId & p.jQ & accessKey)
                     clipJson = JObject.Parse(response)
-                    Me.S2.Text = clipJson.SelectToken(p.kQ).ToString
+                    Me.ResolutionLabel.Text = clipJson.SelectToken(p.kQ).ToString
 
-                    anx = clipJson.SelectToken(p.lQ).ToString
-                    any = Int(anx / p.mQ)
-                    anz = Int((anx - any * p.nQ) / p.oQ)
-                    aoa = anx - any * p.pQ - anz * p.qQ
-                    Me.durationHours.Value = any
-                    Me.durationMinutes.Value = anz
-                    Me.durationSeconds.Value = aoa
+                    totalSeconds = clipJson.SelectToken(p.lQ).ToString
+                    hoursPart = Int(totalSeconds / p.mQ)
+                    minutesPart = Int((totalSeconds - hoursPart * p.nQ) / p.oQ)
+                    secondsPart = totalSeconds - hoursPart * p.pQ - minutesPart * p.qQ
+                    Me.durationHours.Value = hoursPart
+                    Me.durationMinutes.Value = minutesPart
+                    Me.durationSeconds.Value = secondsPart
 
-                    anw = clipJson.SelectToken(p.rQ).ToString
-                    anv = True
+                    directSourceUrl = clipJson.SelectToken(p.rQ).ToString
+                    useDirectSource = True
                 End If
 
-            ElseIf InStr(ano, p.sQ) Then
-                If InStr(ano, p.tQ) Then
+            ElseIf InStr(currentAddress, p.sQ) Then
+                If InStr(currentAddress, p.tQ) Then
                     ' The slice starts at the marker itself. If p.uQ is absent, InStr gives 0
                     ' and Mid(…, 0) throws ArgumentException into the outer Catch.
-                    Dim clipId As String = Mid(ano, InStr(ano, p.uQ)).Split(p.vQ)(0).Split(p.wQ)(0)
+                    Dim clipId As String = Mid(currentAddress, InStr(currentAddress, p.uQ)).Split(p.vQ)(0).Split(p.wQ)(0)
 
                     Dim client As New WebClient
                     client.Headers.Add(CType(p.xQ, HttpRequestHeader), p.yQ)
-                    client.Headers.Add(CType(p.zQ, HttpRequestHeader), n.b)
+                    client.Headers.Add(CType(p.zQ, HttpRequestHeader), FrontState.UserAgent)
                     Dim clipJson As JObject
                     ' p.AQ selects between the two endpoints.
-                    If InStr(ano, p.AQ) Then
+                    If InStr(currentAddress, p.AQ) Then
                         response = client.DownloadString(p.BQ & clipId)
                     Else
                         response = client.DownloadString(p.CQ & clipId)
                     End If
                     clipJson = JObject.Parse(response)
 
-                    anx = clipJson.SelectToken(p.DQ).SelectToken(p.EQ).SelectToken(p.FQ).ToString
-                    any = Int(anx / p.GQ)
-                    anz = Int((anx - any * p.HQ) / p.IQ)
-                    aoa = anx - any * p.JQ - anz * p.KQ
-                    Me.durationHours.Value = any
-                    Me.durationMinutes.Value = anz
-                    Me.durationSeconds.Value = aoa
+                    totalSeconds = clipJson.SelectToken(p.DQ).SelectToken(p.EQ).SelectToken(p.FQ).ToString
+                    hoursPart = Int(totalSeconds / p.GQ)
+                    minutesPart = Int((totalSeconds - hoursPart * p.HQ) / p.IQ)
+                    secondsPart = totalSeconds - hoursPart * p.JQ - minutesPart * p.KQ
+                    Me.durationHours.Value = hoursPart
+                    Me.durationMinutes.Value = minutesPart
+                    Me.durationSeconds.Value = secondsPart
 
-                    Me.K2.Text = clipJson.SelectToken(p.LQ).SelectToken(p.MQ).SelectToken(p.NQ).ToString
-                    Me.S2.Text = p.OQ
-                    Me.W2.Text = p.PQ
-                    Me.U2.Text = p.QQ
-                    Me.G2.ImageLocation = clipJson.SelectToken(p.RQ).SelectToken(p.SQ).SelectToken(p.TQ).ToString
-                    Me.Y2.Visible = True
-                    Me.Y2.Enabled = False
+                    Me.ContentTitleLabel.Text = clipJson.SelectToken(p.LQ).SelectToken(p.MQ).SelectToken(p.NQ).ToString
+                    Me.ResolutionLabel.Text = p.OQ
+                    Me.CategoryLabel.Text = p.PQ
+                    Me.ViewCountLabel.Text = p.QQ
+                    Me.PreviewPictureBox.ImageLocation = clipJson.SelectToken(p.RQ).SelectToken(p.SQ).SelectToken(p.TQ).ToString
+                    Me.RangePanel.Visible = True
+                    Me.RangePanel.Enabled = False
 
-                    anw = clipJson.SelectToken(p.UQ).SelectToken(p.VQ).SelectToken(p.WQ).ToString
-                    anv = True
+                    directSourceUrl = clipJson.SelectToken(p.UQ).SelectToken(p.VQ).SelectToken(p.WQ).ToString
+                    useDirectSource = True
                 Else
-                    If InStr(ano, p.XQ) Then
+                    If InStr(currentAddress, p.XQ) Then
                         MsgBox(p.YQ)
                         Exit Sub
                     End If
@@ -1373,77 +1373,77 @@ Partial Public Class front
                 End If
 
             ElseIf siteKind = p.bte Then
-                CallByName(http, p.btf, CallType.Method, p.btg, ano)
+                CallByName(http, p.btf, CallType.Method, p.btg, currentAddress)
                 CallByName(http, p.bth, CallType.Method, p.bti, p.btj)
-                CallByName(http, p.btk, CallType.Method, p.btl, n.b)
+                CallByName(http, p.btk, CallType.Method, p.btl, FrontState.UserAgent)
                 CallByName(http, p.aR, CallType.Method)
                 CallByName(http, p.bR, CallType.Method)
                 response = CStr(CallByName(http, p.cR, CallType.Get))
                 CallByName(http, p.dR, CallType.Method)
 
                 Dim segment As String = p.eR
-                anq = True
+                captureWhole = True
                 ' Starts at a fixed offset p.fR of the reply.
                 segment = Mid(response, p.fR)
                 segment = Mid(segment, InStr(segment, p.gR) + p.hR, p.iR)
                 segment = Mid(segment, 1, InStr(segment, p.jR) - 1).TrimEnd()
                 ' Drops the last character after trimming. If the trimmed segment is empty,
                 ' the length becomes -1 and Mid throws into the outer Catch.
-                Me.K2.Text = Mid(segment, 1, segment.Length - 1).Replace(p.kR, p.lR).Replace(p.mR, p.nR)
-                Me.W2.Text = p.oR
+                Me.ContentTitleLabel.Text = Mid(segment, 1, segment.Length - 1).Replace(p.kR, p.lR).Replace(p.mR, p.nR)
+                Me.CategoryLabel.Text = p.oR
                 Try
                     segment = Mid(response, InStr(response, p.pR) + p.qR, p.rR)
-                    Me.S2.Text = Mid(segment, 1, InStr(segment, p.sR) - 1)
+                    Me.ResolutionLabel.Text = Mid(segment, 1, InStr(segment, p.sR) - 1)
                 Catch ex As Exception
                     Console.WriteLine(p.tR)
                 End Try
 
                 Try
                     segment = Mid(response, InStr(response, p.uR) + p.vR, p.wR)
-                    Me.U2.Text = Mid(segment, 1, InStr(segment, p.xR) - 1)
+                    Me.ViewCountLabel.Text = Mid(segment, 1, InStr(segment, p.xR) - 1)
                 Catch ex As Exception
                     Console.WriteLine(p.yR)
                 End Try
 
                 Try
                     segment = Mid(response, InStr(response, p.zR) + p.AR, p.BR)
-                    anp = Mid(segment, 1, InStr(segment, p.CR) - 1)
+                    contentCategory = Mid(segment, 1, InStr(segment, p.CR) - 1)
                 Catch ex As Exception
                     Console.WriteLine(p.DR)
                 End Try
 
                 Try
                     segment = Mid(response, InStr(response, p.ER) + p.FR, p.GR)
-                    Me.G2.ImageLocation = Mid(segment, 1, InStr(segment, p.HR) - 1)
+                    Me.PreviewPictureBox.ImageLocation = Mid(segment, 1, InStr(segment, p.HR) - 1)
                 Catch ex As Exception
                 End Try
 
                 Try
                     ' This site gives no duration, so the boxes are zeroed.
-                    anx = 0
+                    totalSeconds = 0
                     Me.durationHours.Value = Decimal.Zero
                     Me.durationMinutes.Value = Decimal.Zero
                     Me.durationSeconds.Value = Decimal.Zero
                 Catch ex As Exception
                 End Try
-                Me.Y2.Visible = True
-                Me.Y2.Enabled = False
+                Me.RangePanel.Visible = True
+                Me.RangePanel.Enabled = False
 
             ElseIf siteKind = p.IR Then
                 If MessageBox.Show(p.JR, p.KR, MessageBoxButtons.YesNo, p.LR) = DialogResult.Yes Then
                     ' The slot is read once, so the job and the handler swap use the same
                     ' worker.
-                    Dim slot As Integer = n.p
-                    Awaiter(ano, p.MR, True)
-                    Dim job As New aaq With {.apz = ano, .aqa = slot}
+                    Dim slot As Integer = FrontState.DownloadCount
+                    Awaiter(currentAddress, p.MR, True)
+                    Dim job As New DownloadJob With {.ItemKey = currentAddress, .RowIndex = slot}
                     Try
                         ' Swaps the worker's DoWork from S to P before starting it.
                         ' RemoveHandler does nothing when S was not attached.
-                        RemoveHandler n.o(slot).DoWork, AddressOf S
-                        AddHandler n.o(slot).DoWork, AddressOf dirgetvoid
+                        RemoveHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
+                        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf dirgetvoid
                         ' If the worker is busy, RunWorkerAsync throws and the Catch swallows
                         ' it. By then aox has already run and the UI below still switches.
-                        n.o(slot).RunWorkerAsync(job)
+                        FrontState.DownloadWorkers(slot).RunWorkerAsync(job)
                     Catch ex As Exception
                     End Try
                     ' Switches the view to the job list and forces the layout to recalculate.
@@ -1456,15 +1456,15 @@ Partial Public Class front
                 End If
                 Exit Sub
 
-            ElseIf siteKind = p.NR Or InStr(ano, p.OR) Then
+            ElseIf siteKind = p.NR Or InStr(currentAddress, p.OR) Then
                 If MessageBox.Show(p.PR, p.QR, MessageBoxButtons.YesNo, p.RR) = DialogResult.Yes Then
-                    Dim slot As Integer = n.p
-                    Awaiter(ano, p.SR, True)
-                    Dim job As New aaq With {.apz = ano, .aqa = slot}
+                    Dim slot As Integer = FrontState.DownloadCount
+                    Awaiter(currentAddress, p.SR, True)
+                    Dim job As New DownloadJob With {.ItemKey = currentAddress, .RowIndex = slot}
                     Try
-                        RemoveHandler n.o(slot).DoWork, AddressOf S
-                        AddHandler n.o(slot).DoWork, AddressOf dirgetvoid
-                        n.o(slot).RunWorkerAsync(job)
+                        RemoveHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
+                        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf dirgetvoid
+                        FrontState.DownloadWorkers(slot).RunWorkerAsync(job)
                     Catch ex As Exception
                     End Try
                     Me.OptionsPanel.Visible = False
@@ -1478,13 +1478,13 @@ Partial Public Class front
 
             ElseIf siteKind = p.TR Then
                 If MessageBox.Show(p.UR, p.VR, MessageBoxButtons.YesNo, p.WR) = DialogResult.Yes Then
-                    Dim slot As Integer = n.p
-                    Awaiter(ano, p.XR, True)
-                    Dim job As New aaq With {.apz = ano, .aqa = slot}
+                    Dim slot As Integer = FrontState.DownloadCount
+                    Awaiter(currentAddress, p.XR, True)
+                    Dim job As New DownloadJob With {.ItemKey = currentAddress, .RowIndex = slot}
                     Try
-                        RemoveHandler n.o(slot).DoWork, AddressOf S
-                        AddHandler n.o(slot).DoWork, AddressOf dirgetvoid
-                        n.o(slot).RunWorkerAsync(job)
+                        RemoveHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
+                        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf dirgetvoid
+                        FrontState.DownloadWorkers(slot).RunWorkerAsync(job)
                     Catch ex As Exception
                     End Try
                     Me.OptionsPanel.Visible = False
@@ -1499,13 +1499,13 @@ Partial Public Class front
             ElseIf siteKind = p.YR Then
                 If MessageBox.Show(p.ZR, p.bto, MessageBoxButtons.YesNo, p.btp) = DialogResult.Yes Then
                     Me.SamplePanel.Visible = True
-                    Dim slot As Integer = n.p
-                    Awaiter(ano, p.btq, True)
-                    Dim job As New aaq With {.apz = ano, .aqa = slot}
+                    Dim slot As Integer = FrontState.DownloadCount
+                    Awaiter(currentAddress, p.btq, True)
+                    Dim job As New DownloadJob With {.ItemKey = currentAddress, .RowIndex = slot}
                     Try
-                        RemoveHandler n.o(slot).DoWork, AddressOf S
-                        AddHandler n.o(slot).DoWork, AddressOf dirgetvoid
-                        n.o(slot).RunWorkerAsync(job)
+                        RemoveHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
+                        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf dirgetvoid
+                        FrontState.DownloadWorkers(slot).RunWorkerAsync(job)
                     Catch ex As Exception
                     End Try
 
@@ -1520,13 +1520,13 @@ Partial Public Class front
             ElseIf siteKind = p.btr Then
                 If MessageBox.Show(p.bts, p.btt, MessageBoxButtons.YesNo, p.btu) = DialogResult.Yes Then
                     Me.SamplePanel.Visible = True
-                    Dim slot As Integer = n.p
-                    Awaiter(ano, p.btv, True)
-                    Dim job As New aaq With {.apz = ano, .aqa = slot}
+                    Dim slot As Integer = FrontState.DownloadCount
+                    Awaiter(currentAddress, p.btv, True)
+                    Dim job As New DownloadJob With {.ItemKey = currentAddress, .RowIndex = slot}
                     Try
-                        RemoveHandler n.o(slot).DoWork, AddressOf S
-                        AddHandler n.o(slot).DoWork, AddressOf dirgetvoid
-                        n.o(slot).RunWorkerAsync(job)
+                        RemoveHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
+                        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf dirgetvoid
+                        FrontState.DownloadWorkers(slot).RunWorkerAsync(job)
                     Catch ex As Exception
                     End Try
 
@@ -1548,10 +1548,10 @@ Partial Public Class front
             ArrangePanels()
 
         Catch ex As Exception
-            ' Every exception not caught locally lands here. Form b gets ano as it stands at
+            ' Every exception not caught locally lands here. Edge gets currentAddress as it stands at
             ' that point, possibly rewritten.
-            My.Forms.b.Show()
-            My.Forms.b.a(ano)
+            My.Forms.Edge.Show()
+            My.Forms.Edge.a(currentAddress)
         End Try
 
     End Sub

@@ -11,31 +11,31 @@ Partial Public Class front
     Private Sub OpenExe(ByVal aa As System.Object, ByVal ab As System.EventArgs)
         ' The button caption works as the state: the error caption opens the report, the resting
         ' caption stops or resumes the merge, and any other caption starts a new download.
-        If A1.Text = U2Err Then
+        If ActionButton.Text = U2Err Then
             Dim json1 As JObject = JObject.Parse(System.IO.File.ReadAllText(Application.StartupPath & U2ErrReport))
             ' Runs UEErrOpen with the path taken from the report file appended to it. A report
             ' without those two tokens throws here.
             Shell(UEErrOpen & json1.SelectToken(U2ErrResult).SelectToken(U2ErrTextPath).ToString, AppWinStyle.NormalFocus)
             Exit Sub
-        ElseIf A1.Text = RestingBtnT Then
-            g3.Enabled = False
-            A2.Value = 0
+        ElseIf ActionButton.Text = RestingBtnT Then
+            DownloadTimer.Enabled = False
+            DownloadProgressBar.Value = 0
             ' Set before the scan, so MergeStart stays only when no matching process is found and
             ' killed.
-            A1.Text = MergeStart
+            ActionButton.Text = MergeStart
             ' A negative entry for the current slot means row 1 + entry of ank holds process ids.
             ' For example, -1 reads row 0. A non-negative entry resumes through aou instead.
-            If downloadIds(n.p - 1) < 0 Then
+            If downloadIds(FrontState.DownloadCount - 1) < 0 Then
                 For i = 0 To CInt(MergeMaxHighLevel)
-                    Dim kkkk As Object = slotLines(1 + downloadIds(n.p - 1), i)
+                    Dim kkkk As Object = slotLines(1 + downloadIds(FrontState.DownloadCount - 1), i)
                     If IsNumeric(kkkk) Then
                         Dim pro = Diagnostics.Process.GetProcesses
                         For Each p As Object In pro
                             ' Both the process name and the id must match. The first match is
                             ' killed, and the handler returns at once.
                             If CallByName(p, ProcNameKey, CallType.Get) = MergeProcName And CallByName(p, ProcIdKey, CallType.Get) = kkkk Then
-                                A1.Text = MergeStop
-                                n.l(n.p - 1).Text = DownloadStop
+                                ActionButton.Text = MergeStop
+                                FrontState.DownloadStateLabels(FrontState.DownloadCount - 1).Text = DownloadStop
                                 CallByName(p, ProcKillKey, CallType.Method)
                                 Exit Sub
                             End If
@@ -45,53 +45,53 @@ Partial Public Class front
                 ' Nothing was running, so the handler returns without calling aou.
                 Exit Sub
             End If
-            ProcessInput(downloadIds(n.p - 1), 0)
+            ProcessInput(downloadIds(FrontState.DownloadCount - 1), 0)
             Exit Sub
         End If
 
         ' This is read outside the Try below, so a missing or unparsable settings file is not sent
-        ' to form k.
+        ' to Terms.
         Dim json As JObject = JObject.Parse(System.IO.File.ReadAllText(Application.StartupPath & CommonConfigPath))
         Try
-            ' Any failed check or any parse error shows form k and stops. A download starts only
+            ' Any failed check or any parse error shows Terms and stops. A download starts only
             ' when all the date checks pass.
             If json.SelectToken(UpdN).SelectToken(UpdNVersion).ToString = LetestVersion Then
-                My.Forms.k.Show()
+                My.Forms.Terms.Show()
                 Exit Sub
             Else
                 Dim ss = DateDiff(DateInterval.Day, Date.Parse(json.SelectToken(UpdStart).SelectToken(UpdStartDate).ToString), Date.Parse(DateTime.Now.ToString(DateFormat)))
                 Console.WriteLine(ss)
                 ' DateDiff gives today minus the end date. With an end date of the 10th and today
-                ' the 12th, ee is 2, so form k is shown.
+                ' the 12th, ee is 2, so Terms is shown.
                 Dim ee = DateDiff(DateInterval.Day, Date.Parse(json.SelectToken(UpdEnd).SelectToken(UpdEndDate).ToString), Date.Parse(DateTime.Now.ToString(CheckFormat)))
                 If ee > 0 Then
-                    My.Forms.k.Show()
+                    My.Forms.Terms.Show()
                     Exit Sub
                 End If
                 ' More than Canreads days since the read date blocks the start. Exactly Canreads
                 ' days still passes.
                 If DateDiff(DateInterval.Day, Date.Parse(json.SelectToken(UpdRead).SelectToken(UpdReadDate).ToString), Date.Parse(DateTime.Now.ToString(ReadFormat))) > Canreads Then
-                    My.Forms.k.Show()
+                    My.Forms.Terms.Show()
                     Exit Sub
                 End If
             End If
         Catch ex As Exception
             Console.WriteLine(IsUpdCodeErr)
-            My.Forms.k.Show()
+            My.Forms.Terms.Show()
             Exit Sub
         End Try
 
-        ' InStr returns 0 when the text is not found, so this branch runs only when ano contains
+        ' InStr returns 0 when the text is not found, so this branch runs only when currentAddress contains
         ' DummyFileDirectory.
-        If InStr(ano, DummyFileDirectory) Then
+        If InStr(currentAddress, DummyFileDirectory) Then
             Dim pla As Boolean = True
-            Dim subs As String = anp
-            ' Cleared before aoy and n.axw run, so the check below sees only a value set during
+            Dim subs As String = contentCategory
+            ' Cleared before aoy and FrontState.SanitizeFileName run, so the check below sees only a value set during
             ' this click.
             engineBusy = False
-            Dim videocode As Integer = RVersion(ano)
-            Dim sub_lang_num As String = n.axw(K2.Text)
-            Dim linkname As String = ano
+            Dim videocode As Integer = RVersion(currentAddress)
+            Dim sub_lang_num As String = FrontState.SanitizeFileName(ContentTitleLabel.Text)
+            Dim linkname As String = currentAddress
             Dim codenumm As Integer = currentSlot
 
             If slotsFull Then
@@ -118,7 +118,7 @@ Partial Public Class front
                     ' The edited document is written to IMsgPath, not back to NotTengFile.
                     System.IO.File.WriteAllText(Application.StartupPath & IMsgPath, XDoc.ToString)
 
-                    My.Forms.g.Show()
+                    My.Forms.Joinform.Show()
 
                     Exit Sub
                 Else
@@ -127,11 +127,11 @@ Partial Public Class front
             End If
 
             Dim teng_flile As String = json.SelectToken(SubsConfigKey).SelectToken(SubsConfigPath).ToString
-            ' n.axy(ano) must contain FileBox. Without it, InStr gives 0 and Mid gets a length of
+            ' FrontState.GetRegistrableHost(currentAddress) must contain FileBox. Without it, InStr gives 0 and Mid gets a length of
             ' -1, which throws.
-            Dim subs_filename As String = Mid(n.axy(ano), 1, InStr(n.axy(ano), FileBox) - 1)
+            Dim subs_filename As String = Mid(FrontState.GetRegistrableHost(currentAddress), 1, InStr(FrontState.GetRegistrableHost(currentAddress), FileBox) - 1)
 
-            A1.Text = ESExport
+            ActionButton.Text = ESExport
 
             ' The timestamp suffix keeps each run's output folder separate, down to the resolution
             ' of dirformat.
@@ -144,43 +144,43 @@ Partial Public Class front
                     IO.Directory.CreateDirectory(teng_flile)
                 End If
             Else
-                teng_flile = json.SelectToken(TagJobjectSub).SelectToken(TagPath).ToString & ESExportF_Under_1 & subs_filename & ESExportF_Under_2 & n.axx(subs) & ESExportF_Under_3 & ts
+                teng_flile = json.SelectToken(TagJobjectSub).SelectToken(TagPath).ToString & ESExportF_Under_1 & subs_filename & ESExportF_Under_2 & FrontState.SanitizePathName(subs) & ESExportF_Under_3 & ts
                 If Not IO.Directory.Exists(teng_flile) Then
                     IO.Directory.CreateDirectory(teng_flile)
                 End If
             End If
 
-            AddDownload(n.p, K2.Text, -1, Subs_1)
-            Dim tnc As Integer = n.p - 1
-            ' The slot index is copied into aoc and into the job, so later changes to n.p do not
+            AddDownload(FrontState.DownloadCount, ContentTitleLabel.Text, -1, Subs_1)
+            Dim tnc As Integer = FrontState.DownloadCount - 1
+            ' The slot index is copied into lastJobRow and into the job, so later changes to FrontState.DownloadCount do not
             ' redirect this download.
-            aoc = tnc
+            lastJobRow = tnc
             OptionsPanel.Visible = False
             SamplePanel.Visible = True
             HistoryPanel.Visible = False
             ListPanel.Visible = False
             ArrangePanels()
             Me.OnClientSizeChanged(EventArgs.Empty)
-            Dim wowowowowlolol As New aaq With {.apy = ts, .apz = linkname, .aqa = tnc, .aqb = json, .aqc = teng_flile, .aqd = sub_lang_num, .aqe = CStr(codenumm), .aqf = videocode, .aqg = False}
-            n.o(tnc).RunWorkerAsync(wowowowowlolol)
+            Dim wowowowowlolol As New DownloadJob With {.Source = ts, .ItemKey = linkname, .RowIndex = tnc, .Settings = json, .Folder = teng_flile, .FileName = sub_lang_num, .SlotOrTag = CStr(codenumm), .PartCount = videocode, .PostProcess = False}
+            FrontState.DownloadWorkers(tnc).RunWorkerAsync(wowowowowlolol)
         Else
-            If n.axy(ano) = DirKey Then
-                A2.Maximum = CInt(Box1)
-                A1.Text = GetDirectory
-                g3.Enabled = True
-                Dim nso As String = ano
-                Dim ccr As Integer = n.p
-                Awaiter(nso, K2.Text, False)
+            If FrontState.GetRegistrableHost(currentAddress) = DirKey Then
+                DownloadProgressBar.Maximum = CInt(Box1)
+                ActionButton.Text = GetDirectory
+                DownloadTimer.Enabled = True
+                Dim nso As String = currentAddress
+                Dim ccr As Integer = FrontState.DownloadCount
+                Awaiter(nso, ContentTitleLabel.Text, False)
 
-                Dim hi As New aaq
-                hi.apz = nso
-                hi.aqa = ccr
+                Dim hi As New DownloadJob
+                hi.ItemKey = nso
+                hi.RowIndex = ccr
                 Try
                     ' S is removed first, so only dirgetvoid runs on this worker. Failures are
                     ' swallowed so that the layout updates below still run.
-                    RemoveHandler n.o(ccr).DoWork, AddressOf S
-                    AddHandler n.o(ccr).DoWork, AddressOf dirgetvoid
-                    n.o(ccr).RunWorkerAsync(hi)
+                    RemoveHandler FrontState.DownloadWorkers(ccr).DoWork, AddressOf RowWorker_DoWork
+                    AddHandler FrontState.DownloadWorkers(ccr).DoWork, AddressOf dirgetvoid
+                    FrontState.DownloadWorkers(ccr).RunWorkerAsync(hi)
                 Catch ex As Exception
 
                 End Try
@@ -190,8 +190,8 @@ Partial Public Class front
                 ArrangePanels()
                 Me.OnClientSizeChanged(EventArgs.Empty)
             Else
-                If anv Then
-                    StartDownloadProcess(n.axw(K2.Text), anw, PlayAllMode)
+                If useDirectSource Then
+                    StartDownloadProcess(FrontState.SanitizeFileName(ContentTitleLabel.Text), directSourceUrl, PlayAllMode)
                     OptionsPanel.Visible = False
                     SamplePanel.Visible = True
                     HistoryPanel.Visible = False
@@ -199,30 +199,30 @@ Partial Public Class front
                     ArrangePanels()
                     Me.OnClientSizeChanged(EventArgs.Empty)
                 Else
-                    If Y2.Visible = True Then
+                    If RangePanel.Visible = True Then
                         Dim teng_ds As Long = 0
                         Dim N2 As Long = CLng((durationHours.Value - RangeNumericUpDown1.Value) * TimeUnitH + (durationMinutes.Value - RangeNumericUpDown2.Value) * TimeUnitM + durationSeconds.Value - RangeNumericUpDown3.Value)
-                        ' If the range length equals anx, or anq is set, the duplicate path runs.
+                        ' If the range length equals totalSeconds, or captureWhole is set, the duplicate path runs.
                         ' Otherwise the length is passed to aot.
-                        If N2 = anx Or anq Then
-                            If Not n.axy(ano) = DupexError Then
-                                A2.Maximum = CInt(MaxError)
-                                A1.Text = UndefinedError
-                                Dim dupUrl As String = ano
+                        If N2 = totalSeconds Or captureWhole Then
+                            If Not FrontState.GetRegistrableHost(currentAddress) = DupexError Then
+                                DownloadProgressBar.Maximum = CInt(MaxError)
+                                ActionButton.Text = UndefinedError
+                                Dim dupUrl As String = currentAddress
                                 Try
-                                    Dim kk As Integer = n.p
-                                    Awaiter(ano, K2.Text, False)
-                                    A1.Text = DupDoneText
-                                    n.l(kk).Text = DupDoneBtn
-                                    n.k(kk).Text = DupDoneBtn2
-                                    n.i(kk).Value = n.i(kk).Maximum
+                                    Dim kk As Integer = FrontState.DownloadCount
+                                    Awaiter(currentAddress, ContentTitleLabel.Text, False)
+                                    ActionButton.Text = DupDoneText
+                                    FrontState.DownloadStateLabels(kk).Text = DupDoneBtn
+                                    FrontState.DownloadTitleLabels(kk).Text = DupDoneBtn2
+                                    FrontState.DownloadProgressBars(kk).Value = FrontState.DownloadProgressBars(kk).Maximum
                                 Catch ex As Exception
-                                    ' A1 keeps the error text and A2 is not filled.
+                                    ' ActionButton keeps the error text and DownloadProgressBar is not filled.
                                     Exit Sub
                                 End Try
-                                ' A2 is filled only if ano did not change while aox ran.
-                                If dupUrl = ano Then
-                                    A2.Value = A2.Maximum
+                                ' DownloadProgressBar is filled only if currentAddress did not change while aox ran.
+                                If dupUrl = currentAddress Then
+                                    DownloadProgressBar.Value = DownloadProgressBar.Maximum
                                 End If
                                 Exit Sub
                             End If
@@ -230,15 +230,15 @@ Partial Public Class front
                             teng_ds = N2
                         End If
 
-                        Dim uurl As String = ano
-                        Dim uds As String = anp
-                        Dim bsn As String = K2.Text
-                        Dim ulast As Boolean = anr
-                        Dim ucur As Integer = n.p
-                        Dim ujsonne As String = StartDownload(ano, teng_ds, bsn, VideoKind, -1)
+                        Dim uurl As String = currentAddress
+                        Dim uds As String = contentCategory
+                        Dim bsn As String = ContentTitleLabel.Text
+                        Dim ulast As Boolean = needsConversion
+                        Dim ucur As Integer = FrontState.DownloadCount
+                        Dim ujsonne As String = StartDownload(currentAddress, teng_ds, bsn, VideoKind, -1)
                         ' aot's unknown result aborts before any folder is created.
                         If ujsonne = UnknownVideoData Then Exit Sub
-                        Dim dse_2 As String = Mid(n.axy(ano), 1, InStr(n.axy(ano), FileBoxV) - 1)
+                        Dim dse_2 As String = Mid(FrontState.GetRegistrableHost(currentAddress), 1, InStr(FrontState.GetRegistrableHost(currentAddress), FileBoxV) - 1)
 
                         Dim un As Integer = 0
 
@@ -252,16 +252,16 @@ Partial Public Class front
                         Else
                             ' The index stored in the settings must be inside the list's Items, or
                             ' this throws.
-                            nup = ujsonne & My.Forms.i.ts.Items(CInt(json.SelectToken(BasePathKey).SelectToken(BasePathIndex).ToString)).ToString
+                            nup = ujsonne & My.Forms.Sett.ts.Items(CInt(json.SelectToken(BasePathKey).SelectToken(BasePathIndex).ToString)).ToString
 
                         End If
 
                         Dim nwf As String = json.SelectToken(XtagJ).SelectToken(BPath).ToString
 
                         Try
-                            ' If n.p is unchanged since before aot, no new slot was added. In that
+                            ' If FrontState.DownloadCount is unchanged since before aot, no new slot was added. In that
                             ' case only the existing-file check runs.
-                            If ucur = n.p Then
+                            If ucur = FrontState.DownloadCount Then
                                 If IO.File.Exists(nwf & ExistSep & nup) Then
                                     MsgBox(ExistMsg1 & nwf & ExistMsg2)
                                     Diagnostics.Process.Start(nwf)
@@ -270,17 +270,17 @@ Partial Public Class front
                                 End If
                                 Exit Sub
                             End If
-                            ' The newest slot is the last index of n.i. If this fails, un stays 0.
-                            un = n.i.Length - 1
+                            ' The newest slot is the last index of FrontState.DownloadProgressBars. If this fails, un stays 0.
+                            un = FrontState.DownloadProgressBars.Length - 1
                         Catch ex As Exception
                             Console.WriteLine(NowProcessError)
                         End Try
 
                         ' The end time must be after the start time. A negative result, or one
                         ' beyond the Integer range, throws when converted or assigned.
-                        A2.Maximum = CInt(aob * (durationHours.Value * TimeUnitH2 + durationMinutes.Value * TimeUnitM2 + durationSeconds.Value - (RangeNumericUpDown1.Value * TimeUnitH3 + RangeNumericUpDown2.Value * TimeUnitM3 + RangeNumericUpDown3.Value)))
-                        n.i(un).Maximum = A2.Maximum
-                        A1.Text = VideoLoading
+                        DownloadProgressBar.Maximum = CInt(progressPerSecond * (durationHours.Value * TimeUnitH2 + durationMinutes.Value * TimeUnitM2 + durationSeconds.Value - (RangeNumericUpDown1.Value * TimeUnitH3 + RangeNumericUpDown2.Value * TimeUnitM3 + RangeNumericUpDown3.Value)))
+                        FrontState.DownloadProgressBars(un).Maximum = DownloadProgressBar.Maximum
+                        ActionButton.Text = VideoLoading
 
                         If uds = ProcessingType Then
                             nwf = json.SelectToken(Tag_1_J).SelectToken(BSPaths).ToString & BSPath_1 & dse_2
@@ -289,26 +289,26 @@ Partial Public Class front
                                 IO.Directory.CreateDirectory(nwf)
                             End If
                         Else
-                            nwf = json.SelectToken(Tag_2_J).SelectToken(MBaseMPath).ToString & Mbsp_1 & dse_2 & Mbsp_2 & n.axx(uds)
+                            nwf = json.SelectToken(Tag_2_J).SelectToken(MBaseMPath).ToString & Mbsp_1 & dse_2 & Mbsp_2 & FrontState.SanitizePathName(uds)
                             If Not IO.Directory.Exists(nwf) Then
                                 IO.Directory.CreateDirectory(nwf)
                             End If
                         End If
 
-                        Dim hi As New aaq With {.apy = ujsonne, .apz = uurl, .aqa = un, .aqb = json, .aqc = nwf, .aqd = nup, .aqe = bsn, .aqf = 0, .aqg = ulast}
-                        n.o(un).RunWorkerAsync(hi)
+                        Dim hi As New DownloadJob With {.Source = ujsonne, .ItemKey = uurl, .RowIndex = un, .Settings = json, .Folder = nwf, .FileName = nup, .SlotOrTag = bsn, .PartCount = 0, .PostProcess = ulast}
+                        FrontState.DownloadWorkers(un).RunWorkerAsync(hi)
                     Else
-                        If anq Then
-                            A2.Maximum = CInt(DupliMax)
-                            A1.Text = Downloading
-                            Awaiter(ano, K2.Text, False)
-                            g3.Enabled = True
+                        If captureWhole Then
+                            DownloadProgressBar.Maximum = CInt(DupliMax)
+                            ActionButton.Text = Downloading
+                            Awaiter(currentAddress, ContentTitleLabel.Text, False)
+                            DownloadTimer.Enabled = True
                             Exit Sub
                         End If
-                        Dim uds As String = anp
-                        Dim bsn = K2.Text
-                        Dim uurl = ano
-                        Dim ulast As Boolean = anr
+                        Dim uds As String = contentCategory
+                        Dim bsn = ContentTitleLabel.Text
+                        Dim uurl = currentAddress
+                        Dim ulast As Boolean = needsConversion
                         Dim sel As Integer = QualityComboBox.SelectedIndex
 
                         Dim ujsonne As String
@@ -325,11 +325,11 @@ Partial Public Class front
                         If ujsonne = UnknownAudioData Then Exit Sub
 
 
-                        Dim dse_2 As String = Mid(n.axy(ano), 1, InStr(n.axy(ano), FileBoxA) - 1)
+                        Dim dse_2 As String = Mid(FrontState.GetRegistrableHost(currentAddress), 1, InStr(FrontState.GetRegistrableHost(currentAddress), FileBoxA) - 1)
 
                         Dim un As Integer = 0
                         Try
-                            un = n.i.Length - 1
+                            un = FrontState.DownloadProgressBars.Length - 1
                         Catch ex As Exception
                             Console.WriteLine(NowProcessErrorA)
                             ' This is always true inside the Catch, because the assignment never
@@ -345,11 +345,11 @@ Partial Public Class front
                             nup = ujsonne & NoAddsA
 
                         Else
-                            nup = ujsonne & My.Forms.i.ts.Items(CInt(json.SelectToken(BasePathKeyA).SelectToken(BasePathIndexA).ToString)).ToString
+                            nup = ujsonne & My.Forms.Sett.ts.Items(CInt(json.SelectToken(BasePathKeyA).SelectToken(BasePathIndexA).ToString)).ToString
 
                         End If
-                        g3.Enabled = True
-                        A1.Text = Loading
+                        DownloadTimer.Enabled = True
+                        ActionButton.Text = Loading
 
                         Dim nwf As String = json.SelectToken(M4_1_J).SelectToken(M4_1_2_J).ToString
 
@@ -360,16 +360,16 @@ Partial Public Class front
                                 IO.Directory.CreateDirectory(nwf)
                             End If
                         Else
-                            nwf = json.SelectToken(M4_3_J).SelectToken(M4_3_2_J).ToString & M4_3_Path & dse_2 & M4_3_Path2 & n.axx(uds)
+                            nwf = json.SelectToken(M4_3_J).SelectToken(M4_3_2_J).ToString & M4_3_Path & dse_2 & M4_3_Path2 & FrontState.SanitizePathName(uds)
 
                             If Not IO.Directory.Exists(nwf) Then
                                 IO.Directory.CreateDirectory(nwf)
                             End If
                         End If
 
-                        Dim hi As New aaq With {.apy = ujsonne, .apz = uurl, .aqa = un, .aqb = json, .aqc = nwf, .aqd = nup, .aqe = bsn, .aqf = sel, .aqg = ulast}
+                        Dim hi As New DownloadJob With {.Source = ujsonne, .ItemKey = uurl, .RowIndex = un, .Settings = json, .Folder = nwf, .FileName = nup, .SlotOrTag = bsn, .PartCount = sel, .PostProcess = ulast}
 
-                        n.o(un).RunWorkerAsync(hi)
+                        FrontState.DownloadWorkers(un).RunWorkerAsync(hi)
                     End If
                 End If
             End If
@@ -377,10 +377,10 @@ Partial Public Class front
     End Sub
 
     Private Sub dirgetvoid(ByVal aa As Object, ByVal ab As DoWorkEventArgs)
-        Dim hi As aaq = CType(ab.Argument, aaq)
+        Dim hi As DownloadJob = CType(ab.Argument, DownloadJob)
 
-        Dim kmax As String = hi.apz
-        Dim nym As Integer = hi.aqa
+        Dim kmax As String = hi.ItemKey
+        Dim nym As Integer = hi.RowIndex
         Try
             ' The loop polls until the process whose id is stored for this slot exits. If that
             ' process is already gone, GetProcessById throws, and the wait ends straight away.
@@ -395,16 +395,16 @@ Partial Public Class front
         End Try
         ' The row and the main bar are set on the window's own thread.
         Invoke(Sub()
-                   A1.Text = DirGetEnd
-                   n.l(nym).Text = DirGetEndBtn
-                   n.k(nym).Text = DirGetEndBtn2
-                   n.i(nym).Value = n.i(nym).Maximum
-                   ' A2 is filled only if the form still shows the URL this job started with.
-                   If kmax = ano Then
-                       A2.Value = A2.Maximum
+                   ActionButton.Text = DirGetEnd
+                   FrontState.DownloadStateLabels(nym).Text = DirGetEndBtn
+                   FrontState.DownloadTitleLabels(nym).Text = DirGetEndBtn2
+                   FrontState.DownloadProgressBars(nym).Value = FrontState.DownloadProgressBars(nym).Maximum
+                   ' DownloadProgressBar is filled only if the form still shows the URL this job started with.
+                   If kmax = currentAddress Then
+                       DownloadProgressBar.Value = DownloadProgressBar.Maximum
                    End If
                End Sub)
-        n.o(nym).Dispose()
+        FrontState.DownloadWorkers(nym).Dispose()
 
     End Sub
     ' The hidden texts and numbers front.5 reads by name: each name stands for itself; numbers come from their callers.

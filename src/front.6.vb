@@ -10,28 +10,28 @@ Partial Public Class front
         ' This runs on a background worker, so every control is read and set through Invoke on the
         ' window's own thread.
         Dim part As Object
-        Dim args As aaq = e.Argument
-        Dim source As String = args.apy
-        Dim itemKey As String = args.apz
-        Dim rowIndex As Integer = args.aqa
-        Dim settings As JObject = args.aqb
-        Dim folder As String = args.aqc
-        Dim fileName As String = args.aqd
-        Dim slot As Integer = CInt(args.aqe)
-        Dim partCount As Integer = args.aqf
-        Dim postProcess As Boolean = args.aqg
+        Dim args As DownloadJob = e.Argument
+        Dim source As String = args.Source
+        Dim itemKey As String = args.ItemKey
+        Dim rowIndex As Integer = args.RowIndex
+        Dim settings As JObject = args.Settings
+        Dim folder As String = args.Folder
+        Dim fileName As String = args.FileName
+        Dim slot As Integer = CInt(args.SlotOrTag)
+        Dim partCount As Integer = args.PartCount
+        Dim postProcess As Boolean = args.PostProcess
         Dim listText As String = p.bvh
         Console.WriteLine(partCount)
         ' Parts are numbered from 1, but the columns of ank are 0-based, so each part is looked up
         ' at part - 1.
         For part = 1 To partCount
-            If itemKey = ano Then Invoke(Sub() A1.Text = p.bvi)
-            Invoke(Sub() n.k(rowIndex).Text = part & p.bvj & partCount & p.bvk)
+            If itemKey = currentAddress Then Invoke(Sub() ActionButton.Text = p.bvi)
+            Invoke(Sub() FrontState.DownloadTitleLabels(rowIndex).Text = part & p.bvj & partCount & p.bvk)
             ' On cancel the loop stops early, but the join below still runs. It uses only the
             ' parts listed so far.
-            If Invoke(Function() n.l(rowIndex).Text) = p.bvl Then
+            If Invoke(Function() FrontState.DownloadStateLabels(rowIndex).Text) = p.bvl Then
                 MsgBox(p.aW)
-                Invoke(Sub() A1.Text = p.bW)
+                Invoke(Sub() ActionButton.Text = p.bW)
                 Exit For
             End If
             ' A part whose entry equals p.cW is neither downloaded nor added to the join list.
@@ -40,9 +40,9 @@ Partial Public Class front
                 If settings.SelectToken(p.dW).SelectToken(p.eW).ToString = p.fW Then
                     listText = listText & p.gW & part & p.hW & p.iW
                 Else
-                    listText = listText & p.jW & part & My.Forms.i.ts.Items(CInt(settings.SelectToken(p.kW).SelectToken(p.lW).ToString)).ToString & p.mW & p.nW
+                    listText = listText & p.jW & part & My.Forms.Sett.ts.Items(CInt(settings.SelectToken(p.kW).SelectToken(p.lW).ToString)).ToString & p.mW & p.nW
                 End If
-                aov(source, slotLines(slot, CInt(part - 1)), part, folder, rowIndex, slot, False)
+                StartPartOrConversion(source, slotLines(slot, CInt(part - 1)), part, folder, rowIndex, slot, False)
                 Try
                     ' This waits until the slot's entry for this part is numeric. The next loop
                     ' then uses that entry as a process id.
@@ -60,7 +60,7 @@ Partial Public Class front
                         Do Until partProcess.HasExited
                             Application.DoEvents()
                             Thread.Sleep(p.qW)
-                            If itemKey = ano Then Invoke(Sub() A1.Text = p.rW)
+                            If itemKey = currentAddress Then Invoke(Sub() ActionButton.Text = p.rW)
                         Loop
                     End Using
                 Catch ex As Exception
@@ -79,14 +79,14 @@ Partial Public Class front
             If settings.SelectToken(p.xW).SelectToken(p.yW).ToString = p.zW Then
                 merger.StartInfo.Arguments = p.AW & fileName & p.BW
             Else
-                merger.StartInfo.Arguments = p.CW & fileName & My.Forms.i.ts.Items(CInt(settings.SelectToken(p.DW).SelectToken(p.EW).ToString)).ToString & p.FW
+                merger.StartInfo.Arguments = p.CW & fileName & My.Forms.Sett.ts.Items(CInt(settings.SelectToken(p.DW).SelectToken(p.EW).ToString)).ToString & p.FW
             End If
             merger.StartInfo.WorkingDirectory = folder
             merger.StartInfo.CreateNoWindow = True
             merger.StartInfo.UseShellExecute = False
             merger.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             merger.Start()
-            Invoke(Sub() n.k(rowIndex).Text = p.GW)
+            Invoke(Sub() FrontState.DownloadTitleLabels(rowIndex).Text = p.GW)
             Try
                 Do Until merger.HasExited
                     Application.DoEvents()
@@ -104,7 +104,7 @@ Partial Public Class front
                     Try
                         ' The part file name is built the same way as its line in the list file. A
                         ' part that cannot be deleted is skipped without notice.
-                        If settings.SelectToken(p.LW).SelectToken(p.MW).ToString = p.NW Then My.Computer.FileSystem.DeleteFile(folder & p.OW & part & p.PW) Else My.Computer.FileSystem.DeleteFile(folder & p.QW & part & My.Forms.i.ts.Items(CInt(settings.SelectToken(p.RW).SelectToken(p.SW).ToString)).ToString)
+                        If settings.SelectToken(p.LW).SelectToken(p.MW).ToString = p.NW Then My.Computer.FileSystem.DeleteFile(folder & p.OW & part & p.PW) Else My.Computer.FileSystem.DeleteFile(folder & p.QW & part & My.Forms.Sett.ts.Items(CInt(settings.SelectToken(p.RW).SelectToken(p.SW).ToString)).ToString)
                     Catch ex As Exception
                     End Try
                 Next
@@ -113,30 +113,30 @@ Partial Public Class front
         ' The steps from here run after both a cancel and a normal finish.
         slotUsed(slot) = 0
         Invoke(Sub()
-                   n.k(rowIndex).Text = p.TW
-                   n.i(rowIndex).Value = n.i(rowIndex).Maximum
-                   n.l(rowIndex).Text = p.UW
-                   If itemKey = ano Then
+                   FrontState.DownloadTitleLabels(rowIndex).Text = p.TW
+                   FrontState.DownloadProgressBars(rowIndex).Value = FrontState.DownloadProgressBars(rowIndex).Maximum
+                   FrontState.DownloadStateLabels(rowIndex).Text = p.UW
+                   If itemKey = currentAddress Then
                        ProgressLabel.Text = p.VW
-                       A2.Value = A2.Maximum
-                       A1.Text = p.WW
+                       DownloadProgressBar.Value = DownloadProgressBar.Maximum
+                       ActionButton.Text = p.WW
                    End If
                End Sub)
-        n.o(rowIndex).Dispose()
+        FrontState.DownloadWorkers(rowIndex).Dispose()
 
     End Sub
 
     Private Sub WatchWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
-        Dim args As aaq = e.Argument
-        Dim source As String = args.apy
-        Dim itemKey As String = args.apz
-        Dim rowIndex As Integer = args.aqa
-        Dim settings As JObject = args.aqb
-        Dim folder As String = args.aqc
-        Dim fileName As String = args.aqd
-        Dim tag As String = args.aqe
-        Dim partCount As Integer = args.aqf
-        Dim postProcess As Boolean = args.aqg
+        Dim args As DownloadJob = e.Argument
+        Dim source As String = args.Source
+        Dim itemKey As String = args.ItemKey
+        Dim rowIndex As Integer = args.RowIndex
+        Dim settings As JObject = args.Settings
+        Dim folder As String = args.Folder
+        Dim fileName As String = args.FileName
+        Dim tag As String = args.SlotOrTag
+        Dim partCount As Integer = args.PartCount
+        Dim postProcess As Boolean = args.PostProcess
         Dim waitCount As Integer = 0
         ' The wait gives up after p.XW polls of p.ZW each. It then returns without the row updates
         ' and the Dispose at the end.
@@ -155,29 +155,29 @@ Partial Public Class front
         Dim counter As Object = New PerformanceCounter(p.bvt, p.bvu, p.bvv, True)
         Do
             Try
-                ' The scaled value is checked against A2.Maximum, not the row bar's own maximum.
+                ' The scaled value is checked against DownloadProgressBar.Maximum, not the row bar's own maximum.
                 ' Reaching it pins the row at its maximum, which ends the loop.
-                If CallByName(counter, p.aX, CallType.Get) / p.bX < A2.Maximum Then
-                    Invoke(Sub() n.i(rowIndex).Value = CInt(CallByName(counter, p.cX, CallType.Get) / p.dX))
-                    If itemKey = ano Then Invoke(Sub() A2.Value = n.i(rowIndex).Value)
+                If CallByName(counter, p.aX, CallType.Get) / p.bX < DownloadProgressBar.Maximum Then
+                    Invoke(Sub() FrontState.DownloadProgressBars(rowIndex).Value = CInt(CallByName(counter, p.cX, CallType.Get) / p.dX))
+                    If itemKey = currentAddress Then Invoke(Sub() DownloadProgressBar.Value = FrontState.DownloadProgressBars(rowIndex).Value)
                 Else
-                    Invoke(Sub() n.i(rowIndex).Value = n.i(rowIndex).Maximum)
-                    If itemKey = ano Then Invoke(Sub() A2.Value = A2.Maximum)
+                    Invoke(Sub() FrontState.DownloadProgressBars(rowIndex).Value = FrontState.DownloadProgressBars(rowIndex).Maximum)
+                    If itemKey = currentAddress Then Invoke(Sub() DownloadProgressBar.Value = DownloadProgressBar.Maximum)
                 End If
-                If n.i(rowIndex).Value = n.i(rowIndex).Maximum Then
+                If FrontState.DownloadProgressBars(rowIndex).Value = FrontState.DownloadProgressBars(rowIndex).Maximum Then
                     Invoke(Sub()
-                               A1.Text = p.eX
-                               n.l(rowIndex).Text = p.fX
+                               ActionButton.Text = p.eX
+                               FrontState.DownloadStateLabels(rowIndex).Text = p.fX
                            End Sub)
                     Exit Do
                 End If
             Catch ex As Exception
                 Console.WriteLine(p.gX)
                 Invoke(Sub()
-                           If itemKey = ano Then A2.Value = A2.Maximum
-                           n.i(rowIndex).Value = n.i(rowIndex).Maximum
-                           A1.Text = p.hX
-                           n.l(rowIndex).Text = p.iX
+                           If itemKey = currentAddress Then DownloadProgressBar.Value = DownloadProgressBar.Maximum
+                           FrontState.DownloadProgressBars(rowIndex).Value = FrontState.DownloadProgressBars(rowIndex).Maximum
+                           ActionButton.Text = p.hX
+                           FrontState.DownloadStateLabels(rowIndex).Text = p.iX
                        End Sub)
                 Exit Do
             End Try
@@ -193,13 +193,13 @@ Partial Public Class front
         Dim info As FileInfo = New FileInfo(settings.SelectToken(p.lX).SelectToken(p.mX).ToString & p.nX & fileName)
         Try
             If postProcess Then
-                aov(n.axw(tag) & fileName, folder & p.oX & fileName, 0, folder, rowIndex, 0, True)
+                StartPartOrConversion(FrontState.SanitizeFileName(tag) & fileName, folder & p.oX & fileName, 0, folder, rowIndex, 0, True)
                 Dim outputWait As Integer = 0
                 ' The wait stops when either output name appears or after p.qX polls. It does not
                 ' report which of these happened.
-                Do Until File.Exists(folder & p.sX & n.axw(tag) & fileName)
+                Do Until File.Exists(folder & p.sX & FrontState.SanitizeFileName(tag) & fileName)
                     outputWait = outputWait + 1
-                    If File.Exists(folder & p.pX & n.axw(tag) & fileName) Then Exit Do
+                    If File.Exists(folder & p.pX & FrontState.SanitizeFileName(tag) & fileName) Then Exit Do
                     If outputWait > p.qX Then Exit Do
                     Application.DoEvents()
                     Thread.Sleep(p.rX)
@@ -229,7 +229,7 @@ Partial Public Class front
                 moveTries = moveTries + 1
                 If moveTries > p.FX Then Exit Do
                 Try
-                    My.Computer.FileSystem.MoveFile(settings.SelectToken(p.GX).SelectToken(p.HX).ToString & p.IX & fileName, folder & p.JX & n.axw(tag) & fileName)
+                    My.Computer.FileSystem.MoveFile(settings.SelectToken(p.GX).SelectToken(p.HX).ToString & p.IX & fileName, folder & p.JX & FrontState.SanitizeFileName(tag) & fileName)
                 Catch ex As Exception
                 End Try
                 Application.DoEvents()
@@ -240,14 +240,14 @@ Partial Public Class front
         End Try
         Invoke(Sub()
                    ProgressLabel.Text = p.PX
-                   n.k(rowIndex).Text = p.QX
-                   n.i(rowIndex).Value = n.i(rowIndex).Maximum
-                   n.l(rowIndex).Text = p.RX
-                   If itemKey = ano Then
-                       A2.Value = A2.Maximum
-                       A1.Text = p.SX
+                   FrontState.DownloadTitleLabels(rowIndex).Text = p.QX
+                   FrontState.DownloadProgressBars(rowIndex).Value = FrontState.DownloadProgressBars(rowIndex).Maximum
+                   FrontState.DownloadStateLabels(rowIndex).Text = p.RX
+                   If itemKey = currentAddress Then
+                       DownloadProgressBar.Value = DownloadProgressBar.Maximum
+                       ActionButton.Text = p.SX
                    End If
                End Sub)
-        n.o(rowIndex).Dispose()
+        FrontState.DownloadWorkers(rowIndex).Dispose()
     End Sub
 End Class

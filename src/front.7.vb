@@ -5,18 +5,18 @@ Partial Public Class front
     Inherits Form
 
 
-    Private Sub apb(ByVal sender As Object, e As System.EventArgs)
+    Private Sub RowTimer_Tick(ByVal sender As Object, e As System.EventArgs)
         Dim index As Integer
 
         ' Tag must hold a value convertible to Integer, the row index.
         index = CInt(sender.Tag)
-        If n.l(index).Text = p.l01 Then
-            n.i(index).Value = n.i(index).Maximum
-            n.m(index).Enabled = False
+        If FrontState.DownloadStateLabels(index).Text = p.l01 Then
+            FrontState.DownloadProgressBars(index).Value = FrontState.DownloadProgressBars(index).Maximum
+            FrontState.DownloadButtons(index).Enabled = False
         Else
             ' Toggles the bar between two fixed values.
-            n.i(index).Value = If(n.i(index).Value = p.m01, p.o01, p.n01)
-            If InStr(n.j(index).Text, p.p01, CompareMethod.Binary) <> 0 Then
+            FrontState.DownloadProgressBars(index).Value = If(FrontState.DownloadProgressBars(index).Value = p.m01, p.o01, p.n01)
+            If InStr(FrontState.DownloadAddressLabels(index).Text, p.p01, CompareMethod.Binary) <> 0 Then
                 Try
                     ' If the helper has exited and dropped out of the process list,
                     ' GetProcessById throws, and the Catch below performs the same move
@@ -30,26 +30,26 @@ Partial Public Class front
                         ' contain p.r01, or InStr gives 0 and Mid receives length -1 and
                         ' throws. For example, with the separator at position 6, the first 5
                         ' characters are kept.
-                        Dim tmpFiletype As String = Mid(CStr(n.axy(n.j(index).Text)), 1, InStr(CStr(n.axy(n.j(index).Text)), p.r01, CompareMethod.Binary) - 1)
+                        Dim tmpFiletype As String = Mid(CStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text)), 1, InStr(CStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text)), p.r01, CompareMethod.Binary) - 1)
                         ' The setting either appends a fixed suffix or picks one from a list
                         ' by index. That index must be within the list's Items range.
                         If CDbl(objJson.SelectToken(p.s01).SelectToken(p.t01).ToString) = p.u01 Then
-                            tmpFilename = n.k(index).Text & p.v01
+                            tmpFilename = FrontState.DownloadTitleLabels(index).Text & p.v01
                         Else
-                            tmpFilename = n.k(index).Text & My.aac.abe().i().ts.Items(CInt(objJson.SelectToken(p.w01).SelectToken(p.x01).ToString())).ToString
+                            tmpFilename = FrontState.DownloadTitleLabels(index).Text & My.Forms.Sett.ts.Items(CInt(objJson.SelectToken(p.w01).SelectToken(p.x01).ToString())).ToString
                         End If
 
                         Dim tmpPath As String = objJson.SelectToken(p.y01).SelectToken(p.z01).ToString
                         ' Rows matching p.A01 go to a folder for the type only. Other rows get
-                        ' an extra subfolder named from the category lookup n.axx.
-                        If n.axv(index) = p.A01 Then
+                        ' an extra subfolder named from the category lookup FrontState.SanitizePathName.
+                        If FrontState.DownloadTags(index) = p.A01 Then
                             tmpPath = objJson.SelectToken(p.B01).SelectToken(p.C01).ToString & p.D01 & tmpFiletype
                             ' CreateDirectory also creates any missing parent folders.
                             If Not Directory.Exists(tmpPath) Then
                                 Directory.CreateDirectory(tmpPath)
                             End If
                         Else
-                            tmpPath = objJson.SelectToken(p.E01).SelectToken(p.F01).ToString & p.G01 & tmpFiletype & p.H01 & n.axx(n.axv(index))
+                            tmpPath = objJson.SelectToken(p.E01).SelectToken(p.F01).ToString & p.G01 & tmpFiletype & p.H01 & FrontState.SanitizePathName(FrontState.DownloadTags(index))
                             If Not Directory.Exists(tmpPath) Then
                                 Directory.CreateDirectory(tmpPath)
                             End If
@@ -60,10 +60,10 @@ Partial Public Class front
                             ' MoveTo throws if the target file already exists. The failure is
                             ' only logged, and the row stays as it was.
                             oFile.MoveTo(tmpPath & p.L01 & tmpFilename)
-                            n.m(index).Enabled = False
-                            n.k(index).Text = p.M01
-                            n.i(index).Value = n.i(index).Maximum
-                            n.l(index).Text = p.N01
+                            FrontState.DownloadButtons(index).Enabled = False
+                            FrontState.DownloadTitleLabels(index).Text = p.M01
+                            FrontState.DownloadProgressBars(index).Value = FrontState.DownloadProgressBars(index).Maximum
+                            FrontState.DownloadStateLabels(index).Text = p.N01
                         Catch ex As Exception
                             Console.WriteLine(p.O01)
                         End Try
@@ -72,27 +72,27 @@ Partial Public Class front
                     Console.WriteLine(p.P01)
                     Dim objJson As JObject = JObject.Parse(File.ReadAllText(Application.StartupPath & p.Q01))
                     Dim tmpFilename As String
-                    Dim tmpFiletype As String = Mid(CStr(n.axy(n.j(index).Text)), 1, InStr(CStr(n.axy(n.j(index).Text)), p.R01, CompareMethod.Binary) - 1)
+                    Dim tmpFiletype As String = Mid(CStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text)), 1, InStr(CStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text)), p.R01, CompareMethod.Binary) - 1)
                     If CDbl(objJson.SelectToken(p.S01).SelectToken(p.T01).ToString) = p.U01 Then
-                        tmpFilename = n.k(index).Text & p.V01
+                        tmpFilename = FrontState.DownloadTitleLabels(index).Text & p.V01
                     Else
-                        tmpFilename = n.k(index).Text & My.aac.abe().i().ts.Items(CInt(objJson.SelectToken(p.W01).SelectToken(p.X01).ToString())).ToString
+                        tmpFilename = FrontState.DownloadTitleLabels(index).Text & My.Forms.Sett.ts.Items(CInt(objJson.SelectToken(p.W01).SelectToken(p.X01).ToString())).ToString
                     End If
                     Dim tmpPath As String = objJson.SelectToken(p.Y01).SelectToken(p.Z01).ToString
-                    If n.axv(index) = p.bxa Then
+                    If FrontState.DownloadTags(index) = p.bxa Then
                         tmpPath = objJson.SelectToken(p.bxb).SelectToken(p.bxc).ToString & p.bxd & tmpFiletype
                         If Not Directory.Exists(tmpPath) Then
                             Directory.CreateDirectory(tmpPath)
                         End If
                     Else
-                        tmpPath = objJson.SelectToken(p.bxe).SelectToken(p.bxf).ToString & p.bxg & tmpFiletype & p.bxh & n.axx(n.axv(index))
+                        tmpPath = objJson.SelectToken(p.bxe).SelectToken(p.bxf).ToString & p.bxg & tmpFiletype & p.bxh & FrontState.SanitizePathName(FrontState.DownloadTags(index))
                         If Not Directory.Exists(tmpPath) Then
                             Directory.CreateDirectory(tmpPath)
                         End If
                     End If
                     ' In this path the move and row update happen only when the row's name
                     ' text is numeric.
-                    If IsNumeric(n.k(index).Text) Then
+                    If IsNumeric(FrontState.DownloadTitleLabels(index).Text) Then
                         Dim oFile As New FileInfo(objJson.SelectToken(p.bxi).SelectToken(p.bxj).ToString & p.a11 & tmpFilename)
                         ' As in the path above, a failed move is only logged and the row stays.
                         Try
@@ -101,16 +101,16 @@ Partial Public Class front
                             Console.WriteLine(p.O01)
                             Exit Sub
                         End Try
-                        n.m(index).Enabled = False
-                        n.k(index).Text = p.c11
-                        n.i(index).Value = n.i(index).Maximum
-                        n.l(index).Text = p.d11
-                        ' aoe is cleared only after Yes, so answering No lets the prompt
+                        FrontState.DownloadButtons(index).Enabled = False
+                        FrontState.DownloadTitleLabels(index).Text = p.c11
+                        FrontState.DownloadProgressBars(index).Value = FrontState.DownloadProgressBars(index).Maximum
+                        FrontState.DownloadStateLabels(index).Text = p.d11
+                        ' offerPointShop is cleared only after Yes, so answering No lets the prompt
                         ' appear again on a later completion.
-                        If Me.aoe AndAlso MsgBox(p.e11, MsgBoxStyle.YesNo, p.f11) = MsgBoxResult.Yes Then
-                            My.aac.abe().ach.ahd = 1
-                            Me.aoe = False
-                            My.aac.abe().ach.c(sender, e)
+                        If Me.offerPointShop AndAlso MsgBox(p.e11, MsgBoxStyle.YesNo, p.f11) = MsgBoxResult.Yes Then
+                            My.Forms.pointshop.ahd = 1
+                            Me.offerPointShop = False
+                            My.Forms.pointshop.c(sender, e)
                         End If
                     End If
                 End Try
@@ -118,13 +118,13 @@ Partial Public Class front
         End If
     End Sub
 
-    Private Sub apc(ByVal sender As Object, e As System.EventArgs)
+    Private Sub RowButton_Click(ByVal sender As Object, e As System.EventArgs)
         Dim index As Integer
 
         ' Button names must carry a 4-character prefix followed by the row number, because
         ' parsing starts at character 5.
         index = CInt(Mid(CType(sender, Button).Name, 5))
-        If n.l(index).Text = p.g11 Then
+        If FrontState.DownloadStateLabels(index).Text = p.g11 Then
             Dim tmpJson As JObject = JObject.Parse(File.ReadAllText(Application.StartupPath & p.h11))
             ' With Wait set to False, Shell returns at once and the -1 timeout has no effect.
             Shell(p.i11 & tmpJson.SelectToken(p.j11).SelectToken(p.k11).ToString, AppWinStyle.NormalFocus, False, -1)
@@ -141,7 +141,7 @@ Partial Public Class front
                             Dim pro As Process
                             For Each pro In Process.GetProcesses()
                                 If (pro.ProcessName = p.m11) And (pro.Id = i) Then
-                                    n.l(index).Text = p.n11
+                                    FrontState.DownloadStateLabels(index).Text = p.n11
                                     pro.Kill()
                                     ' Only the first matching process is killed. Returning
                                     ' here skips the file move and progress update below.
@@ -188,31 +188,31 @@ Partial Public Class front
                     Next
                     ' The row's button is disabled only in this branch, not after a kill
                     ' through the ank table.
-                    n.m(index).Enabled = False
+                    FrontState.DownloadButtons(index).Enabled = False
                 End If
             Catch ex As Exception
                 Console.WriteLine(p.v11)
             End Try
 
-            If InStr(n.j(index).Text, p.w11, CompareMethod.Binary) <> 0 Then
+            If InStr(FrontState.DownloadAddressLabels(index).Text, p.w11, CompareMethod.Binary) <> 0 Then
                 Dim objJson As JObject = JObject.Parse(File.ReadAllText(Application.StartupPath & p.x11))
-                Dim OldName As String = n.k(index).Text
-                Dim tmpFiletype As String = Mid(CStr(n.axy(n.j(index).Text)), 1, InStr(CStr(n.axy(n.j(index).Text)), p.y11, CompareMethod.Binary) - 1)
+                Dim OldName As String = FrontState.DownloadTitleLabels(index).Text
+                Dim tmpFiletype As String = Mid(CStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text)), 1, InStr(CStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text)), p.y11, CompareMethod.Binary) - 1)
                 Dim tmpFilename As String
                 If CDbl(objJson.SelectToken(p.z11).SelectToken(p.A11).ToString) = p.B11 Then
                     tmpFilename = OldName & p.C11
                 Else
-                    tmpFilename = OldName & My.aac.abe().i().ts.Items(CInt(objJson.SelectToken(p.D11).SelectToken(p.E11).ToString())).ToString
+                    tmpFilename = OldName & My.Forms.Sett.ts.Items(CInt(objJson.SelectToken(p.D11).SelectToken(p.E11).ToString())).ToString
                 End If
                 Dim oFile As New FileInfo(objJson.SelectToken(p.F11).SelectToken(p.G11).ToString & p.H11 & tmpFilename)
                 Dim tmpPath As String = objJson.SelectToken(p.I11).SelectToken(p.J11).ToString
-                If n.axv(index) = p.K11 Then
+                If FrontState.DownloadTags(index) = p.K11 Then
                     tmpPath = objJson.SelectToken(p.L11).SelectToken(p.M11).ToString & p.N11 & tmpFiletype
                     If Not Directory.Exists(tmpPath) Then
                         Directory.CreateDirectory(tmpPath)
                     End If
                 Else
-                    tmpPath = objJson.SelectToken(p.O11).SelectToken(p.P11).ToString & p.Q11 & tmpFiletype & p.R11 & n.axx(n.axv(index))
+                    tmpPath = objJson.SelectToken(p.O11).SelectToken(p.P11).ToString & p.Q11 & tmpFiletype & p.R11 & FrontState.SanitizePathName(FrontState.DownloadTags(index))
                     If Not Directory.Exists(tmpPath) Then
                         Directory.CreateDirectory(tmpPath)
                     End If
@@ -220,31 +220,31 @@ Partial Public Class front
                 ' Repeats until the file exists at the target. A failed move is logged and
                 ' retried after the sleep, up to p.FX times, as the capture's own move is.
                 Dim moveTries As Integer = 0
-                Do While Not My.aac.abb().FileSystem.FileExists(tmpPath & p.Y11 & tmpFilename)
+                Do While Not My.Computer.FileSystem.FileExists(tmpPath & p.Y11 & tmpFilename)
                     moveTries += 1
                     If moveTries > p.FX Then Exit Do
                     Application.DoEvents()
                     System.Threading.Thread.Sleep(p.S11)
                     Try
-                        My.aac.abb().FileSystem.MoveFile(objJson.SelectToken(p.T11).SelectToken(p.U11).ToString & p.V11 & tmpFilename, tmpPath & p.W11 & tmpFilename)
+                        My.Computer.FileSystem.MoveFile(objJson.SelectToken(p.T11).SelectToken(p.U11).ToString & p.V11 & tmpFilename, tmpPath & p.W11 & tmpFilename)
                     Catch ex As Exception
                         Console.WriteLine(p.X11)
                     End Try
                 Loop
-                If n.axt > 0 Then
+                If FrontState.AccountCount > 0 Then
                     If MsgBox(p.Z11, MsgBoxStyle.YesNo, p.bxk) = MsgBoxResult.Yes Then
-                        My.aac.abe().ach.ahd = 1
-                        Me.aoe = False
-                        My.aac.abe().ach.c(sender, e)
+                        My.Forms.pointshop.ahd = 1
+                        Me.offerPointShop = False
+                        My.Forms.pointshop.c(sender, e)
                     End If
                 End If
             End If
-            n.i(index).Value = n.i(index).Maximum
-            n.l(index).Text = p.bxl
+            FrontState.DownloadProgressBars(index).Value = FrontState.DownloadProgressBars(index).Maximum
+            FrontState.DownloadStateLabels(index).Text = p.bxl
         End If
     End Sub
 
-    Private Async Sub apd(ByVal sender As Object, e As System.EventArgs)
+    Private Async Sub ShowHomePanel(ByVal sender As Object, e As System.EventArgs)
         Me.HistoryPanel.Visible = True
         Me.OptionsPanel.Visible = False
         Me.SamplePanel.Visible = False
@@ -255,8 +255,8 @@ Partial Public Class front
 
         ' The counter is never reset, so the notice is fetched on the third call and on every
         ' call after it.
-        Me.aof += 1
-        If Me.aof >= 3 Then
+        Me.homeClickCount += 1
+        If Me.homeClickCount >= 3 Then
             Using aag As New System.Net.WebClient
                 aag.Headers.Add(CType(p.bxm, System.Net.HttpRequestHeader), p.bxn)
                 ' The notice is awaited, so the window stays responsive; a network error leaves
@@ -269,12 +269,12 @@ Partial Public Class front
         End If
     End Sub
 
-    Private Sub ape(ByVal sender As Object, e As System.EventArgs)
+    Private Sub OpenPointShop(ByVal sender As Object, e As System.EventArgs)
         If Me.TitleLabel.Text <> p.bxp Then
-            ' This check accepts n.axt equal to 0, while the follow-up prompt in apc requires
-            ' n.axt above 0.
-            If n.axt > -1 Then
-                My.aac.abe().ach.Show()
+            ' This check accepts FrontState.AccountCount equal to 0, while the follow-up prompt in RowButton_Click requires
+            ' FrontState.AccountCount above 0.
+            If FrontState.AccountCount > -1 Then
+                My.Forms.pointshop.Show()
             End If
         End If
     End Sub

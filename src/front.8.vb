@@ -9,16 +9,16 @@ Partial Public Class front
         Dim downloader = New Process
         downloader.StartInfo.FileName = Application.StartupPath & Global.p.Qd1
 
-        Dim selectedName As String = ano
+        Dim selectedName As String = currentAddress
 
-        A2().Value = 0
+        DownloadProgressBar().Value = 0
 
         Dim settings As JObject = JObject.Parse(File.ReadAllText(Application.StartupPath & Global.p.Rd1))
 
         If CDbl(settings.SelectToken(Global.p.Sd1).SelectToken(Global.p.Td1).ToString()) = Global.p.Ud1 Then
-            downloader.StartInfo.Arguments = Global.p.Wd1 & sourceUrl & Global.p.Xd1 & n.b & Global.p.Yd1 & extraOption & Global.p.Zd1 & settings.SelectToken(Global.p.cca).SelectToken(Global.p.ccb).ToString() & Global.p.ccc & itemName & Now.ToString(Global.p.ccf) & Global.p.cch
+            downloader.StartInfo.Arguments = Global.p.Wd1 & sourceUrl & Global.p.Xd1 & FrontState.UserAgent & Global.p.Yd1 & extraOption & Global.p.Zd1 & settings.SelectToken(Global.p.cca).SelectToken(Global.p.ccb).ToString() & Global.p.ccc & itemName & Now.ToString(Global.p.ccf) & Global.p.cch
         Else
-            downloader.StartInfo.Arguments = Global.p.ccj & sourceUrl & Global.p.ae1 & n.b & Global.p.be1 & extraOption & Global.p.ce1 & settings.SelectToken(Global.p.de1).SelectToken(Global.p.ee1).ToString() & Global.p.fe1 & itemName & Now.ToString(Global.p.ie1) & My.Forms.i.ts.Items(CInt(settings.SelectToken(Global.p.ke1).SelectToken(Global.p.le1).ToString())).ToString() & Global.p.ne1
+            downloader.StartInfo.Arguments = Global.p.ccj & sourceUrl & Global.p.ae1 & FrontState.UserAgent & Global.p.be1 & extraOption & Global.p.ce1 & settings.SelectToken(Global.p.de1).SelectToken(Global.p.ee1).ToString() & Global.p.fe1 & itemName & Now.ToString(Global.p.ie1) & My.Forms.Sett.ts.Items(CInt(settings.SelectToken(Global.p.ke1).SelectToken(Global.p.le1).ToString())).ToString() & Global.p.ne1
         End If
 
         Console.WriteLine(downloader.StartInfo.Arguments)
@@ -74,12 +74,12 @@ Partial Public Class front
         End While
         If processCount = startCount + 1 Then
 
-            AddDownload(n.p, itemName, downloader.Id, Global.p.we1)
-            Dim rowIndex As Integer = n.p - 1
-            If Y2().Visible = False Then
-                n.m(rowIndex).Enabled = False
+            AddDownload(FrontState.DownloadCount, itemName, downloader.Id, Global.p.we1)
+            Dim rowIndex As Integer = FrontState.DownloadCount - 1
+            If RangePanel().Visible = False Then
+                FrontState.DownloadButtons(rowIndex).Enabled = False
             End If
-            n.k(rowIndex).Text = Global.p.xe1
+            FrontState.DownloadTitleLabels(rowIndex).Text = Global.p.xe1
             Dim line As String = Global.p.ye1
 
             While Not downloader.HasExited
@@ -92,9 +92,9 @@ Partial Public Class front
                         ' line is still tried.
                         Try
                             Dim parts As Object() = Mid(line, InStr(line, Global.p.Ae1) + Global.p.Be1, 8).Split(ChrW(Global.p.Ce1))
-                            n.i(rowIndex).Maximum = (Global.p.De1 * parts(0)) + (CInt(Global.p.Ee1) * parts(1)) + parts(2)
+                            FrontState.DownloadProgressBars(rowIndex).Maximum = (Global.p.De1 * parts(0)) + (CInt(Global.p.Ee1) * parts(1)) + parts(2)
 
-                            A2().Maximum = n.i(rowIndex).Maximum
+                            DownloadProgressBar().Maximum = FrontState.DownloadProgressBars(rowIndex).Maximum
                             durationFound = True
                         Catch ex As Exception
                         End Try
@@ -104,9 +104,9 @@ Partial Public Class front
                         ' A position that is no time is skipped; the bar keeps its last value.
                         Try
                             Dim parts As Object() = Mid(line, InStr(line, Global.p.Ge1) + 5, 8).Split(ChrW(Global.p.He1))
-                            n.i(rowIndex).Value = (Global.p.Ie1 * parts(0)) + (CInt(Global.p.Je1) * parts(1)) + parts(2)
-                            If selectedName = ano Then
-                                A2().Value = n.i(rowIndex).Value
+                            FrontState.DownloadProgressBars(rowIndex).Value = (Global.p.Ie1 * parts(0)) + (CInt(Global.p.Je1) * parts(1)) + parts(2)
+                            If selectedName = currentAddress Then
+                                DownloadProgressBar().Value = FrontState.DownloadProgressBars(rowIndex).Value
                             End If
                         Catch ex As Exception
                         End Try
@@ -114,7 +114,7 @@ Partial Public Class front
                 End If
 
             End While
-            n.l(rowIndex).Text = Global.p.Ke1
+            FrontState.DownloadStateLabels(rowIndex).Text = Global.p.Ke1
             downloader.Dispose()
 
         Else

@@ -14,20 +14,20 @@ Partial Public Class front
             topProcess1.StartInfo.FileName = Application.StartupPath & p.Pe1
 
             Dim json As JObject = JObject.Parse(System.IO.File.ReadAllText(Application.StartupPath & p.Qe1))
-            Dim mode = ano
+            Dim mode = currentAddress
 
-            Dim options As String = p.Re1 & n.b & p.Se1
+            Dim options As String = p.Re1 & FrontState.UserAgent & p.Se1
             Dim output As String = DateTime.Now.ToString(p.Te1)
 
             If System.IO.Directory.Exists(json.SelectToken(p.Ue1).SelectToken(p.Ve1).ToString) = False Then
                 System.IO.Directory.CreateDirectory(json.SelectToken(p.We1).SelectToken(p.Xe1).ToString)
             End If
-            If ans = True Then options &= p.Ye1 & v() & p.Ze1
+            If needsSignIn = True Then options &= p.Ye1 & GetStoredSignIn() & p.Ze1
             If json.SelectToken(p.cck).SelectToken(p.ccl).ToString = p.ccm Then options += p.ccn
-            If title <> p.cco Then output = n.axw(title) & output
+            If title <> p.cco Then output = FrontState.SanitizeFileName(title) & output
             Dim lastError As Exception
             Try
-                If CInt(json.SelectToken(p.ccp).SelectToken(p.ccq).ToString) > 3 Then options += p.ccr & Mid(My.Forms.i.ts.Items(json.SelectToken(p.ccs).SelectToken(p.cct).ToString).ToString, 2) & p.af1
+                If CInt(json.SelectToken(p.ccp).SelectToken(p.ccq).ToString) > 3 Then options += p.ccr & Mid(My.Forms.Sett.ts.Items(json.SelectToken(p.ccs).SelectToken(p.cct).ToString).ToString, 2) & p.af1
             Catch ex As Exception
                 lastError = ex
             End Try
@@ -37,22 +37,22 @@ Partial Public Class front
                 If json.SelectToken(p.ff1).SelectToken(p.gf1).ToString = p.hf1 Then
                     topProcess1.StartInfo.Arguments = p.if1 & json.SelectToken(p.jf1).SelectToken(p.kf1).ToString & p.lf1 & output & p.mf1 & url & options
                 Else
-                    topProcess1.StartInfo.Arguments = p.nf1 & json.SelectToken(p.of1).SelectToken(p.pf1).ToString & p.qf1 & output & My.Forms.i.ts.Items(json.SelectToken(p.rf1).SelectToken(p.sf1).ToString).ToString & p.tf1 & url & options
+                    topProcess1.StartInfo.Arguments = p.nf1 & json.SelectToken(p.of1).SelectToken(p.pf1).ToString & p.qf1 & output & My.Forms.Sett.ts.Items(json.SelectToken(p.rf1).SelectToken(p.sf1).ToString).ToString & p.tf1 & url & options
                 End If
             End If
             If SaveCheckBox.Visible = True Then
                 If SaveCheckBox.Checked = True Then
-                    If anu = p.uf1 Then
-                        If System.IO.Directory.Exists(json.SelectToken(p.vf1).SelectToken(p.wf1).ToString & p.xf1 & ant) = False Then
-                            System.IO.Directory.CreateDirectory(json.SelectToken(p.yf1).SelectToken(p.zf1).ToString & p.Af1 & ant)
+                    If saveSubfolder2 = p.uf1 Then
+                        If System.IO.Directory.Exists(json.SelectToken(p.vf1).SelectToken(p.wf1).ToString & p.xf1 & saveSubfolder1) = False Then
+                            System.IO.Directory.CreateDirectory(json.SelectToken(p.yf1).SelectToken(p.zf1).ToString & p.Af1 & saveSubfolder1)
                         End If
-                        options = p.Bf1 & json.SelectToken(p.Cf1).SelectToken(p.Df1).ToString & p.Ef1 & ant & p.Ff1 & options & p.Gf1
+                        options = p.Bf1 & json.SelectToken(p.Cf1).SelectToken(p.Df1).ToString & p.Ef1 & saveSubfolder1 & p.Ff1 & options & p.Gf1
                         topProcess1.StartInfo.Arguments = p.Hf1 & url & p.If1 & options
                     Else
-                        If System.IO.Directory.Exists(json.SelectToken(p.Jf1).SelectToken(p.Kf1).ToString & p.Lf1 & anu) = False Then
-                            System.IO.Directory.CreateDirectory(json.SelectToken(p.Mf1).SelectToken(p.Nf1).ToString & p.Of1 & anu)
+                        If System.IO.Directory.Exists(json.SelectToken(p.Jf1).SelectToken(p.Kf1).ToString & p.Lf1 & saveSubfolder2) = False Then
+                            System.IO.Directory.CreateDirectory(json.SelectToken(p.Mf1).SelectToken(p.Nf1).ToString & p.Of1 & saveSubfolder2)
                         End If
-                        options = p.Pf1 & json.SelectToken(p.Qf1).SelectToken(p.Rf1).ToString & p.Sf1 & anu & p.Tf1 & options & p.Uf1
+                        options = p.Pf1 & json.SelectToken(p.Qf1).SelectToken(p.Rf1).ToString & p.Sf1 & saveSubfolder2 & p.Tf1 & options & p.Uf1
                         topProcess1.StartInfo.Arguments = p.Vf1 & url & p.Wf1 & options
                     End If
                 Else
@@ -119,8 +119,8 @@ Partial Public Class front
             Dim pbi As ProcessBasicInfo
             Dim returnLength As Integer
             Dim csv As Boolean
-            csv = Y2.Visible
-            Y2.Visible = False
+            csv = RangePanel.Visible
+            RangePanel.Visible = False
 
 
             If procCount = baseCount + 1 Then
@@ -147,11 +147,11 @@ Partial Public Class front
                                 If avrn = True Then
                                     aqem = True
                                     If title = p.bg1 Then
-                                        AddDownload(n.p, K2.Text, CallByName(proc, p.cg1, CallType.Get), p.dg1)
+                                        AddDownload(FrontState.DownloadCount, ContentTitleLabel.Text, CallByName(proc, p.cg1, CallType.Get), p.dg1)
                                     Else
-                                        AddDownload(n.p, title, CallByName(proc, p.eg1, CallType.Get), p.fg1)
+                                        AddDownload(FrontState.DownloadCount, title, CallByName(proc, p.eg1, CallType.Get), p.fg1)
                                     End If
-                                    n.k(n.p - 1).Text = p.gg1
+                                    FrontState.DownloadTitleLabels(FrontState.DownloadCount - 1).Text = p.gg1
                                 End If
 
                             End If
@@ -161,7 +161,7 @@ Partial Public Class front
                 Next
 
                 Dim buffer As String = p.hg1
-                Dim rowIndex As Integer = n.p - 1
+                Dim rowIndex As Integer = FrontState.DownloadCount - 1
 
                 Try
                     While topProcess1.HasExited = False
@@ -169,18 +169,18 @@ Partial Public Class front
 
                         If cyt Then
                             If fs Then
-                                n.k(rowIndex).Text = p.ig1
+                                FrontState.DownloadTitleLabels(rowIndex).Text = p.ig1
                                 Exit While
                             End If
-                            g3.Enabled = False
+                            DownloadTimer.Enabled = False
                             If aqem Then
                                 If InStr(line, p.jg1) Then
                                     xc = Mid(line, InStr(line, p.kg1) + 5, 8).Split(ChrW(p.lg1))
-                                    n.i(rowIndex).Value = p.mg1 * xc(0) + CInt(p.ng1) * xc(1) + xc(2)
-                                    If mode = ano Then A2.Value = n.i(rowIndex).Value
-                                    If n.i(rowIndex).Value = n.i(rowIndex).Maximum - 1 Then
-                                        n.i(rowIndex).Value = n.i(rowIndex).Maximum
-                                        If mode = ano Then A2.Value = A2.Maximum
+                                    FrontState.DownloadProgressBars(rowIndex).Value = p.mg1 * xc(0) + CInt(p.ng1) * xc(1) + xc(2)
+                                    If mode = currentAddress Then DownloadProgressBar.Value = FrontState.DownloadProgressBars(rowIndex).Value
+                                    If FrontState.DownloadProgressBars(rowIndex).Value = FrontState.DownloadProgressBars(rowIndex).Maximum - 1 Then
+                                        FrontState.DownloadProgressBars(rowIndex).Value = FrontState.DownloadProgressBars(rowIndex).Maximum
+                                        If mode = currentAddress Then DownloadProgressBar.Value = DownloadProgressBar.Maximum
                                         Exit While
                                     End If
                                 End If
@@ -193,9 +193,9 @@ Partial Public Class front
                             ElseIf InStr(buffer, p.pg1) Then
                                 cyt = True
                                 xc = Mid(line, InStr(line, p.qg1) + p.rg1, 8).Split(ChrW(p.sg1))
-                                n.i(rowIndex).Maximum = p.tg1 * xc(0) + CInt(p.ug1) * xc(1) + xc(2)
-                                A2.Maximum = n.i(rowIndex).Maximum
-                                n.m(rowIndex).Enabled = False
+                                FrontState.DownloadProgressBars(rowIndex).Maximum = p.tg1 * xc(0) + CInt(p.ug1) * xc(1) + xc(2)
+                                DownloadProgressBar.Maximum = FrontState.DownloadProgressBars(rowIndex).Maximum
+                                FrontState.DownloadButtons(rowIndex).Enabled = False
                             End If
                         End If
                     End While
@@ -203,7 +203,7 @@ Partial Public Class front
                     Console.WriteLine(p.vg1)
                 End Try
 
-                Y2.Visible = csv
+                RangePanel.Visible = csv
                 SamplePanel.Visible = True
                 OptionsPanel.Visible = False
                 ArrangeLayout()
@@ -222,21 +222,21 @@ Partial Public Class front
                 ' This branch reads only standard output; standard error is drained unread.
                 reader2.BaseStream.CopyToAsync(IO.Stream.Null)
                 If title = p.xg1 Then
-                    AddDownload(n.p, K2.Text, topProcess1.Id, p.yg1)
+                    AddDownload(FrontState.DownloadCount, ContentTitleLabel.Text, topProcess1.Id, p.yg1)
                 Else
-                    AddDownload(n.p, title, topProcess1.Id, p.zg1)
+                    AddDownload(FrontState.DownloadCount, title, topProcess1.Id, p.zg1)
                 End If
 
-                Dim rowIndex As Integer = n.p - 1
-                n.k(rowIndex).Text = p.Ag1
+                Dim rowIndex As Integer = FrontState.DownloadCount - 1
+                FrontState.DownloadTitleLabels(rowIndex).Text = p.Ag1
                 Dim aa = p.Bg1
-                A2.Maximum = p.Cg1
-                n.i(rowIndex).Maximum = p.Dg1
+                DownloadProgressBar.Maximum = p.Cg1
+                FrontState.DownloadProgressBars(rowIndex).Maximum = p.Dg1
 
                 If SaveCheckBox.Checked = True Then
-                    Y2.Visible = csv
-                    n.m(rowIndex).Enabled = False
-                    g3.Enabled = False
+                    RangePanel.Visible = csv
+                    FrontState.DownloadButtons(rowIndex).Enabled = False
+                    DownloadTimer.Enabled = False
                     Dim sc = p.Eg1
                     Dim sd = p.Fg1
 
@@ -249,9 +249,9 @@ Partial Public Class front
                                     sc = Mid(aa, InStr(aa, p.Ig1) + p.Jg1)
                                     sc = Mid(sc, 1, InStr(sc, p.Kg1) - 1).Trim
                                     sd = Mid(aa, InStr(aa, p.Lg1) + 3).Trim
-                                    n.i(rowIndex).Value = p.Mg1 / sd
+                                    FrontState.DownloadProgressBars(rowIndex).Value = p.Mg1 / sd
 
-                                    If mode = ano Then A2.Value = p.Ng1 / sd
+                                    If mode = currentAddress Then DownloadProgressBar.Value = p.Ng1 / sd
                                     Exit While
                                 End If
                             End If
@@ -287,8 +287,8 @@ Partial Public Class front
 
                         If sc <> p.Yg1 Then
                             If sc <> p.Zg1 And sd <> p.cde Then
-                                n.i(rowIndex).Value = CInt(sc) / CInt(sd) * p.cdf
-                                If mode = ano Then A2.Value = n.i(rowIndex).Value
+                                FrontState.DownloadProgressBars(rowIndex).Value = CInt(sc) / CInt(sd) * p.cdf
+                                If mode = currentAddress Then DownloadProgressBar.Value = FrontState.DownloadProgressBars(rowIndex).Value
                                 If Not CInt(sc) < CInt(sd) Then Exit Do
                             End If
                         End If
@@ -304,7 +304,7 @@ Partial Public Class front
                     End Try
 
                 Else
-                    Y2.Visible = csv
+                    RangePanel.Visible = csv
 
                     Try
                         While topProcess1.HasExited = False
@@ -319,12 +319,12 @@ Partial Public Class front
                                     Else
                                         fileName = Mid(aa, p.ch1, InStr(aa, p.dh1) - p.eh1)
                                     End If
-                                    n.j(rowIndex).Text = fileName
+                                    FrontState.DownloadAddressLabels(rowIndex).Text = fileName
                                 End If
                             End If
                             If InStr(aa, p.fh1) Then
-                                n.m(rowIndex).Enabled = False
-                                g3.Enabled = False
+                                FrontState.DownloadButtons(rowIndex).Enabled = False
+                                DownloadTimer.Enabled = False
                                 Exit While
                             End If
                         End While
@@ -336,8 +336,8 @@ Partial Public Class front
                         While topProcess1.HasExited = False
                             aa = Await reader.ReadLineAsync()
                             Dim percent As Integer = Int(Mid(aa, p.kh1, InStr(aa, p.lh1) - p.mh1).Trim)
-                            n.i(rowIndex).Value = percent
-                            If mode = ano Then A2.Value = percent
+                            FrontState.DownloadProgressBars(rowIndex).Value = percent
+                            If mode = currentAddress Then DownloadProgressBar.Value = percent
                             If percent = p.nh1 Then Exit While
                         End While
                     Catch ex As Exception
@@ -355,11 +355,11 @@ Partial Public Class front
 
                 End If
 
-                A1.Text = p.uh1
-                n.l(rowIndex).Text = p.vh1
-                n.k(rowIndex).Text = p.wh1
-                n.i(rowIndex).Value = n.i(rowIndex).Maximum
-                If mode = ano Then A2.Value = A2.Maximum
+                ActionButton.Text = p.uh1
+                FrontState.DownloadStateLabels(rowIndex).Text = p.vh1
+                FrontState.DownloadTitleLabels(rowIndex).Text = p.wh1
+                FrontState.DownloadProgressBars(rowIndex).Value = FrontState.DownloadProgressBars(rowIndex).Maximum
+                If mode = currentAddress Then DownloadProgressBar.Value = DownloadProgressBar.Maximum
 
             End If
 

@@ -33,23 +33,23 @@ Partial Class front
     Friend WithEvents SideMenuPanel As System.Windows.Forms.Panel
     Friend WithEvents ImagePictureBox As System.Windows.Forms.PictureBox
     Friend WithEvents ProgressLabel As System.Windows.Forms.Label
-    Friend WithEvents A2 As System.Windows.Forms.ProgressBar
-    Friend WithEvents A1 As System.Windows.Forms.Button
+    Friend WithEvents DownloadProgressBar As System.Windows.Forms.ProgressBar
+    Friend WithEvents ActionButton As System.Windows.Forms.Button
     Friend WithEvents ProgressPanel As System.Windows.Forms.Panel
     Friend WithEvents OptionsPanel As System.Windows.Forms.Panel
-    Friend WithEvents G2 As System.Windows.Forms.PictureBox
+    Friend WithEvents PreviewPictureBox As System.Windows.Forms.PictureBox
     Friend WithEvents SavePanel As System.Windows.Forms.Panel
-    Friend WithEvents K2 As System.Windows.Forms.Label
+    Friend WithEvents ContentTitleLabel As System.Windows.Forms.Label
     Friend WithEvents SaveTitleLabel1 As System.Windows.Forms.Label
     Friend WithEvents SaveLabel2 As System.Windows.Forms.Label
     Friend WithEvents QualityPanel As System.Windows.Forms.Panel
-    Friend WithEvents S2 As System.Windows.Forms.Label
+    Friend WithEvents ResolutionLabel As System.Windows.Forms.Label
     Friend WithEvents OptionTitleLabel1 As System.Windows.Forms.Label
-    Friend WithEvents U2 As System.Windows.Forms.Label
+    Friend WithEvents ViewCountLabel As System.Windows.Forms.Label
     Friend WithEvents OptionTitleLabel2 As System.Windows.Forms.Label
-    Friend WithEvents W2 As System.Windows.Forms.Label
+    Friend WithEvents CategoryLabel As System.Windows.Forms.Label
     Friend WithEvents NoticeLabel As System.Windows.Forms.Label
-    Friend WithEvents Y2 As System.Windows.Forms.Panel
+    Friend WithEvents RangePanel As System.Windows.Forms.Panel
     Friend WithEvents RangeNumericUpDown1 As System.Windows.Forms.NumericUpDown
     Friend WithEvents RangeNumericUpDown2 As System.Windows.Forms.NumericUpDown
     Friend WithEvents RangeNumericUpDown3 As System.Windows.Forms.NumericUpDown
@@ -58,8 +58,8 @@ Partial Class front
     Friend WithEvents durationSeconds As System.Windows.Forms.NumericUpDown
     Friend WithEvents RangeLabel As System.Windows.Forms.Label
     Friend WithEvents RangeTitleLabel As System.Windows.Forms.Label
-    Friend WithEvents g3 As System.Windows.Forms.Timer
-    Friend WithEvents i3 As System.Windows.Forms.Timer
+    Friend WithEvents DownloadTimer As System.Windows.Forms.Timer
+    Friend WithEvents ElapsedTimer As System.Windows.Forms.Timer
     Friend WithEvents SamplePanel As System.Windows.Forms.Panel
     Friend WithEvents StatusLinePanel As System.Windows.Forms.Panel
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip

@@ -18,25 +18,25 @@ Partial Public Class front
     Private slotLines(CInt(AppConst.TextTableRows) - 1, CInt(AppConst.TextTableColumns) - 1) As String
     Private slotsFull As Boolean
     Private engineBusy As Boolean = False
-    Private ann As Long = 0
-    Private ano As String = AppConst.InitialTextA
-    Private anp As String = AppConst.InitialTextB
-    Private anq As Boolean = False
-    Private anr As Boolean = False
-    Private ans As Boolean = False
-    Private ant As String = AppConst.InitialTextC
-    Private anu As String = AppConst.InitialTextD
-    Private anv As Boolean = False
-    Private anw As String = AppConst.InitialTextE
-    Private anx As Long = 0
-    Private any As Integer
-    Private anz As Integer
-    Private aoa As Integer
-    Private aob As Integer = AppConst.InitialNumberD
-    Private aoc As Integer = 0
+    Private elapsedTime As Long = 0
+    Private currentAddress As String = AppConst.InitialTextA
+    Private contentCategory As String = AppConst.InitialTextB
+    Private captureWhole As Boolean = False
+    Private needsConversion As Boolean = False
+    Private needsSignIn As Boolean = False
+    Private saveSubfolder1 As String = AppConst.InitialTextC
+    Private saveSubfolder2 As String = AppConst.InitialTextD
+    Private useDirectSource As Boolean = False
+    Private directSourceUrl As String = AppConst.InitialTextE
+    Private totalSeconds As Long = 0
+    Private hoursPart As Integer
+    Private minutesPart As Integer
+    Private secondsPart As Integer
+    Private progressPerSecond As Integer = AppConst.InitialNumberD
+    Private lastJobRow As Integer = 0
     Private byteValue As Byte = 0
-    Private aoe As Boolean = False
-    Private aof As Integer = 0
+    Private offerPointShop As Boolean = False
+    Private homeClickCount As Integer = 0
     Private textList() As String
     Private numberList() As Integer
     Private numberG As Integer
@@ -84,12 +84,12 @@ Partial Public Class front
 
     Public Sub New()
         InitializeComponent()
-        AddHandler InfoTextBox.TextChanged, AddressOf y
+        AddHandler InfoTextBox.TextChanged, AddressOf HandleAddress
         AddHandler InfoTextBox.MouseEnter, AddressOf Label75_MouseEnter
         AddHandler InfoTextBox.MouseLeave, AddressOf Label75_MouseLeave
-        AddHandler A1.Click, AddressOf OpenExe
-        AddHandler VideoLinkLabel.LinkClicked, AddressOf apd
-        AddHandler TitleLabel.Click, AddressOf ape
+        AddHandler ActionButton.Click, AddressOf OpenExe
+        AddHandler VideoLinkLabel.LinkClicked, AddressOf ShowHomePanel
+        AddHandler TitleLabel.Click, AddressOf OpenPointShop
         AddHandler TitleLabel.MouseClick, AddressOf PictureBox2_MouseClick
         AddHandler MenuPictureBox.MouseClick, AddressOf PictureBox3_MouseClick
         AddHandler TopPanel.MouseMove, AddressOf PictureBox4_MouseMove
@@ -97,27 +97,27 @@ Partial Public Class front
     End Sub
 
     ''' <summary>
-    ''' Adds download row slot (n.p) to the download list for process pid: the row's panel, its
+    ''' Adds download row slot (FrontState.DownloadCount) to the download list for process pid: the row's panel, its
     ''' address, name and state, progress bar, button, pulsing timer and worker; tag is its kind.
     ''' </summary>
     Public Sub AddDownload(slot As Integer, title As String, pid As Object, tag As String)
-        ReDim Preserve n.h(slot), n.i(slot), n.j(slot), n.k(slot), n.l(slot), n.m(slot), n.o(slot), n.axv(slot), downloadIds(slot), RuntimeState.cfo(slot)
-        n.h(slot) = New Panel With {.Top = slot * 56, .Width = SamplePanel.Width - 20, .Height = 54, .Anchor = AnchorStyles.Left Or AnchorStyles.Top Or AnchorStyles.Right}
-        n.k(slot) = New Label With {.Text = title, .Location = New Point(4, 2), .Width = n.h(slot).Width - 60, .AutoEllipsis = True}
-        n.j(slot) = New Label With {.Text = ano, .Location = New Point(4, 18), .Width = n.h(slot).Width - 60, .AutoEllipsis = True, .ForeColor = Color.Gray}
-        n.i(slot) = New ProgressBar With {.Location = New Point(4, 34), .Width = n.h(slot).Width - 160, .Height = 14}
-        n.l(slot) = New Label With {.Location = New Point(n.i(slot).Width + 8, 34), .AutoSize = True}
-        n.m(slot) = New Button With {.Name = "down" & slot, .Location = New Point(n.h(slot).Width - 50, 4), .Size = New Size(44, 44), .BackgroundImage = My.Resources.Resources.FolderIcon, .BackgroundImageLayout = ImageLayout.Zoom}
-        AddHandler n.m(slot).Click, AddressOf apc
-        n.h(slot).Controls.AddRange(New Control() {n.k(slot), n.j(slot), n.i(slot), n.l(slot), n.m(slot)})
-        SamplePanel.Controls.Add(n.h(slot))
+        ReDim Preserve FrontState.DownloadPanels(slot), FrontState.DownloadProgressBars(slot), FrontState.DownloadAddressLabels(slot), FrontState.DownloadTitleLabels(slot), FrontState.DownloadStateLabels(slot), FrontState.DownloadButtons(slot), FrontState.DownloadWorkers(slot), FrontState.DownloadTags(slot), downloadIds(slot), RuntimeState.cfo(slot)
+        FrontState.DownloadPanels(slot) = New Panel With {.Top = slot * 56, .Width = SamplePanel.Width - 20, .Height = 54, .Anchor = AnchorStyles.Left Or AnchorStyles.Top Or AnchorStyles.Right}
+        FrontState.DownloadTitleLabels(slot) = New Label With {.Text = title, .Location = New Point(4, 2), .Width = FrontState.DownloadPanels(slot).Width - 60, .AutoEllipsis = True}
+        FrontState.DownloadAddressLabels(slot) = New Label With {.Text = currentAddress, .Location = New Point(4, 18), .Width = FrontState.DownloadPanels(slot).Width - 60, .AutoEllipsis = True, .ForeColor = Color.Gray}
+        FrontState.DownloadProgressBars(slot) = New ProgressBar With {.Location = New Point(4, 34), .Width = FrontState.DownloadPanels(slot).Width - 160, .Height = 14}
+        FrontState.DownloadStateLabels(slot) = New Label With {.Location = New Point(FrontState.DownloadProgressBars(slot).Width + 8, 34), .AutoSize = True}
+        FrontState.DownloadButtons(slot) = New Button With {.Name = "down" & slot, .Location = New Point(FrontState.DownloadPanels(slot).Width - 50, 4), .Size = New Size(44, 44), .BackgroundImage = My.Resources.Resources.FolderIcon, .BackgroundImageLayout = ImageLayout.Zoom}
+        AddHandler FrontState.DownloadButtons(slot).Click, AddressOf RowButton_Click
+        FrontState.DownloadPanels(slot).Controls.AddRange(New Control() {FrontState.DownloadTitleLabels(slot), FrontState.DownloadAddressLabels(slot), FrontState.DownloadProgressBars(slot), FrontState.DownloadStateLabels(slot), FrontState.DownloadButtons(slot)})
+        SamplePanel.Controls.Add(FrontState.DownloadPanels(slot))
         RuntimeState.cfo(slot) = New Timer With {.Tag = slot, .Interval = 500, .Enabled = True}
-        AddHandler RuntimeState.cfo(slot).Tick, AddressOf apb
-        n.o(slot) = New System.ComponentModel.BackgroundWorker
-        AddHandler n.o(slot).DoWork, AddressOf S
+        AddHandler RuntimeState.cfo(slot).Tick, AddressOf RowTimer_Tick
+        FrontState.DownloadWorkers(slot) = New System.ComponentModel.BackgroundWorker
+        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
         downloadIds(slot) = pid
-        n.axv(slot) = tag
-        n.p = slot + 1
+        FrontState.DownloadTags(slot) = tag
+        FrontState.DownloadCount = slot + 1
     End Sub
 
     ''' <summary>
@@ -132,28 +132,28 @@ Partial Public Class front
     ''' A row's default worker: a multi-part row (negative id) joins its parts, any other watches
     ''' its capture.
     ''' </summary>
-    Private Sub S(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
-        If CInt(downloadIds(CType(e.Argument, aaq).aqa)) < 0 Then JoinWorker_DoWork(sender, e) Else WatchWorker_DoWork(sender, e)
+    Private Sub RowWorker_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+        If CInt(downloadIds(CType(e.Argument, DownloadJob).RowIndex)) < 0 Then JoinWorker_DoWork(sender, e) Else WatchWorker_DoWork(sender, e)
     End Sub
 
     ''' <summary>
     ''' Records the address about to be reported to the maker's server.
     ''' </summary>
     Private Sub t()
-        DownloadService.RecordEventAsync(NameOf(t), ano, False, n.axq)
+        DownloadService.RecordEventAsync(NameOf(t), currentAddress, False, FrontState.ServerUrl)
     End Sub
 
     ''' <summary>
     ''' Records a download's output name once its row exists or its process has finished.
     ''' </summary>
     Private Sub TrackDownload(output As String)
-        DownloadService.RecordEventAsync(NameOf(TrackDownload), output, False, ano)
+        DownloadService.RecordEventAsync(NameOf(TrackDownload), output, False, currentAddress)
     End Sub
 
     ''' <summary>
     ''' The stored sign-in (ID and decrypted password) for content that needs an account.
     ''' </summary>
-    Private Function v() As String
+    Private Function GetStoredSignIn() As String
         Dim settings As JObject = FileUtils.LoadConfig()
         Return settings.SelectToken(p.sx).SelectToken(p.tx).ToString & p.ux & TextCodec.Decrypt(settings.SelectToken(p.vx).SelectToken(p.wx).ToString, p.xx)
     End Function
@@ -161,29 +161,29 @@ Partial Public Class front
     ''' <summary>
     ''' True when a row already holds this content.
     ''' </summary>
-    Private Function V1(contentId As String) As Boolean
-        Return n.j.Any(Function(address) address IsNot Nothing AndAlso address.Text.Contains(contentId))
+    Private Function IsAlreadyListed(contentId As String) As Boolean
+        Return FrontState.DownloadAddressLabels.Any(Function(address) address IsNot Nothing AndAlso address.Text.Contains(contentId))
     End Function
 
     ''' <summary>
     ''' Keeps the episode reply as the lookup table for its labels.
     ''' </summary>
-    Private Sub G1(reply As JObject)
-        n.q = reply
+    Private Sub SetLabelLookup(reply As JObject)
+        FrontState.EpisodeLookup = reply
     End Sub
 
     ''' <summary>
-    ''' Addresses of the family y() hands on whole are captured by Awaiter under the shown title.
+    ''' Addresses of the family HandleAddress hands on whole are captured by Awaiter under the shown title.
     ''' </summary>
-    Private Sub z()
-        Awaiter(ano, K2.Text, False)
+    Private Sub CaptureCurrentAddress()
+        Awaiter(currentAddress, ContentTitleLabel.Text, False)
     End Sub
 
     ''' <summary>
     ''' Starts one part's download (its process id goes into the slot's line for that part) or,
     ''' with convert, the conversion of source into item, in folder.
     ''' </summary>
-    Private Sub aov(source As String, item As String, part As Integer, folder As String, row As Integer, slot As Integer, convert As Boolean)
+    Private Sub StartPartOrConversion(source As String, item As String, part As Integer, folder As String, row As Integer, slot As Integer, convert As Boolean)
         Dim worker As New Process
         worker.StartInfo.FileName = Application.StartupPath & If(convert, p.wW, p.Rw)
         worker.StartInfo.Arguments = If(convert, QuoteArgument(source) & " " & QuoteArgument(item), QuoteArgument(item))
@@ -198,7 +198,7 @@ Partial Public Class front
     ' ShowUpdate's "later" resets this counter.
     Public Updatecounter As Integer
 
-    ' Whether the network is up (Sett's ffmpeg update asks NetworkForm).
+    ' Whether the network is up (Sett's ffmpeg update asks the main window).
     Public Function IsOnline() As Boolean
         Return Net.NetworkInformation.NetworkInterface.GetIsNetworkAvailable()
     End Function

@@ -72,14 +72,14 @@ Public Class BrowserFormsTests
     ''' </summary>
     <Fact>
     Public Sub PointshopClosesWithTheLoginMessageWhenNotLoggedIn()
-        Dim count = down.n.axt
+        Dim count = down.FrontState.AccountCount
         Try
             Using settings As New SettingsFile(), boxes As New MessageBoxCloser()
                 down.RuntimeState.m_rcode = -1
-                down.n.axt = 0
-                Dim main = Global.down.My.MyProject.Forms.d
+                down.FrontState.AccountCount = 0
+                Dim main = Global.down.My.MyProject.Forms.front
                 main.TitleLabel.Text = Global.p.bxp & "-"
-                Dim shop = Global.down.My.MyProject.Forms.ach
+                Dim shop = Global.down.My.MyProject.Forms.pointshop
 
                 GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main.TitleLabel, {EventArgs.Empty})
 
@@ -88,7 +88,7 @@ Public Class BrowserFormsTests
                 Assert.Null(shop.Browser.CoreWebView2)
             End Using
         Finally
-            down.n.axt = count
+            down.FrontState.AccountCount = count
         End Try
     End Sub
 

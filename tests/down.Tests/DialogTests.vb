@@ -70,7 +70,7 @@ Public Class DialogTests
     <Fact>
     Public Sub ClosingTheCloseNoticeEndsTheProgram()
         If InChild(NameOf(ClosingTheCloseNoticeEndsTheProgram)) Then
-            Dim notice = Global.down.My.MyProject.Forms.ResetForm
+            Dim notice = Global.down.My.MyProject.Forms.Closeinfo
             notice.Show()
             Console.WriteLine("CLOSING " & notice.GetType().Name)
             notice.Close()
@@ -164,7 +164,7 @@ Public Class DialogTests
     <Fact>
     Public Sub TheTermsShowTheServersText()
         Dim expected = New Net.WebClient With {.Encoding = Text.Encoding.UTF8}.DownloadString(RuntimeState.ServerUrl & MessageTexts.TermsFallbackPath).Trim()
-        Dim terms = Global.down.My.MyProject.Forms.k
+        Dim terms = Global.down.My.MyProject.Forms.Terms
         Assert.Empty(Answering(Sub() terms.Show()))
         Assert.Equal(expected.Replace(vbCrLf, vbLf), terms.RichTextBox2.Text.Replace(vbCrLf, vbLf))
     End Sub
@@ -211,9 +211,9 @@ Public Class DialogTests
         Dim main = MainWindow()
         main.OptionsPanel.Visible = True
         Dim pressed = 0
-        AddHandler main.A1.Click, Sub() pressed += 1
+        AddHandler main.ActionButton.Click, Sub() pressed += 1
         RuntimeState.TermsPending = 1
-        Dim terms = Global.down.My.MyProject.Forms.k
+        Dim terms = Global.down.My.MyProject.Forms.Terms
         Answering(Sub() terms.Show())
         Dim before = Now.ToString(AppConstants.DateTimeNow)
         Answering(Sub() terms.Button1.PerformClick())
@@ -228,7 +228,7 @@ Public Class DialogTests
     <Fact>
     Public Sub DecliningTheTermsEndsTheProgram()
         If InChild(NameOf(DecliningTheTermsEndsTheProgram)) Then
-            Dim terms = Global.down.My.MyProject.Forms.k
+            Dim terms = Global.down.My.MyProject.Forms.Terms
             Answering(Sub() terms.Show())
             Console.WriteLine("DECLINING " & terms.GetType().Name)
             terms.Button2.PerformClick()
@@ -266,7 +266,7 @@ Public Class DialogTests
     <Fact>
     Public Sub ThePickerBuildsARowPerItemAndWritesTheChoice()
         RuntimeState.N = PickerItems("first", "second")
-        Dim picker = Global.down.My.MyProject.Forms.j
+        Dim picker = Global.down.My.MyProject.Forms.Select_res
         Dim rows As List(Of GroupBox) = Nothing
         WhileOpen(Sub() picker.ShowDialog(),
                   Sub()
@@ -285,7 +285,7 @@ Public Class DialogTests
     <Fact>
     Public Sub ThePickerPreselectsTheLargestOptionAndClosingItLeavesNoChoice()
         RuntimeState.N = PickerItems("only", "other")
-        Dim picker = Global.down.My.MyProject.Forms.j
+        Dim picker = Global.down.My.MyProject.Forms.Select_res
         Dim preselected As List(Of Object) = Nothing
         WhileOpen(Sub() picker.ShowDialog(),
                   Sub()
@@ -302,7 +302,7 @@ Public Class DialogTests
         For Each item In RuntimeState.N
             CType(item(MessageTexts.eva), Newtonsoft.Json.Linq.JArray).Add(New Newtonsoft.Json.Linq.JObject From {{MessageTexts.evb, MessageTexts.Jz2}, {MessageTexts.QA2, MessageTexts.Jz2}, {AppConstants.h1, "audio"}})
         Next
-        Dim picker = Global.down.My.MyProject.Forms.j
+        Dim picker = Global.down.My.MyProject.Forms.Select_res
         Dim failure As Exception = Nothing
         Dim chosen As List(Of Object) = Nothing
         WhileOpen(Sub() picker.ShowDialog(),
@@ -318,28 +318,28 @@ Public Class DialogTests
     <Fact>
     Public Sub TheEditedTitleLandsOnTheMainWindowsTitleLabel()
         Dim main = MainWindow()
-        main.K2.Text = "first title"
+        main.ContentTitleLabel.Text = "first title"
         Dim editor = Global.down.My.MyProject.Forms.Edittitle
-        editor.Titletext.Text = main.K2.Text
+        editor.Titletext.Text = main.ContentTitleLabel.Text
         editor.Show()
         Assert.True(editor.Visible)
         Assert.Equal("first title", editor.Titletext.Text)
         editor.Titletext.Text = "second title"
         Raise(editor.Titletext, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-        Assert.Equal("second title", main.K2.Text)
+        Assert.Equal("second title", main.ContentTitleLabel.Text)
         Assert.True(editor.IsDisposed)
     End Sub
 
     <Fact>
     Public Sub CancellingTheTitleEditKeepsTheTitle()
         Dim main = MainWindow()
-        main.K2.Text = "kept title"
+        main.ContentTitleLabel.Text = "kept title"
         Dim editor = Global.down.My.MyProject.Forms.Edittitle
-        editor.Titletext.Text = main.K2.Text
+        editor.Titletext.Text = main.ContentTitleLabel.Text
         editor.Show()
         editor.Titletext.Text = "dropped title"
         editor.Button2.PerformClick()
-        Assert.Equal("kept title", main.K2.Text)
+        Assert.Equal("kept title", main.ContentTitleLabel.Text)
         Assert.True(editor.IsDisposed)
     End Sub
 

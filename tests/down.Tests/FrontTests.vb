@@ -54,14 +54,14 @@ Public Class FrontTests
     Public Sub AddedRowPulsesAndItsButtonStops()
         Dim main = Shown()
         Try
-            Dim row = n.p
+            Dim row = FrontState.DownloadCount
             main.AddDownload(row, "title", Integer.MaxValue, "tag")
-            Assert.Equal(row + 1, n.p)
-            Assert.Equal("title", n.k(row).Text)
-            Assert.True(Eventually(Function() n.i(row).Value = 50))
+            Assert.Equal(row + 1, FrontState.DownloadCount)
+            Assert.Equal("title", FrontState.DownloadTitleLabels(row).Text)
+            Assert.True(Eventually(Function() FrontState.DownloadProgressBars(row).Value = 50))
             main.SamplePanel.Visible = True
-            n.m(row).PerformClick()
-            Assert.False(n.m(row).Enabled)
+            FrontState.DownloadButtons(row).PerformClick()
+            Assert.False(FrontState.DownloadButtons(row).Enabled)
         Finally
             main.Close()
         End Try
@@ -104,9 +104,9 @@ Public Class FrontTests
         Dim main = Shown()
         Try
             main.OptionsPanel.Visible = True
-            Answering(Sub() main.A1.PerformClick())
-            Assert.True(Global.down.My.MyProject.Forms.k.Visible)
-            Global.down.My.MyProject.Forms.k.Dispose()
+            Answering(Sub() main.ActionButton.PerformClick())
+            Assert.True(Global.down.My.MyProject.Forms.Terms.Visible)
+            Global.down.My.MyProject.Forms.Terms.Dispose()
         Finally
             main.Close()
         End Try
@@ -121,12 +121,12 @@ Public Class FrontTests
         Dim main = Shown()
         Dim running = Process.Start(New ProcessStartInfo("sleep", "30") With {.UseShellExecute = False})
         Try
-            main.AddDownload(n.p, "first", running.Id, "tag")
-            main.AddDownload(n.p, "second", running.Id, "tag")
+            main.AddDownload(FrontState.DownloadCount, "first", running.Id, "tag")
+            main.AddDownload(FrontState.DownloadCount, "second", running.Id, "tag")
             main.OptionsPanel.Visible = True
-            main.A1.Text = Hidden("RestingBtnT")
-            main.A1.PerformClick()
-            Assert.Equal(Hidden("MergeStart"), main.A1.Text)
+            main.ActionButton.Text = Hidden("RestingBtnT")
+            main.ActionButton.PerformClick()
+            Assert.Equal(Hidden("MergeStart"), main.ActionButton.Text)
         Finally
             running.Kill()
             main.Close()
@@ -134,7 +134,7 @@ Public Class FrontTests
     End Sub
 
     ''' <summary>
-    ''' A joined row's worker (through S, as AddDownload joins it) and a fetched row's worker (dirgetvoid,
+    ''' A joined row's worker (through RowWorker_DoWork, as AddDownload joins it) and a fetched row's worker (dirgetvoid,
     ''' as the fetch paths swap it in) finish their rows on the window's thread, with the cross-thread
     ''' check left on.
     ''' </summary>
@@ -144,18 +144,18 @@ Public Class FrontTests
         Dim saved = Control.CheckForIllegalCrossThreadCalls
         Control.CheckForIllegalCrossThreadCalls = True
         Try
-            Dim joined = n.p
+            Dim joined = FrontState.DownloadCount
             main.AddDownload(joined, "joined", -1, "tag")
             Dim settings As New Newtonsoft.Json.Linq.JObject From {{p.tW, New Newtonsoft.Json.Linq.JObject From {{p.uW, False}}}}
-            n.o(joined).RunWorkerAsync(New aaq With {.apz = "joined", .aqa = joined, .aqb = settings, .aqe = "0", .aqf = 0})
-            Dim fetched = n.p
+            FrontState.DownloadWorkers(joined).RunWorkerAsync(New DownloadJob With {.ItemKey = "joined", .RowIndex = joined, .Settings = settings, .SlotOrTag = "0", .PartCount = 0})
+            Dim fetched = FrontState.DownloadCount
             main.AddDownload(fetched, "fetched", Integer.MaxValue, "tag")
             Dim doWork = GetType(ComponentModel.BackgroundWorker).GetEvent("DoWork")
-            doWork.RemoveEventHandler(n.o(fetched), [Delegate].CreateDelegate(GetType(ComponentModel.DoWorkEventHandler), main, "S"))
-            doWork.AddEventHandler(n.o(fetched), [Delegate].CreateDelegate(GetType(ComponentModel.DoWorkEventHandler), main, "dirgetvoid"))
-            n.o(fetched).RunWorkerAsync(New aaq With {.apz = "fetched", .aqa = fetched})
-            Assert.True(Eventually(Function() n.l(joined).Text = p.UW AndAlso n.i(joined).Value = n.i(joined).Maximum))
-            Assert.True(Eventually(Function() n.i(fetched).Value = n.i(fetched).Maximum))
+            doWork.RemoveEventHandler(FrontState.DownloadWorkers(fetched), [Delegate].CreateDelegate(GetType(ComponentModel.DoWorkEventHandler), main, "RowWorker_DoWork"))
+            doWork.AddEventHandler(FrontState.DownloadWorkers(fetched), [Delegate].CreateDelegate(GetType(ComponentModel.DoWorkEventHandler), main, "dirgetvoid"))
+            FrontState.DownloadWorkers(fetched).RunWorkerAsync(New DownloadJob With {.ItemKey = "fetched", .RowIndex = fetched})
+            Assert.True(Eventually(Function() FrontState.DownloadStateLabels(joined).Text = p.UW AndAlso FrontState.DownloadProgressBars(joined).Value = FrontState.DownloadProgressBars(joined).Maximum))
+            Assert.True(Eventually(Function() FrontState.DownloadProgressBars(fetched).Value = FrontState.DownloadProgressBars(fetched).Maximum))
             Assert.True(Control.CheckForIllegalCrossThreadCalls)
         Finally
             Control.CheckForIllegalCrossThreadCalls = saved

@@ -133,7 +133,7 @@ Public Class ServicesTests
     Public Sub CheckDownloadStatusQueuesTheEntryWhenThePageFails()
         ' The main window, which takes the entry, exists first: making a window puts the window
         ' system's own context in place.
-        Assert.NotNull(Global.down.My.MyProject.Forms.d)
+        Assert.NotNull(Global.down.My.MyProject.Forms.front)
         Dim context As New CatchingContext()
         Dim saved = Threading.SynchronizationContext.Current
         Threading.SynchronizationContext.SetSynchronizationContext(context)
@@ -160,9 +160,9 @@ Public Class ServicesTests
 
     <Fact>
     Public Sub DownloadPlaylistFromTextAddsARow()
-        Dim rows = n.p
+        Dim rows = FrontState.DownloadCount
         Dim folder = Scratch("playlist")
         Answering(Sub() DownloadService.DownloadPlaylist("http://127.0.0.1:9/none", folder, False, "no segments"))
-        Assert.Equal(rows + 1, n.p)
+        Assert.Equal(rows + 1, FrontState.DownloadCount)
     End Sub
 End Class

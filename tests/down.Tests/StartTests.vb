@@ -19,7 +19,7 @@ Public Class StartTests
             Dim shown = main.Controls.Cast(Of Control).Where(Function(c) c.Visible).ToList()
             Assert.Contains(CType(main, down.front).TopPanel, shown)
             Assert.Contains(CType(main, down.front).SideMenuPanel, shown)
-            Assert.True(CType(main, down.front).A1.Parent Is CType(main, down.front).ProgressPanel)
+            Assert.True(CType(main, down.front).ActionButton.Parent Is CType(main, down.front).ProgressPanel)
             Assert.True(CType(main, down.front).TitleLabel.Visible)
         Finally
             main.Close()
