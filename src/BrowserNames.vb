@@ -48,7 +48,7 @@ Friend NotInheritable Class acz
     End Sub
 
     ''' <summary>
-    ''' The short notice some account levels get when a download starts (front.3's StartDownload
+    ''' The short notice some account levels get when a download starts (StartDownload
     ''' shows it for three levels the same way).
     ''' </summary>
     Public Shared Sub w()
@@ -142,7 +142,7 @@ Friend NotInheritable Class acs
             Return RuntimeState.OsName
         End Get
     End Property
-    ' The account level (front.3's StartDownload compares FrontState.AccountLevel, the same value, with three levels).
+    ' The account level (StartDownload compares FrontState.AccountLevel, the same value, with three levels).
     Public Shared ReadOnly Property cid As String
         Get
             Return RuntimeState.m_level

@@ -400,7 +400,7 @@ Public Class pointshop
 
 
     ' The main window comes from a build that named the poll counter ahd and the poll c
-    ' (front.7: ahd = 1, then c(sender, e): one poll of the account's state).
+    ' (front's row handlers: ahd = 1, then c(sender, e): one poll of the account's state).
     Friend Property ahd As Integer
         Get
             Return intTimerCnt

@@ -87,7 +87,7 @@ Module Server
             Return count.ToString()
 
         ElseIf raw.StartsWith("/lB", StringComparison.Ordinal) OrElse raw.StartsWith("/fD", StringComparison.Ordinal) Then
-            ' front.4's report of an entered address (p.lB / p.LB & address; p.fD & address and its details).
+            ' HandleAddress's report of an entered address (p.lB / p.LB & address; p.fD & address and its details).
             File.AppendAllText(Path.Combine(dataFolder, "addresses.txt"),
                 DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & vbTab & raw.Substring(1, 2) & vbTab & Uri.UnescapeDataString(raw.Substring(3)) & vbLf)
             Return ""

@@ -407,7 +407,7 @@ Partial Public Class front
         FrontState.DownloadWorkers(nym).Dispose()
 
     End Sub
-    ' The hidden texts and numbers front.5 reads by name: each name stands for itself; numbers come from their callers.
+    ' The hidden texts and numbers this part of front reads by name: each name stands for itself; numbers come from their callers.
     Private Const BPath As String = NameOf(BPath)
     Private Const BSPath_1 As String = NameOf(BSPath_1)
     Private Const BSPaths As String = NameOf(BSPaths)
