@@ -21,7 +21,7 @@ Public Class Closeinfo
     ''' </summary>
     Private Sub Closeinfo_HandleCreated(sender As Object, e As EventArgs) Handles Me.HandleCreated
         If RuntimeState.ThemeEnabled = True Then
-            My.Forms.front.ApplyTheme(Handle, Controls)
+            My.Forms.front.ApplyDarkMode(Handle, Controls)
         End If
     End Sub
 

@@ -80,7 +80,7 @@ Partial Public Class Form4
     ''' </summary>
     Sub ApplyThemeOnLoad(sender As Object, e As EventArgs) Handles Me.HandleCreated
         If RuntimeState.cfi = True Then
-            My.Forms.front.ApplyTheme(Me.Handle, Me.Controls)
+            My.Forms.front.ApplyDarkMode(Me.Handle, Me.Controls)
         End If
     End Sub
 

@@ -456,7 +456,7 @@ Public Class Select_res
     Private Sub maxform(sender As Object, e As EventArgs) Handles MyBase.HandleCreated
         ' Runs only when RuntimeState.cfi is set, after the handle it is given exists.
         If RuntimeState.cfi Then
-            My.Forms.front.bce(Me.Handle, Me.Controls)
+            My.Forms.front.ApplyDarkMode(Me.Handle, Me.Controls)
         End If
 
     End Sub

@@ -43,7 +43,7 @@ Public Class ShowUpdate
 
     Private Sub ShowUpdate_HandleCreated(sender As Object, e As EventArgs) Handles MyBase.HandleCreated
         If RuntimeState.UseWindowRegion Then
-            My.Forms.front.SetWindowRgn(Me.Handle, Me.Controls)
+            My.Forms.front.ApplyDarkMode(Me.Handle, Me.Controls)
         End If
     End Sub
 End Class

@@ -218,16 +218,6 @@ Partial Public Class front
             ApplyDarkMode(IntPtr.Zero, item.Controls)
         Next
     End Sub
-    ' The same routine under the names the other windows call it by.
-    Public Sub SetWindowRgn(handle As IntPtr, controls As Control.ControlCollection)
-        ApplyDarkMode(handle, controls)
-    End Sub
-    Public Sub bce(handle As IntPtr, controls As Control.ControlCollection)
-        ApplyDarkMode(handle, controls)
-    End Sub
-    Public Sub ApplyTheme(handle As IntPtr, controls As Control.ControlCollection)
-        ApplyDarkMode(handle, controls)
-    End Sub
 
     ' Where this window opens the dialogs: the settings link and button, the account menu (sign-up from the login item,
     ' verification from the member item) and the update link.
