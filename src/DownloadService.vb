@@ -284,7 +284,7 @@ Partial Module DownloadService
                     If driver.Name = drvLetter Then
                         ' Either limit shows the warning. For example, 50 GB free of 1000 GB gives
                         ' a ratio of 0.05.
-                        If driver.AvailableFreeSpace <= MessageTexts.AL2 OrElse CDbl(driver.AvailableFreeSpace / driver.TotalSize) <= MessageTexts.BL2 Then
+                        If driver.AvailableFreeSpace <= MessageTexts.AL2 OrElse driver.AvailableFreeSpace / driver.TotalSize <= MessageTexts.BL2 Then
                             My.Forms.front.HistoryNoteLabel.Visible = True
 
                         Else

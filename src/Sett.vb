@@ -134,7 +134,7 @@ Public Class Sett
 
     Private Sub VCompress_CheckedChanged(sender As Object, e As EventArgs) Handles VCompress.CheckedChanged
         If svload Then
-            settings(AppConstants.SettingKey)(AppConstants.VCompressKey) = CType(VCompress.Checked, Boolean)
+            settings(AppConstants.SettingKey)(AppConstants.VCompressKey) = VCompress.Checked
             Amergdel.Enabled = VCompress.Checked
             AppConstants.SettingLog.RecordEventAsync(MessageTexts.VCompressChanged & CStr(VCompress.Checked), False, MessageTexts.SettingTitle)
             Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
@@ -144,7 +144,7 @@ Public Class Sett
 
     Private Sub Amergdel_CheckedChanged(sender As Object, e As EventArgs) Handles Amergdel.CheckedChanged
         If svload Then
-            settings(AppConstants.SettingKey)(AppConstants.AutoMergeKey) = CType(Amergdel.Checked, Boolean)
+            settings(AppConstants.SettingKey)(AppConstants.AutoMergeKey) = Amergdel.Checked
             AppConstants.SettingLog.RecordEventAsync(MessageTexts.AutoMergeChanged & CStr(Amergdel.Checked), False, MessageTexts.SettingTitle)
             Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
 
@@ -153,7 +153,7 @@ Public Class Sett
 
     Private Sub slog_CheckedChanged(sender As Object, e As EventArgs) Handles slog.CheckedChanged
         If svload Then
-            settings(AppConstants.SettingKey)(AppConstants.SaveLogKey) = CType(slog.Checked, Boolean)
+            settings(AppConstants.SettingKey)(AppConstants.SaveLogKey) = slog.Checked
             AppConstants.SettingLog.RecordEventAsync(MessageTexts.SaveLogChanged & CStr(slog.Checked), False, MessageTexts.SettingTitle)
             Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
 
@@ -162,7 +162,7 @@ Public Class Sett
 
     Private Sub dlog_CheckedChanged(sender As Object, e As EventArgs) Handles dlog.CheckedChanged
         If svload Then
-            settings(AppConstants.SettingKey)(AppConstants.DebugLogKey) = CType(dlog.Checked, Boolean)
+            settings(AppConstants.SettingKey)(AppConstants.DebugLogKey) = dlog.Checked
             AppConstants.SettingLog.RecordEventAsync("디버그 모드가 " & CStr(dlog.Checked), False, "설정창")
             Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
 
@@ -209,7 +209,7 @@ Public Class Sett
 
     Private Sub uidownli_CheckedChanged(sender As Object, e As EventArgs) Handles uidownli.CheckedChanged
         If svload Then
-            settings(AppConstants.SettingKey)(AppConstants.ShowDownloadedKey) = CType(uidownli.Checked, Boolean)
+            settings(AppConstants.SettingKey)(AppConstants.ShowDownloadedKey) = uidownli.Checked
             AppConstants.SettingLog.RecordEventAsync(MessageTexts.ShowDownloadedChanged & CStr(uidownli.Checked), False, MessageTexts.SettingTitle)
             Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
 
@@ -218,7 +218,7 @@ Public Class Sett
 
     Private Sub uisrchtxt_CheckedChanged(sender As Object, e As EventArgs) Handles uisrchtxt.CheckedChanged
         If svload Then
-            settings(AppConstants.SettingKey)(AppConstants.SearchWordKey) = CType(uisrchtxt.Checked, Boolean)
+            settings(AppConstants.SettingKey)(AppConstants.SearchWordKey) = uisrchtxt.Checked
             AppConstants.SettingLog.RecordEventAsync(MessageTexts.SearchWordChanged & CStr(uisrchtxt.Checked), False, MessageTexts.SettingTitle)
             Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
 
@@ -227,7 +227,7 @@ Public Class Sett
 
     Private Sub UiMsg_CheckedChanged(sender As Object, e As EventArgs) Handles uimsg.CheckedChanged
         If svload Then
-            settings(AppConstants.SettingKey)(AppConstants.UiMsgKey) = CType(uimsg.Checked, Boolean)
+            settings(AppConstants.SettingKey)(AppConstants.UiMsgKey) = uimsg.Checked
             AppConstants.SettingLog.RecordEventAsync(MessageTexts.UiMsgChanged & CStr(uimsg.Checked), False, MessageTexts.SettingTitle)
             If uimsg.Checked Then
                 My.Forms.front.ToolTip1.Active = False
@@ -241,7 +241,7 @@ Public Class Sett
 
     Private Sub uinotify_CheckedChanged(sender As Object, e As EventArgs) Handles uinotify.CheckedChanged
         If svload Then
-            settings(AppConstants.SettingKey)(AppConstants.UiNotifyKey) = CType(uinotify.Checked, Boolean)
+            settings(AppConstants.SettingKey)(AppConstants.UiNotifyKey) = uinotify.Checked
             RuntimeState.ShowNotify = uinotify.Checked
             AppConstants.SettingLog.RecordEventAsync(MessageTexts.UiNotifyChanged & CStr(uinotify.Checked), False, MessageTexts.SettingTitle)
             Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
@@ -270,7 +270,7 @@ Public Class Sett
 
     Private Sub HighlightDownchk_CheckedChanged(sender As Object, e As EventArgs) Handles HighlightDownchk.CheckedChanged
         If svload Then
-            settings(AppConstants.SettingKey)(AppConstants.HighlightKey) = CType(HighlightDownchk.Checked, Boolean)
+            settings(AppConstants.SettingKey)(AppConstants.HighlightKey) = HighlightDownchk.Checked
             RuntimeState.HighlightDownloaded = HighlightDownchk.Checked
             If RuntimeState.HighlightDownloaded Then
                 Try
@@ -351,7 +351,7 @@ Public Class Sett
 
     Private Sub TsNo_CheckedChanged(sender As Object, e As EventArgs) Handles TsNo.CheckedChanged
         If svload Then
-            settings(AppConstants.SettingKey)(AppConstants.TsNoKey) = CType(TsNo.Checked, Boolean)
+            settings(AppConstants.SettingKey)(AppConstants.TsNoKey) = TsNo.Checked
             If Not TsNo.Checked Then
                 MsgBox(MessageTexts.TsNoNotice, MsgBoxStyle.Information, MessageTexts.TsNoTitle)
             End If
@@ -563,14 +563,14 @@ Public Class Sett
 
     Private Sub Twitch_proxy_live_CheckedChanged(sender As Object, e As EventArgs) Handles Twitch_proxy_live.CheckedChanged
         If svload Then
-            settings(AppConstants.SettingKey)(AppConstants.ProxyLiveKey) = CType(Twitch_proxy_live.Checked, Boolean)
+            settings(AppConstants.SettingKey)(AppConstants.ProxyLiveKey) = Twitch_proxy_live.Checked
             Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
         End If
     End Sub
 
     Private Sub UiNetwork_CheckedChanged(sender As Object, e As EventArgs) Handles UiNetwork.CheckedChanged
         If svload Then
-            settings(AppConstants.SettingKey)(AppConstants.UiNetworkKey) = CType(UiNetwork.Checked, Boolean)
+            settings(AppConstants.SettingKey)(AppConstants.UiNetworkKey) = UiNetwork.Checked
             AppConstants.SettingLog.RecordEventAsync(MessageTexts.UiNetworkChanged & CStr(UiNetwork.Checked), False, MessageTexts.SettingTitle)
             If UiNetwork.Checked Then
                 RuntimeState.DetectLinks = True
@@ -585,7 +585,7 @@ Public Class Sett
 
     Private Sub FFmpeg_fullLog_CheckedChanged(sender As Object, e As EventArgs) Handles FFmpeg_fullLog.CheckedChanged
         If svload Then
-            settings(AppConstants.SettingKey)(AppConstants.FullLogKey) = CType(FFmpeg_fullLog.Checked, Boolean)
+            settings(AppConstants.SettingKey)(AppConstants.FullLogKey) = FFmpeg_fullLog.Checked
             Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
 
         End If
@@ -593,7 +593,7 @@ Public Class Sett
 
     Private Sub FFmpeg_segments_CheckedChanged(sender As Object, e As EventArgs) Handles FFmpeg_segments.CheckedChanged
         If svload Then
-            settings(AppConstants.SettingKey)(AppConstants.SegmentsKey) = CType(FFmpeg_segments.Checked, Boolean)
+            settings(AppConstants.SettingKey)(AppConstants.SegmentsKey) = FFmpeg_segments.Checked
             Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
 
         End If

@@ -129,7 +129,7 @@ Partial Public Class front
                 Dim i2 As Byte
                 For i2 = 0 To CByte(procCount - 1)
 
-                    NtQueryInformationProcess(Process.GetProcessesByName(p.cdb)(i2).Handle, CUInt(0), pbi, CInt(pbi.Size()), returnLength)
+                    NtQueryInformationProcess(Process.GetProcessesByName(p.cdb)(i2).Handle, CUInt(0), pbi, pbi.Size(), returnLength)
 
                     If pbi.InheritedFromUniqueProcessId.ToString = topProcess1.Id Then
                         Dim rv = Process.GetProcesses()

@@ -131,7 +131,7 @@ Partial Public Class front
                     ' InheritedFromUniqueProcessId is the parent PID. The code tracks the engine's
                     ' child process rather than the engine itself, and ProcessInput later stops
                     ' that child by PID.
-                    NtQueryInformationProcess(Process.GetProcessesByName(p.By)(processIndex).Handle, 0, info, CInt(info.Size()), returnLength)
+                    NtQueryInformationProcess(Process.GetProcessesByName(p.By)(processIndex).Handle, 0, info, info.Size(), returnLength)
                     If info.InheritedFromUniqueProcessId.ToString = engine.Id Then
                         Dim isNew As Boolean = True
                         ' This skips PIDs already held in downloadIds, so the same child is never

@@ -30,7 +30,7 @@ Partial Public Class front
                         ' contain p.r01, or InStr gives 0 and Mid receives length -1 and
                         ' throws. For example, with the separator at position 6, the first 5
                         ' characters are kept.
-                        Dim tmpFiletype As String = Mid(CStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text)), 1, InStr(CStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text)), p.r01, CompareMethod.Binary) - 1)
+                        Dim tmpFiletype As String = Mid(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), 1, InStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), p.r01, CompareMethod.Binary) - 1)
                         ' The setting either appends a fixed suffix or picks one from a list
                         ' by index. That index must be within the list's Items range.
                         If CDbl(objJson.SelectToken(p.s01).SelectToken(p.t01).ToString) = p.u01 Then
@@ -72,7 +72,7 @@ Partial Public Class front
                     Console.WriteLine(p.P01)
                     Dim objJson As JObject = JObject.Parse(File.ReadAllText(Application.StartupPath & p.Q01))
                     Dim tmpFilename As String
-                    Dim tmpFiletype As String = Mid(CStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text)), 1, InStr(CStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text)), p.R01, CompareMethod.Binary) - 1)
+                    Dim tmpFiletype As String = Mid(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), 1, InStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), p.R01, CompareMethod.Binary) - 1)
                     If CDbl(objJson.SelectToken(p.S01).SelectToken(p.T01).ToString) = p.U01 Then
                         tmpFilename = FrontState.DownloadTitleLabels(index).Text & p.V01
                     Else
@@ -197,7 +197,7 @@ Partial Public Class front
             If InStr(FrontState.DownloadAddressLabels(index).Text, p.w11, CompareMethod.Binary) <> 0 Then
                 Dim objJson As JObject = JObject.Parse(File.ReadAllText(Application.StartupPath & p.x11))
                 Dim OldName As String = FrontState.DownloadTitleLabels(index).Text
-                Dim tmpFiletype As String = Mid(CStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text)), 1, InStr(CStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text)), p.y11, CompareMethod.Binary) - 1)
+                Dim tmpFiletype As String = Mid(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), 1, InStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), p.y11, CompareMethod.Binary) - 1)
                 Dim tmpFilename As String
                 If CDbl(objJson.SelectToken(p.z11).SelectToken(p.A11).ToString) = p.B11 Then
                     tmpFilename = OldName & p.C11
