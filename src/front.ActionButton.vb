@@ -176,10 +176,10 @@ Partial Public Class front
                 hi.ItemKey = nso
                 hi.RowIndex = ccr
                 Try
-                    ' S is removed first, so only dirgetvoid runs on this worker. Failures are
+                    ' RowWorker_DoWork is removed first, so only DirGetWorker_DoWork runs on this worker. Failures are
                     ' swallowed so that the layout updates below still run.
                     RemoveHandler FrontState.DownloadWorkers(ccr).DoWork, AddressOf RowWorker_DoWork
-                    AddHandler FrontState.DownloadWorkers(ccr).DoWork, AddressOf dirgetvoid
+                    AddHandler FrontState.DownloadWorkers(ccr).DoWork, AddressOf DirGetWorker_DoWork
                     FrontState.DownloadWorkers(ccr).RunWorkerAsync(hi)
                 Catch ex As Exception
 
@@ -376,7 +376,7 @@ Partial Public Class front
         End If
     End Sub
 
-    Private Sub dirgetvoid(ByVal aa As Object, ByVal ab As DoWorkEventArgs)
+    Private Sub DirGetWorker_DoWork(ByVal aa As Object, ByVal ab As DoWorkEventArgs)
         Dim hi As DownloadJob = CType(ab.Argument, DownloadJob)
 
         Dim kmax As String = hi.ItemKey

@@ -370,7 +370,7 @@ Partial Public Class front
         Return hour.ToString(p.pz) & p.qz & min.ToString(p.rz) & p.sz & sec.ToString(p.tz)
     End Function
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub front_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ShowRandomHint()
         ' downloadIds starts as a one-element array holding 0, so the For Each loops over it never
         ' see Nothing.
@@ -403,7 +403,7 @@ Partial Public Class front
     ''' ArrangeLayout runs first because ArrangePanels reads the form size after the outer controls
     ''' are placed.
     ''' </summary>
-    Private Sub Form1_ClientSizeChanged(sender As Object, e As EventArgs) Handles Me.ClientSizeChanged
+    Private Sub front_ClientSizeChanged(sender As Object, e As EventArgs) Handles Me.ClientSizeChanged
         ArrangeLayout()
         ArrangePanels()
     End Sub
@@ -460,11 +460,11 @@ Partial Public Class front
             ListPanel.Height = Me.Height - ListPanel.Top - p.Yz
         End If
     End Sub
-    Private Sub Label75_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub InfoTextBox_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If InfoTextBox.Text = p.bmq Then ShowRandomHint()
     End Sub
 
-    Private Sub Label75_MouseLeave(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub InfoTextBox_MouseLeave(ByVal sender As Object, ByVal e As EventArgs)
         For Each element In addressHints
             ' Only text equal to one of the hints is replaced, so anything the user typed is kept.
             If InfoTextBox.Text = element Then
@@ -482,21 +482,21 @@ Partial Public Class front
         InfoTextBox.ForeColor = Color.DarkGray
     End Sub
 
-    Private Sub PictureBox3_MouseClick(sender As Object, e As EventArgs)
+    Private Sub MenuPictureBox_MouseClick(sender As Object, e As EventArgs)
         MenuPictureBox.Focus()
         MainContextMenu.Show(MousePosition.X, MousePosition.Y)
     End Sub
 
-    Private Sub PictureBox2_MouseClick(sender As Object, e As EventArgs)
+    Private Sub TitleLabel_MouseClick(sender As Object, e As EventArgs)
         TitleLabel.Focus()
         MainContextMenu.Show(MousePosition.X, MousePosition.Y)
     End Sub
 
-    Private Sub PictureBox4_MouseMove(sender As Object, e As MouseEventArgs)
+    Private Sub TopPanel_MouseMove(sender As Object, e As MouseEventArgs)
         Me.TopPanel.Focus()
     End Sub
 
-    Private Sub PictureBox5_MouseMove(sender As Object, e As MouseEventArgs)
+    Private Sub StatusPanel_MouseMove(sender As Object, e As MouseEventArgs)
         StatusPanel.Focus()
     End Sub
 End Class

@@ -1440,7 +1440,7 @@ Partial Public Class front
                         ' Swaps the worker's DoWork from S to P before starting it.
                         ' RemoveHandler does nothing when S was not attached.
                         RemoveHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
-                        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf dirgetvoid
+                        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf DirGetWorker_DoWork
                         ' If the worker is busy, RunWorkerAsync throws and the Catch swallows
                         ' it. By then aox has already run and the UI below still switches.
                         FrontState.DownloadWorkers(slot).RunWorkerAsync(job)
@@ -1463,7 +1463,7 @@ Partial Public Class front
                     Dim job As New DownloadJob With {.ItemKey = currentAddress, .RowIndex = slot}
                     Try
                         RemoveHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
-                        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf dirgetvoid
+                        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf DirGetWorker_DoWork
                         FrontState.DownloadWorkers(slot).RunWorkerAsync(job)
                     Catch ex As Exception
                     End Try
@@ -1483,7 +1483,7 @@ Partial Public Class front
                     Dim job As New DownloadJob With {.ItemKey = currentAddress, .RowIndex = slot}
                     Try
                         RemoveHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
-                        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf dirgetvoid
+                        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf DirGetWorker_DoWork
                         FrontState.DownloadWorkers(slot).RunWorkerAsync(job)
                     Catch ex As Exception
                     End Try
@@ -1504,7 +1504,7 @@ Partial Public Class front
                     Dim job As New DownloadJob With {.ItemKey = currentAddress, .RowIndex = slot}
                     Try
                         RemoveHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
-                        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf dirgetvoid
+                        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf DirGetWorker_DoWork
                         FrontState.DownloadWorkers(slot).RunWorkerAsync(job)
                     Catch ex As Exception
                     End Try
@@ -1525,7 +1525,7 @@ Partial Public Class front
                     Dim job As New DownloadJob With {.ItemKey = currentAddress, .RowIndex = slot}
                     Try
                         RemoveHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
-                        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf dirgetvoid
+                        AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf DirGetWorker_DoWork
                         FrontState.DownloadWorkers(slot).RunWorkerAsync(job)
                     Catch ex As Exception
                     End Try

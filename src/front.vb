@@ -85,15 +85,15 @@ Partial Public Class front
     Public Sub New()
         InitializeComponent()
         AddHandler InfoTextBox.TextChanged, AddressOf HandleAddress
-        AddHandler InfoTextBox.MouseEnter, AddressOf Label75_MouseEnter
-        AddHandler InfoTextBox.MouseLeave, AddressOf Label75_MouseLeave
+        AddHandler InfoTextBox.MouseEnter, AddressOf InfoTextBox_MouseEnter
+        AddHandler InfoTextBox.MouseLeave, AddressOf InfoTextBox_MouseLeave
         AddHandler ActionButton.Click, AddressOf OpenExe
         AddHandler VideoLinkLabel.LinkClicked, AddressOf ShowHomePanel
         AddHandler TitleLabel.Click, AddressOf OpenPointShop
-        AddHandler TitleLabel.MouseClick, AddressOf PictureBox2_MouseClick
-        AddHandler MenuPictureBox.MouseClick, AddressOf PictureBox3_MouseClick
-        AddHandler TopPanel.MouseMove, AddressOf PictureBox4_MouseMove
-        AddHandler StatusPanel.MouseMove, AddressOf PictureBox5_MouseMove
+        AddHandler TitleLabel.MouseClick, AddressOf TitleLabel_MouseClick
+        AddHandler MenuPictureBox.MouseClick, AddressOf MenuPictureBox_MouseClick
+        AddHandler TopPanel.MouseMove, AddressOf TopPanel_MouseMove
+        AddHandler StatusPanel.MouseMove, AddressOf StatusPanel_MouseMove
     End Sub
 
     ''' <summary>

@@ -134,7 +134,7 @@ Public Class FrontTests
     End Sub
 
     ''' <summary>
-    ''' A joined row's worker (through RowWorker_DoWork, as AddDownload joins it) and a fetched row's worker (dirgetvoid,
+    ''' A joined row's worker (through RowWorker_DoWork, as AddDownload joins it) and a fetched row's worker (DirGetWorker_DoWork,
     ''' as the fetch paths swap it in) finish their rows on the window's thread, with the cross-thread
     ''' check left on.
     ''' </summary>
@@ -152,7 +152,7 @@ Public Class FrontTests
             main.AddDownload(fetched, "fetched", Integer.MaxValue, "tag")
             Dim doWork = GetType(ComponentModel.BackgroundWorker).GetEvent("DoWork")
             doWork.RemoveEventHandler(FrontState.DownloadWorkers(fetched), [Delegate].CreateDelegate(GetType(ComponentModel.DoWorkEventHandler), main, "RowWorker_DoWork"))
-            doWork.AddEventHandler(FrontState.DownloadWorkers(fetched), [Delegate].CreateDelegate(GetType(ComponentModel.DoWorkEventHandler), main, "dirgetvoid"))
+            doWork.AddEventHandler(FrontState.DownloadWorkers(fetched), [Delegate].CreateDelegate(GetType(ComponentModel.DoWorkEventHandler), main, "DirGetWorker_DoWork"))
             FrontState.DownloadWorkers(fetched).RunWorkerAsync(New DownloadJob With {.ItemKey = "fetched", .RowIndex = fetched})
             Assert.True(Eventually(Function() FrontState.DownloadStateLabels(joined).Text = p.UW AndAlso FrontState.DownloadProgressBars(joined).Value = FrontState.DownloadProgressBars(joined).Maximum))
             Assert.True(Eventually(Function() FrontState.DownloadProgressBars(fetched).Value = FrontState.DownloadProgressBars(fetched).Maximum))
