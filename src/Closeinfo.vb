@@ -20,7 +20,7 @@ Public Class Closeinfo
     ''' Runs again whenever the handle is recreated.
     ''' </summary>
     Private Sub Closeinfo_HandleCreated(sender As Object, e As EventArgs) Handles Me.HandleCreated
-        If RuntimeState.ThemeEnabled = True Then
+        If RuntimeState.DarkMode = True Then
             My.Forms.front.ApplyDarkMode(Handle, Controls)
         End If
     End Sub

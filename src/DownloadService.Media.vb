@@ -15,14 +15,14 @@ Partial Module DownloadService
             If coo <> MessageTexts.SM2 Then w3.Headers.Add(CType(MessageTexts.TM2, Net.HttpRequestHeader), coo)
             If pv <> MessageTexts.UM2 Then w3.Headers.Add(CType(MessageTexts.VM2, Net.HttpRequestHeader), pv)
 
-            If RuntimeState.B.Count > 0 Then
+            If RuntimeState.ExtraHeaders.Count > 0 Then
 
-                ' Headers from RuntimeState.B are copied by token path; an entry that fails to
+                ' Headers from RuntimeState.ExtraHeaders are copied by token path; an entry that fails to
                 ' apply is skipped.
-                Dim tk As Newtonsoft.Json.Linq.JToken = RuntimeState.B.First
-                For i = 0 To RuntimeState.B.Count - 1
+                Dim tk As Newtonsoft.Json.Linq.JToken = RuntimeState.ExtraHeaders.First
+                For i = 0 To RuntimeState.ExtraHeaders.Count - 1
                     Try
-                        w3.Headers(tk.Path) = RuntimeState.B(tk.Path).ToString
+                        w3.Headers(tk.Path) = RuntimeState.ExtraHeaders(tk.Path).ToString
                     Catch ex As Exception
 
                     End Try
@@ -87,11 +87,11 @@ Partial Module DownloadService
         Catch ex As Exception
             Return False
         End Try
-        Dim i3 As Integer = RuntimeState.cfq
+        Dim i3 As Integer = FrontState.DownloadCount
         My.Forms.front.AddDownload(i3, path, 0L, MessageTexts.fam)
         Try
             ' With no segments this is -1; any exception from setting it is ignored.
-            RuntimeState.cfk(i3).Maximum = url1s.Count - 1
+            FrontState.DownloadProgressBars(i3).Maximum = url1s.Count - 1
         Catch ex As Exception
 
         End Try
@@ -99,7 +99,7 @@ Partial Module DownloadService
 
         StartUpdate(i3, path & Now.ToString(AppConstants.y1) & MessageTexts.fan, url1s)
         Try
-            If RuntimeState.cfo(i3) IsNot Nothing Then RuntimeState.cfo(i3).Enabled = False
+            If RuntimeState.DownloadPulseTimers(i3) IsNot Nothing Then RuntimeState.DownloadPulseTimers(i3).Enabled = False
         Catch ex As Exception
 
         End Try
@@ -147,11 +147,11 @@ Partial Module DownloadService
         ' oN2 in replacedel only switches on the proxy; it is then replaced by rN2 before being
         ' sent as a header.
         If replacedel = MessageTexts.oN2 Then
-            If RuntimeState.T <> MessageTexts.pN2 Then
+            If RuntimeState.ProxyHost <> MessageTexts.pN2 Then
                 ' The proxy is used only when a host is configured, and credentials only when a
                 ' user name is set.
-                Dim wpy As New Net.WebProxy(RuntimeState.T, RuntimeState.U)
-                If RuntimeState.R <> MessageTexts.qN2 Then wpy.Credentials = New Net.NetworkCredential(RuntimeState.R, RuntimeState.S)
+                Dim wpy As New Net.WebProxy(RuntimeState.ProxyHost, RuntimeState.ProxyPort)
+                If RuntimeState.ProxyUser <> MessageTexts.qN2 Then wpy.Credentials = New Net.NetworkCredential(RuntimeState.ProxyUser, RuntimeState.ProxyPassword)
                 w3.Proxy = wpy
             End If
             replacedel = MessageTexts.rN2
@@ -159,12 +159,12 @@ Partial Module DownloadService
         If replacedel <> MessageTexts.sN2 Then w3.Headers.Add(CType(MessageTexts.tN2, Net.HttpRequestHeader), replacedel)
         If pv <> MessageTexts.uN2 Then w3.Headers.Add(CType(MessageTexts.vN2, Net.HttpRequestHeader), pv)
 
-        If RuntimeState.B.Count > 0 Then
+        If RuntimeState.ExtraHeaders.Count > 0 Then
 
-            Dim tk As Newtonsoft.Json.Linq.JToken = RuntimeState.B.First
-            For i = 0 To RuntimeState.B.Count - 1
+            Dim tk As Newtonsoft.Json.Linq.JToken = RuntimeState.ExtraHeaders.First
+            For i = 0 To RuntimeState.ExtraHeaders.Count - 1
                 Try
-                    w3.Headers(tk.Path) = RuntimeState.B(tk.Path).ToString
+                    w3.Headers(tk.Path) = RuntimeState.ExtraHeaders(tk.Path).ToString
                 Catch ex As Exception
 
                 End Try
@@ -306,7 +306,7 @@ Partial Module DownloadService
 
                                 Dim msize As Double = MessageTexts.fas
                                 Try
-                                    ' Clearing drops the custom, pv and RuntimeState.B headers for
+                                    ' Clearing drops the custom, pv and RuntimeState.ExtraHeaders headers for
                                     ' this and every later request on w3; the proxy is not a
                                     ' header and stays set.
                                     w3.Headers.Clear()
@@ -388,9 +388,9 @@ Partial Module DownloadService
         Dim chkb1 As New ArrayList
         ' The proxy applies only when type contains oO2.
         If InStr(type, MessageTexts.oO2) > 0 Then
-            If RuntimeState.T <> MessageTexts.pO2 Then
-                Dim wpy As New Net.WebProxy(RuntimeState.T, RuntimeState.U)
-                If RuntimeState.R <> MessageTexts.qO2 Then wpy.Credentials = New Net.NetworkCredential(RuntimeState.R, RuntimeState.S)
+            If RuntimeState.ProxyHost <> MessageTexts.pO2 Then
+                Dim wpy As New Net.WebProxy(RuntimeState.ProxyHost, RuntimeState.ProxyPort)
+                If RuntimeState.ProxyUser <> MessageTexts.qO2 Then wpy.Credentials = New Net.NetworkCredential(RuntimeState.ProxyUser, RuntimeState.ProxyPassword)
                 wc.Proxy = wpy
             End If
         End If
@@ -406,7 +406,7 @@ Partial Module DownloadService
         End Try
         If InStr(flv1, MessageTexts.vO2) Then
             RecordEventAsync(AppConstants.cdk, MessageTexts.wO2, False, MessageTexts.xO2)
-            If RuntimeState.cfc > 1 Then
+            If RuntimeState.FailureReportLevel > 1 Then
                 StartFailureReport(name, url, type, flv, flv1, chks, cook, ref, exts)
             Else
                 MsgBox(MessageTexts.yO2, CType(MessageTexts.zO2, MsgBoxStyle), MessageTexts.AO2)

@@ -263,8 +263,8 @@ Partial Module DownloadService
         Catch ex As Exception
         End Try
         Try
-            RuntimeState.cfa = MessageTexts.yL2
-            RuntimeState.cfb = MessageTexts.zL2
+            RuntimeState.ExitMarker1 = MessageTexts.yL2
+            RuntimeState.ExitMarker2 = MessageTexts.zL2
         Catch ex As Exception
         End Try
 
@@ -336,11 +336,11 @@ Partial Module DownloadService
         If userAgent_in = MessageTexts.JL2 Then
             userAgent_in = MessageTexts.KL2
 
-            If RuntimeState.T <> MessageTexts.LL2 Then
-                Dim wp As New System.Net.WebProxy(RuntimeState.T, RuntimeState.U)
-                If RuntimeState.R <> MessageTexts.ML2 Then
-                    wp.Credentials = New NetworkCredential(RuntimeState.R,
-                                                   RuntimeState.S)
+            If RuntimeState.ProxyHost <> MessageTexts.LL2 Then
+                Dim wp As New System.Net.WebProxy(RuntimeState.ProxyHost, RuntimeState.ProxyPort)
+                If RuntimeState.ProxyUser <> MessageTexts.ML2 Then
+                    wp.Credentials = New NetworkCredential(RuntimeState.ProxyUser,
+                                                   RuntimeState.ProxyPassword)
 
                 End If
                 webClient.Proxy = wp
@@ -357,14 +357,14 @@ Partial Module DownloadService
         End If
 
         '' GET 헤더추가
-        If RuntimeState.B.Count > 0 Then
-            Dim tmpPro_ As JToken = RuntimeState.B.First
+        If RuntimeState.ExtraHeaders.Count > 0 Then
+            Dim tmpPro_ As JToken = RuntimeState.ExtraHeaders.First
 
             ' Headers are copied in order by walking Next from the first child. Count limits how
             ' far the walk goes.
-            For _Ai As Object = 0 To RuntimeState.B.Count - 1
+            For _Ai As Object = 0 To RuntimeState.ExtraHeaders.Count - 1
                 Try
-                    webClient.Headers(tmpPro_.Path) = RuntimeState.B(tmpPro_.Path).ToString
+                    webClient.Headers(tmpPro_.Path) = RuntimeState.ExtraHeaders(tmpPro_.Path).ToString
 
                 Catch ex As Exception
                 End Try
@@ -718,7 +718,7 @@ Partial Module DownloadService
                         For index = 0 To segmentUrls.Count - 1
                             Dim data = client.DownloadData(CStr(segmentUrls(index)))
                             output.Write(data, 0, data.Length)
-                            Dim bar = RuntimeState.cfk(slot), done = index
+                            Dim bar = FrontState.DownloadProgressBars(slot), done = index
                             bar.BeginInvoke(Sub() bar.Value = Math.Min(done, bar.Maximum))
                         Next
                     End Using

@@ -93,7 +93,7 @@ Module FileUtils
                     MsgBox(MessageTexts.so2)
                 End If
             ElseIf ex.HResult = MessageTexts.to2 Then
-                RuntimeState.h1 = True
+                RuntimeState.FatalIoError = True
                 DownloadService.RecordEventAsync(methodName, MessageTexts.uo2, False, MessageTexts.vo2)
                 MsgBox(MessageTexts.wo2, MessageTexts.xo2, MessageTexts.yo2)
                 DownloadService.ForceExit(My.Forms.front)
@@ -271,7 +271,7 @@ Module FileUtils
             ' A match here ends the process whatever showMessage says. The pq2 branch below does
             ' the same.
             If ex.HResult = MessageTexts.Yp2 Then
-                RuntimeState.h1 = True
+                RuntimeState.FatalIoError = True
                 DownloadService.RecordEventAsync(methodName, MessageTexts.Zp2, False, MessageTexts.eri)
                 MsgBox(MessageTexts.erj, MessageTexts.erk, MessageTexts.erl)
                 DownloadService.ForceExit(My.Forms.front)

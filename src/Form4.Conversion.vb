@@ -79,13 +79,13 @@ Partial Public Class Form4
     ''' Theme painting needs the window handle, so it runs once the handle exists.
     ''' </summary>
     Sub ApplyThemeOnLoad(sender As Object, e As EventArgs) Handles Me.HandleCreated
-        If RuntimeState.cfi = True Then
+        If RuntimeState.DarkMode = True Then
             My.Forms.front.ApplyDarkMode(Me.Handle, Me.Controls)
         End If
     End Sub
 
     Private Sub StyleDarkGridCell(sender As Object, e As DataGridViewCellFormattingEventArgs)
-        If RuntimeState.cfi = True Then
+        If RuntimeState.DarkMode = True Then
             e.CellStyle.ForeColor = Color.White ''セルの文字色を設定
             e.CellStyle.SelectionBackColor = Color.LightBlue ''選択時セルの背景色を設定
             e.CellStyle.SelectionForeColor = Color.Black ''選択時セルの文字色を設定

@@ -53,18 +53,18 @@ Public Class HeadlessEdge2
         Dim Module_no As Integer = 0
         Try
             If Not cookie_domain = r2.xz2 Then
-                acz.cjv(W1.d, r2.yz2, False, r2.zz2)
+                DownloadService.RecordEventAsync(W1.d, r2.yz2, False, r2.zz2)
             End If
             Module_no = 1
             Dim hnd As New IntPtr(CInt(r2.Az2))
             Module_no = 2
             Dim wv2option As New CoreWebView2EnvironmentOptions
-            Dim Ah As JObject = R1.cfm()
+            Dim Ah As JObject = FileUtils.LoadConfig()
             Module_no = 3
 
             wv2option.AdditionalBrowserArguments = String.Format(r2.Bz2, wv2option.AdditionalBrowserArguments)
 
-            If acs.Y Then
+            If RuntimeState.m_huidisk Then
                 wv2option.AdditionalBrowserArguments = String.Format(r2.Cz2, wv2option.AdditionalBrowserArguments)
             End If
 
@@ -91,8 +91,8 @@ Public Class HeadlessEdge2
                 If extract_name = W1.chm Then
                     Try
                         Dim sid As String = curr_url.Split(CChar(W1.W))(3)
-                        acz.B(sid, 0)
-                        acz.cjv(W1.i, String.Format(r2.Iz2, sid), False, r2.Jz2)
+                        DownloadService.RunAfterDelay(sid, 0)
+                        DownloadService.RecordEventAsync(W1.i, String.Format(r2.Iz2, sid), False, r2.Jz2)
                     Catch ex2 As Exception
                     End Try
                     Me.Close()
@@ -102,7 +102,7 @@ Public Class HeadlessEdge2
                 If ex.HResult = r2.Kz2 OrElse ex.HResult = r2.Lz2 Then
                     timeout_count = r2.Mz2
                 ElseIf ex.HResult = r2.Nz2 Then
-                    acz.cjv(W1.d, r2.Oz2, False, r2.Pz2)
+                    DownloadService.RecordEventAsync(W1.d, r2.Oz2, False, r2.Pz2)
                     Me.Close()
                     Return False
                 End If
@@ -122,7 +122,7 @@ Public Class HeadlessEdge2
                     If ex.HResult = r2.Rz2 OrElse ex.HResult = r2.Sz2 Then
                         timeout_count = r2.Tz2
                     ElseIf ex.HResult = r2.Uz2 Then
-                        acz.cjv(W1.d, r2.Vz2, False, r2.Wz2)
+                        DownloadService.RecordEventAsync(W1.d, r2.Vz2, False, r2.Wz2)
                         Me.Close()
                         Return False
                     End If
@@ -139,13 +139,13 @@ Public Class HeadlessEdge2
                     need_wait = False
                     browser_try_no = 4
                 Catch ex As Exception
-                    acz.cjv(W1.d, String.Format(r2.exr, initPath, data_path), False, r2.exs)
+                    DownloadService.RecordEventAsync(W1.d, String.Format(r2.exr, initPath, data_path), False, r2.exs)
                     If ex.HResult = r2.ext Then
                         ShowMessage(r2.exu, MsgBoxStyle.OkOnly)
                         Me.Close()
                         Return False
                     ElseIf ex.HResult = r2.exv Then
-                        acz.cjv(W1.d, r2.exw, False, r2.exx)
+                        DownloadService.RecordEventAsync(W1.d, r2.exw, False, r2.exx)
                         Me.Close()
                         Return False
                     End If
@@ -165,7 +165,7 @@ Public Class HeadlessEdge2
                     need_wait = False
                 Catch ex As Exception
                     If Not extract_name = W1.chm Then
-                        acz.cjv(W1.d, String.Format(r2.cA2, browser_try_no, curr_url, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None), r2.dA2), False, r2.eA2)
+                        DownloadService.RecordEventAsync(W1.d, String.Format(r2.cA2, browser_try_no, curr_url, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None), r2.dA2), False, r2.eA2)
                         If Not (ex.HResult = r2.fA2 OrElse ex.HResult = r2.gA2) Then
                             If browser_try_no = 8 Then
                                 If actDelete Then
@@ -174,19 +174,19 @@ Public Class HeadlessEdge2
                                 Return False
                             ElseIf browser_try_no = 7 Then
                                 If InStr(ex.Message, r2.iA2, CompareMethod.Binary) <> 0 Then
-                                    acz.k(r2.jA2)
+                                    DownloadService.OpenLink(r2.jA2)
                                     If actDelete Then
                                         ShowMessage(r2.kA2, MsgBoxStyle.OkOnly)
                                     End If
                                 Else
-                                    acz.cjv(W1.d, r2.lA2, True, String.Format(r2.mA2, curr_url, r2.nA2, extract_name, r2.oA2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None), r2.pA2, browser_try_no))
+                                    DownloadService.RecordEventAsync(W1.d, r2.lA2, True, String.Format(r2.mA2, curr_url, r2.nA2, extract_name, r2.oA2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None), r2.pA2, browser_try_no))
                                     If actDelete Then
                                         ShowMessage(r2.qA2, MsgBoxStyle.OkOnly)
                                     End If
                                 End If
                                 Return False
                             Else
-                                acz.cjv(W1.d, r2.rA2, True, String.Format(r2.sA2, browser_try_no, curr_url, r2.tA2, extract_name, r2.uA2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None), r2.vA2, browser_try_no))
+                                DownloadService.RecordEventAsync(W1.d, r2.rA2, True, String.Format(r2.sA2, browser_try_no, curr_url, r2.tA2, extract_name, r2.uA2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None), r2.vA2, browser_try_no))
                             End If
                         End If
                     End If
@@ -203,15 +203,15 @@ Public Class HeadlessEdge2
             End Try
 
             If Not cookie_domain = r2.xA2 Then
-                acs.E = True
-                acz.cjv(W1.d, r2.yA2, False, r2.zA2)
+                CaptureState.ScriptRan = True
+                DownloadService.RecordEventAsync(W1.d, r2.yA2, False, r2.zA2)
             End If
 
             Module_no = 6
             Try
                 path_To_down_folder = Ah(W1.E)(W1.M).ToString()
             Catch ex As Exception
-                acz.cjv(W1.d, String.Format(r2.AA2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.BA2)
+                DownloadService.RecordEventAsync(W1.d, String.Format(r2.AA2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.BA2)
 
                 If actDelete Then
                     ShowMessage(String.Format(r2.CA2, r2.DA2, r2.EA2), CType(r2.FA2, MsgBoxStyle), W1.b)
@@ -241,14 +241,14 @@ Public Class HeadlessEdge2
                 Try
                     AddHandler WebView21.CoreWebView2.WebResourceResponseReceived, AddressOf CoreWebView2_WebResourceResponseReceived
                 Catch ex As Exception
-                    acz.cjv(W1.d, String.Format(r2.JA2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.KA2)
+                    DownloadService.RecordEventAsync(W1.d, String.Format(r2.JA2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.KA2)
                 End Try
 
                 Module_no = r2.LA2
                 Try
                     AddHandler WebView21.CoreWebView2.FrameCreated, AddressOf CoreWebView2_FrameCreated
                 Catch ex As Exception
-                    acz.cjv(W1.d, String.Format(r2.MA2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.NA2)
+                    DownloadService.RecordEventAsync(W1.d, String.Format(r2.MA2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.NA2)
                 End Try
 
                 Module_no = r2.OA2
@@ -301,11 +301,11 @@ Public Class HeadlessEdge2
             Module_no = r2.eyd
         Catch ex As Exception
             If ex.HResult = r2.eye Then
-                acz.cjv(W1.d, String.Format(r2.eyf, Module_no, curr_url, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.eyg)
+                DownloadService.RecordEventAsync(W1.d, String.Format(r2.eyf, Module_no, curr_url, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.eyg)
                 ShowMessage(String.Format(r2.eyh, r2.eyi, r2.eyj), MsgBoxStyle.OkOnly)
             ElseIf ex.HResult = r2.aB2 OrElse ex.HResult = r2.bB2 OrElse ex.HResult = r2.cB2 Then
                 If Not cookie_domain = r2.dB2 Then
-                    acz.cjv(W1.d, String.Format(r2.eB2, Module_no, curr_url, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.fB2)
+                    DownloadService.RecordEventAsync(W1.d, String.Format(r2.eB2, Module_no, curr_url, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.fB2)
                 End If
             ElseIf ex.HResult = r2.gB2 OrElse ex.HResult = r2.hB2 OrElse ex.HResult = r2.iB2 OrElse ex.HResult = r2.jB2 OrElse ex.HResult = r2.kB2 OrElse ex.HResult = r2.lB2 OrElse ex.HResult = r2.mB2 Then
                 If rst_try_no < 3 Then
@@ -314,13 +314,13 @@ Public Class HeadlessEdge2
                     Thread.Sleep(r2.nB2)
                     InitializeAsync()
                 ElseIf Not cookie_domain = r2.oB2 Then
-                    acz.cjv(W1.d, String.Format(r2.pB2, Module_no, curr_url, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.qB2)
+                    DownloadService.RecordEventAsync(W1.d, String.Format(r2.pB2, Module_no, curr_url, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.qB2)
                 End If
             ElseIf cookie_domain = r2.rB2 Then
                 Try
                     Dim sid As String = curr_url.Split(CChar(W1.W))(3)
-                    acz.B(sid, 0)
-                    acz.cjv(W1.i, String.Format(r2.sB2, sid), False, r2.tB2)
+                    DownloadService.RunAfterDelay(sid, 0)
+                    DownloadService.RecordEventAsync(W1.i, String.Format(r2.sB2, sid), False, r2.tB2)
                 Catch ex2 As Exception
                 End Try
                 Return False
@@ -333,7 +333,7 @@ Public Class HeadlessEdge2
 
                 If browser_version = r2.vB2 Then
                     If actDelete Then
-                        acz.k(r2.wB2)
+                        DownloadService.OpenLink(r2.wB2)
                         ShowMessage(r2.xB2, MsgBoxStyle.OkOnly)
                     End If
                     Return False
@@ -341,9 +341,9 @@ Public Class HeadlessEdge2
 
                 If Not browser_version = r2.yB2 Then
                     Try
-                        If Integer.Parse(acz.g(browser_version.Split(ChrW(r2.zB2))(0), False)) < r2.AB2 AndAlso InStr(ex.Message, r2.BB2, CompareMethod.Binary) <> 0 Then
-                            acz.cjv(W1.d, r2.CB2, False, r2.DB2)
-                            acz.k(r2.EB2)
+                        If Integer.Parse(DownloadService.ShortenName(browser_version.Split(ChrW(r2.zB2))(0), False)) < r2.AB2 AndAlso InStr(ex.Message, r2.BB2, CompareMethod.Binary) <> 0 Then
+                            DownloadService.RecordEventAsync(W1.d, r2.CB2, False, r2.DB2)
+                            DownloadService.OpenLink(r2.EB2)
                             ShowMessage(r2.FB2, MsgBoxStyle.OkOnly)
                             Return False
                         End If
@@ -359,7 +359,7 @@ Public Class HeadlessEdge2
                     Return False
                 End If
 
-                acz.cjv(W1.d, r2.JB2, True, String.Format(r2.KB2, browser_version, acs.D, Module_no, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)))
+                DownloadService.RecordEventAsync(W1.d, r2.JB2, True, String.Format(r2.KB2, browser_version, RuntimeState.OsName, Module_no, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)))
             End If
         End Try
 
@@ -439,7 +439,7 @@ Public Class HeadlessEdge2
 
     Private Sub FillUserPassword(callback_str As String, exec As String, auto_login As Boolean, newwin As Boolean, dialog_dispose As Boolean, Optional target_path As String = "", Optional cred_name As String = "", Optional extra_info As String = "", Optional myUtf8 As Boolean = False)
 
-        Dim EG As JObject = R1.cfm()
+        Dim EG As JObject = FileUtils.LoadConfig()
         Dim url As String = exec
         Dim myNmVal As String = r2.uy2
         Dim normal_string As Boolean = True
@@ -459,40 +459,40 @@ Public Class HeadlessEdge2
             End Try
 
             If EG(W1.E)(W1.R).ToString() = W1.Q Then
-                acs.O = New JArray() From {acz.h(exec, r2.zy2, site_name, r2.Ay2, extra_info, False)}
+                RuntimeState.SelectionInput = New JArray() From {DownloadService.FetchMediaInfo(exec, r2.zy2, site_name, r2.Ay2, extra_info, False)}
 
-                Dim my_arr1 As JArray = acs.O
+                Dim my_arr1 As JArray = RuntimeState.SelectionInput
 
                 My.Forms.Select_res.Visible = False
                 My.Forms.Select_res.ShowDialog()
 
-                If acs.P.Count > 0 Then
+                If RuntimeState.SelectionResult.Count > 0 Then
                     If myUtf8 Then
                         Dim k As Object
                         For k = 0 To my_arr1(0)(r2.By2).Count() - 1
-                            If my_arr1(0)(r2.Cy2)(k)(W1.S).ToString() = acs.P(0)(W1.S).ToString() Then
+                            If my_arr1(0)(r2.Cy2)(k)(W1.S).ToString() = RuntimeState.SelectionResult(0)(W1.S).ToString() Then
                                 url = CStr(k)
                                 Exit For
                             End If
                         Next
                     Else
-                        url = acs.P(0)(W1.S).ToString()
+                        url = RuntimeState.SelectionResult(0)(W1.S).ToString()
                     End If
 
                     If normal_string = False Then
                         Dim Ad12 As String = r2.Dy2
-                        If acs.P(0)(W1.T).ToString() <> r2.Ey2 Then
-                            Dim ai1 As Object = acs.P(0)(W1.T).ToString().Split(ChrW(r2.Fy2))
+                        If RuntimeState.SelectionResult(0)(W1.T).ToString() <> r2.Ey2 Then
+                            Dim ai1 As Object = RuntimeState.SelectionResult(0)(W1.T).ToString().Split(ChrW(r2.Fy2))
 
-                            Dim u1 As Integer = acz.f(CStr(ai1(0)))
-                            Dim u2 As Integer = acz.f(CStr(ai1(1)))
+                            Dim u1 As Integer = DownloadService.ParseDuration(CStr(ai1(0)))
+                            Dim u2 As Integer = DownloadService.ParseDuration(CStr(ai1(1)))
 
                             Ad12 = r2.Gy2 & CStr(u1) & r2.Hy2 & CStr(u2)
                         End If
                         target_path &= Ad12
                     End If
                 Else
-                    acz.cjv(W1.chd, r2.Iy2, False, r2.Jy2)
+                    DownloadService.RecordEventAsync(W1.chd, r2.Iy2, False, r2.Jy2)
                     If actDelete Then
                         ShowMessage(W1.cgy)
                     End If
@@ -500,9 +500,9 @@ Public Class HeadlessEdge2
                 End If
 
             ElseIf EG(W1.E)(W1.R).ToString() = W1.P Then
-                url = acz.c(exec, False, r2.Ky2, r2.Ly2, True, extra_info, normal_string, myUtf8)
+                url = DownloadService.ResolveDownloadLink(exec, False, r2.Ky2, r2.Ly2, True, extra_info, normal_string, myUtf8)
             Else
-                url = acz.c(exec, True, r2.My2, r2.Ny2, True, extra_info, normal_string, myUtf8)
+                url = DownloadService.ResolveDownloadLink(exec, True, r2.My2, r2.Ny2, True, extra_info, normal_string, myUtf8)
             End If
 
             If myUtf8 Then
@@ -516,7 +516,7 @@ Public Class HeadlessEdge2
             myNmVal = r2.Qy2
         End If
 
-        If (auto_login AndAlso newwin) And dialog_dispose AndAlso InStr(callback_str, r2.Ry2, CompareMethod.Binary) <> 0 AndAlso acz.d(exec, String.Format(r2.Sy2, path_To_down_folder, callback_str), actDelete, r2.Ty2, r2.Uy2, r2.Vy2) Then
+        If (auto_login AndAlso newwin) And dialog_dispose AndAlso InStr(callback_str, r2.Ry2, CompareMethod.Binary) <> 0 AndAlso DownloadService.DownloadPlaylist(exec, String.Format(r2.Sy2, path_To_down_folder, callback_str), actDelete, r2.Ty2, r2.Uy2, r2.Vy2) Then
             If dialog_dispose Then
                 Me.Dispose()
                 Return
@@ -528,10 +528,10 @@ Public Class HeadlessEdge2
                     strc = r2.Zy2
                 End If
 
-                If acs.cid = r2.exg OrElse acs.cid = r2.exh OrElse acs.cid = r2.exi Then
+                If RuntimeState.m_level = r2.exg OrElse RuntimeState.m_level = r2.exh OrElse RuntimeState.m_level = r2.exi Then
                     strc &= r2.exj
-                    acz.cjv(W1.y1, r2.exk, False, r2.exl)
-                    acz.w()
+                    DownloadService.RecordEventAsync(W1.y1, r2.exk, False, r2.exl)
+                    CaptureSupport.ShowDownloadNotice()
                 End If
 
                 My.Forms.Front.QueueEntry(callback_str, exec, target_path, strc & myNmVal, False, r2.exm, r2.exn, r2.exo, r2.exp, r2.az2)
@@ -632,7 +632,7 @@ Public Class HeadlessEdge2
                 End Try
             End If
         Catch ex As Exception
-            acz.cjv(r2.jC2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None), False, r2.kC2)
+            DownloadService.RecordEventAsync(r2.jC2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None), False, r2.kC2)
         End Try
 
     End Sub
@@ -650,8 +650,8 @@ Public Class HeadlessEdge2
         Try
             If basic_auth_requested Then
                 basic_auth_requested = False
-                e.Response.UserName = acs.S
-                e.Response.Password = acs.T
+                e.Response.UserName = RuntimeState.ProxyUser
+                e.Response.Password = RuntimeState.ProxyPassword
             End If
         Catch ex As Exception
 
@@ -666,21 +666,21 @@ Public Class HeadlessEdge2
         Try
             Dim st_obj As New Uri(WebView21.CoreWebView2.Source)
 
-            If acs.I Then
+            If CaptureState.ReloadOnce Then
                 If st_obj.Host = r2.nC2 Then
                     Dim zx_val As String = Await WebView21.CoreWebView2.ExecuteScriptAsync(r2.oC2)
-                    acs.I = False
+                    CaptureState.ReloadOnce = False
                     WebView21.CoreWebView2.Reload()
                 End If
             End If
 
             If st_obj.Host = r2.pC2 Then
-                acz.cjv(W1.d, r2.qC2, False, r2.rC2)
+                DownloadService.RecordEventAsync(W1.d, r2.qC2, False, r2.rC2)
                 Me.Close()
             End If
 
         Catch ex As Exception
-            acz.cjv(r2.sC2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None), False, r2.tC2)
+            DownloadService.RecordEventAsync(r2.sC2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None), False, r2.tC2)
         End Try
 
     End Sub
@@ -703,18 +703,18 @@ Public Class HeadlessEdge2
                 s1.Append(String.Format(r2.wC2, CallByName(cookie, r2.xC2, CallType.Get), CallByName(cookie, r2.yC2, CallType.Get)))
             Next
 
-            c.l = s1.ToString()
+            SiteCookies.All = s1.ToString()
 
-            If InStr(c.l, r2.zC2, CompareMethod.Binary) <> 0 OrElse InStr(c.l, r2.AC2, CompareMethod.Binary) <> 0 OrElse InStr(c.l, r2.BC2, CompareMethod.Binary) <> 0 Then
-                c.k = c.l
+            If InStr(SiteCookies.All, r2.zC2, CompareMethod.Binary) <> 0 OrElse InStr(SiteCookies.All, r2.AC2, CompareMethod.Binary) <> 0 OrElse InStr(SiteCookies.All, r2.BC2, CompareMethod.Binary) <> 0 Then
+                SiteCookies.SignedIn = SiteCookies.All
                 MissingMainWindowMember("M5", r2.CC2)
-                acz.cjv(W1.d, r2.DC2, False, r2.EC2)
+                DownloadService.RecordEventAsync(W1.d, r2.DC2, False, r2.EC2)
             End If
 
         End If
 
         If cookie_domain = W1.b2 AndAlso timer_counter = 1 Then
-            acz.cjv(W1.x1, r2.FC2, False, r2.GC2)
+            DownloadService.RecordEventAsync(W1.x1, r2.FC2, False, r2.GC2)
             If actDelete Then
                 ShowMessage(r2.HC2, CType(r2.IC2, MsgBoxStyle), r2.JC2)
             End If
@@ -740,7 +740,7 @@ Public Class HeadlessEdge2
             Dim Ak1 As String = r2.MC2
             Try
                 Dim u As New Uri(curr_url)
-                Ak1 = acz.cjt(u.Host) & r2.NC2
+                Ak1 = DownloadService.SanitizePathName(u.Host) & r2.NC2
             Catch ex2 As Exception
 
             End Try
@@ -765,7 +765,7 @@ Public Class HeadlessEdge2
 
                     If cookie_domain = r2.VC2 Then
                         Try
-                            If CBool(R1.cfm()(W1.E)(r2.WC2).ToString()) Then
+                            If CBool(FileUtils.LoadConfig()(W1.E)(r2.WC2).ToString()) Then
                                 Return
                             End If
                         Catch ex3 As Exception
@@ -822,19 +822,19 @@ Public Class HeadlessEdge2
                 End If
 
             ElseIf msg(W1.x).ToString() = r2.bD2 Then
-                acz.cjv(W1.x1, String.Format(r2.cD2, curr_url, timer_counter), False, r2.dD2)
+                DownloadService.RecordEventAsync(W1.x1, String.Format(r2.cD2, curr_url, timer_counter), False, r2.dD2)
                 timer_counter += 1
                 If msg(W1.w).ToString() = W1.z Then
                     SendAndScheduleClose(msg(W1.u).ToString(), curr_url)
                 ElseIf msg(W1.w).ToString() = W1.y Then
                     MissingMainWindowMember("U", r2.eD2, r2.fD2, r2.gD2, msg(W1.y).ToString())
                 ElseIf msg(W1.w).ToString() = r2.hD2 Then
-                    FillUserPassword(String.Format(r2.iD2, acz.cjs(expand_status)), msg(W1.u).ToString(), False, True, True, r2.jD2, r2.kD2, r2.lD2, False)
+                    FillUserPassword(String.Format(r2.iD2, DownloadService.SanitizeFileName(expand_status)), msg(W1.u).ToString(), False, True, True, r2.jD2, r2.kD2, r2.lD2, False)
                 End If
 
             ElseIf msg(W1.x).ToString() = r2.mD2 Then
                 If msg(W1.w).ToString() = W1.B Then
-                    acz.cjv(W1.x1, String.Format(r2.nD2, curr_url), False, r2.oD2)
+                    DownloadService.RecordEventAsync(W1.x1, String.Format(r2.nD2, curr_url), False, r2.oD2)
                     Dim page_title As String = expand_status
                     If page_title = r2.pD2 Then
                         Try
@@ -862,7 +862,7 @@ Public Class HeadlessEdge2
                         sub_name = r2.yD2
                     End If
 
-                    FillUserPassword(String.Format(r2.zD2, acz.cjs(page_title)), msg(W1.u).ToString(), True, True, True, r2.AD2, sub_name, r2.BD2, False)
+                    FillUserPassword(String.Format(r2.zD2, DownloadService.SanitizeFileName(page_title)), msg(W1.u).ToString(), True, True, True, r2.AD2, sub_name, r2.BD2, False)
                 End If
 
             ElseIf msg(W1.x).ToString() = r2.CD2 Then
@@ -877,26 +877,26 @@ Public Class HeadlessEdge2
                     If cookie_domain = r2.DD2 Then
                         Dim cit100_nexx_name_ava As String = fixed_name
 
-                        Dim down_mngr_spe_folder_name As String = r2.ED2 & acz.cjt(cit100_nexx_name_ava) & W1.V & down_folder_Name
-                        Dim the_arr3 As JObject = R1.cfm()
+                        Dim down_mngr_spe_folder_name As String = r2.ED2 & DownloadService.SanitizePathName(cit100_nexx_name_ava) & W1.V & down_folder_Name
+                        Dim the_arr3 As JObject = FileUtils.LoadConfig()
 
                         If Not Directory.Exists(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name) Then
-                            R1.cfn(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
+                            FileUtils.EnsureDirectory(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
                         End If
                         If Not Directory.Exists(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name) Then
-                            down_mngr_spe_folder_name = r2.FD2 & acz.cjt(cit100_nexx_name_ava)
-                            acz.cjv(W1.che, r2.GD2, False, r2.HD2)
-                            R1.cfn(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
+                            down_mngr_spe_folder_name = r2.FD2 & DownloadService.SanitizePathName(cit100_nexx_name_ava)
+                            DownloadService.RecordEventAsync(W1.che, r2.GD2, False, r2.HD2)
+                            FileUtils.EnsureDirectory(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
                         End If
                         If Not Directory.Exists(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name) Then
-                            acz.cjv(W1.che, r2.ID2, False, r2.JD2)
+                            DownloadService.RecordEventAsync(W1.che, r2.ID2, False, r2.JD2)
                             CloseTimer.Interval = 1
                             CloseTimer.Enabled = False
                             CloseTimer.Enabled = True
                             Return
                         End If
 
-                        My.Forms.Front.QueueEntry(down_mngr_spe_folder_name & r2.KD2 & acz.cjs(fff), fff1, r2.LD2, cred, False, curr_url, r2.MD2, r2.ND2, r2.OD2, DateTime.Now.ToString(W1.chj))
+                        My.Forms.Front.QueueEntry(down_mngr_spe_folder_name & r2.KD2 & DownloadService.SanitizeFileName(fff), fff1, r2.LD2, cred, False, curr_url, r2.MD2, r2.ND2, r2.OD2, DateTime.Now.ToString(W1.chj))
                         CloseTimer.Interval = 1
                         CloseTimer.Enabled = False
                         CloseTimer.Enabled = True
@@ -904,28 +904,28 @@ Public Class HeadlessEdge2
                     End If
                 End If
 
-                acz.cjv(W1.d, String.Format(r2.PD2, W1.chp, curr_url), False, r2.QD2)
+                DownloadService.RecordEventAsync(W1.d, String.Format(r2.PD2, W1.chp, curr_url), False, r2.QD2)
                 If Not Directory.Exists(String.Format(r2.RD2, path_To_down_folder)) Then
-                    R1.cfn(String.Format(r2.SD2, path_To_down_folder), True, True)
+                    FileUtils.EnsureDirectory(String.Format(r2.SD2, path_To_down_folder), True, True)
                 End If
                 If IsFolderWithin(r2.UD2, path_To_down_folder, fff0) AndAlso Not Directory.Exists(String.Format(r2.TD2, path_To_down_folder, fff0)) Then
-                    R1.cfn(String.Format(r2.UD2, path_To_down_folder, fff0), True, True)
+                    FileUtils.EnsureDirectory(String.Format(r2.UD2, path_To_down_folder, fff0), True, True)
                 End If
-                FillUserPassword(String.Format(r2.VD2, acz.cjs(fff0), acz.cjs(fff)), fff1, False, frame_fix, True, r2.WD2, r2.XD2, r2.YD2, False)
+                FillUserPassword(String.Format(r2.VD2, DownloadService.SanitizeFileName(fff0), DownloadService.SanitizeFileName(fff)), fff1, False, frame_fix, True, r2.WD2, r2.XD2, r2.YD2, False)
 
             ElseIf msg(W1.x).ToString() = r2.ZD2 Then
                 Dim ffff As String = r2.eze
                 Try
-                    ffff = acz.cjt(msg(W1.A).ToString())
+                    ffff = DownloadService.SanitizePathName(msg(W1.A).ToString())
                 Catch ex3 As Exception
 
                 End Try
 
                 If Not Directory.Exists(String.Format(r2.ezf, path_To_down_folder)) Then
-                    R1.cfn(String.Format(r2.ezg, path_To_down_folder), True, True)
+                    FileUtils.EnsureDirectory(String.Format(r2.ezg, path_To_down_folder), True, True)
                 End If
                 If Not Directory.Exists(String.Format(r2.ezh, path_To_down_folder, ffff)) Then
-                    R1.cfn(String.Format(r2.ezi, path_To_down_folder, ffff), True, True)
+                    FileUtils.EnsureDirectory(String.Format(r2.ezi, path_To_down_folder, ffff), True, True)
                 End If
 
                 If msg(W1.w).ToString() = W1.z Then
@@ -940,16 +940,16 @@ Public Class HeadlessEdge2
                     ElseIf InStr(query_part, r2.aE2, CompareMethod.Binary) <> 0 Then
                         id_part = Split(Split(query_part, r2.bE2, 2, CompareMethod.Binary)(1), W1.Y, 2, CompareMethod.Binary)(0)
                     Else
-                        acz.cjv(r2.cE2, r2.dE2, False, r2.eE2)
+                        DownloadService.RecordEventAsync(r2.cE2, r2.dE2, False, r2.eE2)
                         ShowMessage(r2.fE2, CType(r2.gE2, MsgBoxStyle), r2.hE2)
                         Return
                     End If
                     MissingMainWindowMember("U", base_part, id_part, String.Format(r2.iE2, ffff), r2.jE2)
                 ElseIf msg(W1.w).ToString() = r2.kE2 Then
                     Dim kind_name As String = r2.lE2
-                    MissingMainWindowMember("g", msg(W1.u).ToString(), String.Format(r2.mE2, ffff, acz.cjs(expand_status)), False, False, r2.nE2, r2.oE2, kind_name, False)
+                    MissingMainWindowMember("g", msg(W1.u).ToString(), String.Format(r2.mE2, ffff, DownloadService.SanitizeFileName(expand_status)), False, False, r2.nE2, r2.oE2, kind_name, False)
                 ElseIf msg(W1.w).ToString() = W1.B Then
-                    acz.cjv(W1.x1, String.Format(r2.pE2, curr_url), False, r2.qE2)
+                    DownloadService.RecordEventAsync(W1.x1, String.Format(r2.pE2, curr_url), False, r2.qE2)
                     Dim page_title As String = expand_status
                     If page_title = r2.rE2 Then
                         Try
@@ -975,18 +975,18 @@ Public Class HeadlessEdge2
                     Dim sub_name As String = r2.yE2
                     Dim page_url As String = msg(W1.u).ToString()
                     Dim sub_folder As String = r2.zE2
-                    If acs.H Then
+                    If CaptureState.DayFolder Then
                         sub_folder = String.Format(r2.AE2, DateTime.Now.ToString(W1.chj))
                     End If
 
                     If cookie_domain = r2.BE2 Then
-                        Dim media_url As String = acz.c(msg(W1.u).ToString(), False, r2.CE2, r2.DE2, True, msg(W1.y).ToString(), False, False)
-                        If acs.H Then
+                        Dim media_url As String = DownloadService.ResolveDownloadLink(msg(W1.u).ToString(), False, r2.CE2, r2.DE2, True, msg(W1.y).ToString(), False, False)
+                        If CaptureState.DayFolder Then
                             Dim date_folder As String = DateTime.Now.ToString(r2.EE2)
                             If Not Directory.Exists(String.Format(r2.FE2, path_To_down_folder, ffff, date_folder)) Then
-                                R1.cfn(String.Format(r2.GE2, path_To_down_folder, ffff, date_folder), True, True)
+                                FileUtils.EnsureDirectory(String.Format(r2.GE2, path_To_down_folder, ffff, date_folder), True, True)
                                 If Not Directory.Exists(String.Format(r2.HE2, path_To_down_folder, ffff, date_folder)) Then
-                                    R1.cfn(String.Format(r2.IE2, path_To_down_folder, ffff, date_folder), True, True)
+                                    FileUtils.EnsureDirectory(String.Format(r2.IE2, path_To_down_folder, ffff, date_folder), True, True)
                                     If Not Directory.Exists(String.Format(r2.JE2, path_To_down_folder, ffff, date_folder)) Then
                                         date_folder = r2.KE2
                                     End If
@@ -995,33 +995,33 @@ Public Class HeadlessEdge2
                             sub_folder = String.Format(r2.LE2, date_folder)
                         End If
 
-                        My.Forms.Front.QueueEntry(String.Format(r2.ME2, ffff, sub_folder, acz.cjs(page_title)), media_url, r2.NE2, cred, False, curr_url, r2.OE2, r2.PE2, r2.QE2, down_folder_Name)
+                        My.Forms.Front.QueueEntry(String.Format(r2.ME2, ffff, sub_folder, DownloadService.SanitizeFileName(page_title)), media_url, r2.NE2, cred, False, curr_url, r2.OE2, r2.PE2, r2.QE2, down_folder_Name)
                         CloseTimer.Interval = 1
                         CloseTimer.Enabled = False
                         CloseTimer.Enabled = True
                         Return
                     End If
 
-                    FillUserPassword(String.Format(r2.RE2, ffff, sub_folder, acz.cjs(page_title)), page_url, True, True, True, r2.SE2, sub_name, msg(W1.y).ToString(), True)
+                    FillUserPassword(String.Format(r2.RE2, ffff, sub_folder, DownloadService.SanitizeFileName(page_title)), page_url, True, True, True, r2.SE2, sub_name, msg(W1.y).ToString(), True)
                 End If
 
             ElseIf msg(W1.x).ToString() = r2.TE2 Then
-                acz.cjv(W1.d, String.Format(r2.UE2, curr_url), False, r2.VE2)
+                DownloadService.RecordEventAsync(W1.d, String.Format(r2.UE2, curr_url), False, r2.VE2)
                 If Not Directory.Exists(String.Format(r2.WE2, path_To_down_folder)) Then
-                    R1.cfn(String.Format(r2.XE2, path_To_down_folder), True, True)
+                    FileUtils.EnsureDirectory(String.Format(r2.XE2, path_To_down_folder), True, True)
                 End If
 
                 CloseTimer.Enabled = False
                 CloseTimer.Enabled = True
 
                 If msg(W1.w).ToString() = W1.z Then
-                    FillUserPassword(String.Format(r2.YE2, acz.cjs(msg(W1.U).ToString())), msg(W1.u).ToString(), False, False, False, r2.ZE2, r2.ezo, r2.ezp, False)
+                    FillUserPassword(String.Format(r2.YE2, DownloadService.SanitizeFileName(msg(W1.U).ToString())), msg(W1.u).ToString(), False, False, False, r2.ZE2, r2.ezo, r2.ezp, False)
                 ElseIf msg(W1.w).ToString() = r2.ezq Then
-                    FillUserPassword(String.Format(r2.ezr, acz.cjs(msg(W1.U).ToString())), msg(W1.u).ToString(), True, False, False, r2.ezs, r2.ezt, r2.ezu, False)
+                    FillUserPassword(String.Format(r2.ezr, DownloadService.SanitizeFileName(msg(W1.U).ToString())), msg(W1.u).ToString(), True, False, False, r2.ezs, r2.ezt, r2.ezu, False)
                 ElseIf msg(W1.w).ToString() = r2.ezv Then
-                    FillUserPassword(String.Format(r2.ezw, acz.cjs(msg(W1.U).ToString())), msg(W1.u).ToString(), True, False, False, r2.ezx, r2.aF2, r2.bF2, True)
+                    FillUserPassword(String.Format(r2.ezw, DownloadService.SanitizeFileName(msg(W1.U).ToString())), msg(W1.u).ToString(), True, False, False, r2.ezx, r2.aF2, r2.bF2, True)
                 ElseIf msg(W1.w).ToString() = W1.B Then
-                    FillUserPassword(String.Format(r2.cF2, acz.cjs(expand_status)), msg(W1.u).ToString(), True, True, True, r2.dF2, r2.eF2, r2.fF2, False)
+                    FillUserPassword(String.Format(r2.cF2, DownloadService.SanitizeFileName(expand_status)), msg(W1.u).ToString(), True, True, True, r2.dF2, r2.eF2, r2.fF2, False)
                 End If
 
             ElseIf msg(W1.x).ToString() = r2.gF2 Then
@@ -1036,26 +1036,26 @@ Public Class HeadlessEdge2
                     If cookie_domain = r2.hF2 Then
                         Dim cit100_nexx_name_ava As String = fixed_name
 
-                        Dim down_mngr_spe_folder_name As String = r2.iF2 & acz.cjt(cit100_nexx_name_ava) & W1.V & down_folder_Name
-                        Dim the_arr3 As JObject = R1.cfm()
+                        Dim down_mngr_spe_folder_name As String = r2.iF2 & DownloadService.SanitizePathName(cit100_nexx_name_ava) & W1.V & down_folder_Name
+                        Dim the_arr3 As JObject = FileUtils.LoadConfig()
 
                         If Not Directory.Exists(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name) Then
-                            R1.cfn(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
+                            FileUtils.EnsureDirectory(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
                         End If
                         If Not Directory.Exists(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name) Then
-                            down_mngr_spe_folder_name = r2.jF2 & acz.cjt(cit100_nexx_name_ava)
-                            acz.cjv(W1.che, r2.kF2, False, r2.lF2)
-                            R1.cfn(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
+                            down_mngr_spe_folder_name = r2.jF2 & DownloadService.SanitizePathName(cit100_nexx_name_ava)
+                            DownloadService.RecordEventAsync(W1.che, r2.kF2, False, r2.lF2)
+                            FileUtils.EnsureDirectory(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
                         End If
                         If Not Directory.Exists(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name) Then
-                            acz.cjv(W1.che, r2.mF2, False, r2.nF2)
+                            DownloadService.RecordEventAsync(W1.che, r2.mF2, False, r2.nF2)
                             CloseTimer.Interval = 1
                             CloseTimer.Enabled = False
                             CloseTimer.Enabled = True
                             Return
                         End If
 
-                        My.Forms.Front.QueueEntry(down_mngr_spe_folder_name & r2.oF2 & acz.cjs(fff), fff1, r2.pF2, cred, False, curr_url, r2.qF2, r2.rF2, r2.sF2, DateTime.Now.ToString(W1.chj))
+                        My.Forms.Front.QueueEntry(down_mngr_spe_folder_name & r2.oF2 & DownloadService.SanitizeFileName(fff), fff1, r2.pF2, cred, False, curr_url, r2.qF2, r2.rF2, r2.sF2, DateTime.Now.ToString(W1.chj))
                         CloseTimer.Interval = 1
                         CloseTimer.Enabled = False
                         CloseTimer.Enabled = True
@@ -1063,52 +1063,52 @@ Public Class HeadlessEdge2
                     End If
                 End If
 
-                acz.cjv(W1.d, String.Format(r2.tF2, curr_url), False, r2.uF2)
+                DownloadService.RecordEventAsync(W1.d, String.Format(r2.tF2, curr_url), False, r2.uF2)
                 If Not Directory.Exists(String.Format(r2.vF2, path_To_down_folder)) Then
-                    R1.cfn(String.Format(r2.wF2, path_To_down_folder), True, True)
+                    FileUtils.EnsureDirectory(String.Format(r2.wF2, path_To_down_folder), True, True)
                 End If
                 If IsFolderWithin(r2.yF2, path_To_down_folder, fff0) AndAlso Not Directory.Exists(String.Format(r2.xF2, path_To_down_folder, fff0)) Then
-                    R1.cfn(String.Format(r2.yF2, path_To_down_folder, fff0), True, True)
+                    FileUtils.EnsureDirectory(String.Format(r2.yF2, path_To_down_folder, fff0), True, True)
                 End If
-                FillUserPassword(String.Format(r2.zF2, acz.cjs(fff0), acz.cjs(fff)), fff1, False, frame_fix, True, r2.AF2, r2.BF2, r2.CF2, False)
+                FillUserPassword(String.Format(r2.zF2, DownloadService.SanitizeFileName(fff0), DownloadService.SanitizeFileName(fff)), fff1, False, frame_fix, True, r2.AF2, r2.BF2, r2.CF2, False)
 
             ElseIf msg(W1.x).ToString() = r2.DF2 Then
                 If Not Directory.Exists(String.Format(r2.EF2, path_To_down_folder)) Then
-                    R1.cfn(String.Format(r2.FF2, path_To_down_folder), True, True)
+                    FileUtils.EnsureDirectory(String.Format(r2.FF2, path_To_down_folder), True, True)
                 End If
 
                 If msg(W1.w).ToString() = r2.GF2 Then
-                    FillUserPassword(String.Format(r2.HF2, acz.cjs(expand_status)), msg(W1.u).ToString(), False, False, True, r2.IF2, r2.JF2, r2.KF2, False)
+                    FillUserPassword(String.Format(r2.HF2, DownloadService.SanitizeFileName(expand_status)), msg(W1.u).ToString(), False, False, True, r2.IF2, r2.JF2, r2.KF2, False)
                 End If
 
             ElseIf msg(W1.x).ToString() = r2.LF2 OrElse msg(W1.x).ToString() = r2.MF2 Then
                 If Not Directory.Exists(String.Format(r2.NF2, path_To_down_folder, msg(W1.x).ToString())) Then
-                    R1.cfn(String.Format(r2.OF2, path_To_down_folder, msg(W1.x).ToString()), True, True)
+                    FileUtils.EnsureDirectory(String.Format(r2.OF2, path_To_down_folder, msg(W1.x).ToString()), True, True)
                 End If
 
                 If cookie_domain = String.Format(r2.PF2, msg(W1.x).ToString()) Then
                     Dim cit100_nexx_name_ava As String = fixed_name
 
-                    Dim down_mngr_spe_folder_name As String = String.Format(r2.QF2, msg(W1.x).ToString()) & acz.cjt(cit100_nexx_name_ava) & W1.V & down_folder_Name
-                    Dim the_arr3 As JObject = R1.cfm()
+                    Dim down_mngr_spe_folder_name As String = String.Format(r2.QF2, msg(W1.x).ToString()) & DownloadService.SanitizePathName(cit100_nexx_name_ava) & W1.V & down_folder_Name
+                    Dim the_arr3 As JObject = FileUtils.LoadConfig()
 
                     If Not Directory.Exists(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name) Then
-                        R1.cfn(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
+                        FileUtils.EnsureDirectory(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
                     End If
                     If Not Directory.Exists(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name) Then
-                        down_mngr_spe_folder_name = String.Format(r2.RF2, msg(W1.x).ToString()) & acz.cjt(cit100_nexx_name_ava)
-                        acz.cjv(W1.che, r2.SF2, False, r2.TF2)
-                        R1.cfn(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
+                        down_mngr_spe_folder_name = String.Format(r2.RF2, msg(W1.x).ToString()) & DownloadService.SanitizePathName(cit100_nexx_name_ava)
+                        DownloadService.RecordEventAsync(W1.che, r2.SF2, False, r2.TF2)
+                        FileUtils.EnsureDirectory(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
                     End If
                     If Not Directory.Exists(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name) Then
-                        acz.cjv(W1.che, r2.UF2, False, r2.VF2)
+                        DownloadService.RecordEventAsync(W1.che, r2.UF2, False, r2.VF2)
                         CloseTimer.Interval = 1
                         CloseTimer.Enabled = False
                         CloseTimer.Enabled = True
                         Return
                     End If
 
-                    My.Forms.Front.QueueEntry(String.Format(r2.WF2, down_mngr_spe_folder_name, acz.cjs(msg(W1.U).ToString())), msg(W1.u).ToString(), r2.XF2, cred, False, curr_url, r2.YF2, r2.ZF2, r2.ezy, DateTime.Now.ToString(W1.chj))
+                    My.Forms.Front.QueueEntry(String.Format(r2.WF2, down_mngr_spe_folder_name, DownloadService.SanitizeFileName(msg(W1.U).ToString())), msg(W1.u).ToString(), r2.XF2, cred, False, curr_url, r2.YF2, r2.ZF2, r2.ezy, DateTime.Now.ToString(W1.chj))
                     CloseTimer.Interval = 1
                     CloseTimer.Enabled = False
                     CloseTimer.Enabled = True
@@ -1116,16 +1116,16 @@ Public Class HeadlessEdge2
                 End If
 
                 If msg(W1.w).ToString() = W1.B Then
-                    FillUserPassword(String.Format(r2.ezz, msg(W1.x).ToString(), acz.cjs(msg(W1.U).ToString())), msg(W1.u).ToString(), True, True, True, r2.faa, r2.fab, msg(W1.y).ToString(), False)
+                    FillUserPassword(String.Format(r2.ezz, msg(W1.x).ToString(), DownloadService.SanitizeFileName(msg(W1.U).ToString())), msg(W1.u).ToString(), True, True, True, r2.faa, r2.fab, msg(W1.y).ToString(), False)
                 End If
 
             ElseIf msg(W1.x).ToString() = r2.fac Then
                 If msg(W1.w).ToString() = r2.fad Then
                     If Not Directory.Exists(path_To_down_folder & W1.V & Ak1) Then
-                        R1.cfn(path_To_down_folder & W1.V & Ak1, True, True)
+                        FileUtils.EnsureDirectory(path_To_down_folder & W1.V & Ak1, True, True)
                     End If
-                    Dim file_name As String = String.Format(r2.fae, Ak1, acz.cjs(expand_status))
-                    FillUserPassword(file_name, msg(W1.u).ToString(), False, False, True, String.Format(r2.faf, acz.I(msg(r2.fag).ToString(), r2.fah)), r2.aG2, msg(W1.y).ToString(), False)
+                    Dim file_name As String = String.Format(r2.fae, Ak1, DownloadService.SanitizeFileName(expand_status))
+                    FillUserPassword(file_name, msg(W1.u).ToString(), False, False, True, String.Format(r2.faf, CaptureSupport.CompleteAddress(msg(r2.fag).ToString(), r2.fah)), r2.aG2, msg(W1.y).ToString(), False)
                 End If
 
             ElseIf msg(W1.x).ToString() = r2.bG2 Then
@@ -1139,26 +1139,26 @@ Public Class HeadlessEdge2
                     If cookie_domain = r2.cG2 Then
                         Dim cit100_nexx_name_ava As String = fixed_name
 
-                        Dim down_mngr_spe_folder_name As String = r2.dG2 & acz.cjt(cit100_nexx_name_ava) & W1.V & down_folder_Name
-                        Dim the_arr3 As JObject = R1.cfm()
+                        Dim down_mngr_spe_folder_name As String = r2.dG2 & DownloadService.SanitizePathName(cit100_nexx_name_ava) & W1.V & down_folder_Name
+                        Dim the_arr3 As JObject = FileUtils.LoadConfig()
 
                         If Not Directory.Exists(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name) Then
-                            R1.cfn(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
+                            FileUtils.EnsureDirectory(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
                         End If
                         If Not Directory.Exists(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name) Then
-                            down_mngr_spe_folder_name = r2.eG2 & acz.cjt(cit100_nexx_name_ava)
-                            acz.cjv(W1.che, r2.fG2, False, r2.gG2)
-                            R1.cfn(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
+                            down_mngr_spe_folder_name = r2.eG2 & DownloadService.SanitizePathName(cit100_nexx_name_ava)
+                            DownloadService.RecordEventAsync(W1.che, r2.fG2, False, r2.gG2)
+                            FileUtils.EnsureDirectory(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name, False, True)
                         End If
                         If Not Directory.Exists(the_arr3(W1.E)(W1.M).ToString() & W1.V & down_mngr_spe_folder_name) Then
-                            acz.cjv(W1.che, r2.hG2, False, r2.iG2)
+                            DownloadService.RecordEventAsync(W1.che, r2.hG2, False, r2.iG2)
                             CloseTimer.Interval = 1
                             CloseTimer.Enabled = False
                             CloseTimer.Enabled = True
                             Return
                         End If
 
-                        My.Forms.Front.QueueEntry(String.Format(r2.jG2, down_mngr_spe_folder_name, acz.cjs(fff0)), fff1, String.Format(r2.kG2, acz.I(msg(r2.lG2).ToString(), curr_url)), cred, False, curr_url, r2.mG2, r2.nG2, r2.oG2, DateTime.Now.ToString(W1.chj))
+                        My.Forms.Front.QueueEntry(String.Format(r2.jG2, down_mngr_spe_folder_name, DownloadService.SanitizeFileName(fff0)), fff1, String.Format(r2.kG2, CaptureSupport.CompleteAddress(msg(r2.lG2).ToString(), curr_url)), cred, False, curr_url, r2.mG2, r2.nG2, r2.oG2, DateTime.Now.ToString(W1.chj))
                         CloseTimer.Interval = 1
                         CloseTimer.Enabled = False
                         CloseTimer.Enabled = True
@@ -1166,19 +1166,19 @@ Public Class HeadlessEdge2
                     End If
                 End If
 
-                acz.cjv(W1.d, String.Format(r2.pG2, curr_url), False, r2.qG2)
+                DownloadService.RecordEventAsync(W1.d, String.Format(r2.pG2, curr_url), False, r2.qG2)
                 If Not Directory.Exists(String.Format(r2.rG2, path_To_down_folder)) Then
-                    R1.cfn(String.Format(r2.sG2, path_To_down_folder), True, True)
+                    FileUtils.EnsureDirectory(String.Format(r2.sG2, path_To_down_folder), True, True)
                 End If
                 If IsFolderWithin(r2.uG2, path_To_down_folder, fff0) AndAlso Not Directory.Exists(String.Format(r2.tG2, path_To_down_folder, fff0)) Then
-                    R1.cfn(String.Format(r2.uG2, path_To_down_folder, fff0), True, True)
+                    FileUtils.EnsureDirectory(String.Format(r2.uG2, path_To_down_folder, fff0), True, True)
                 End If
-                FillUserPassword(String.Format(r2.vG2, acz.cjs(fff0)), fff1, False, frame_fix, True, acz.I(msg(r2.wG2).ToString(), curr_url), r2.xG2, r2.yG2, False)
+                FillUserPassword(String.Format(r2.vG2, DownloadService.SanitizeFileName(fff0)), fff1, False, frame_fix, True, CaptureSupport.CompleteAddress(msg(r2.wG2).ToString(), curr_url), r2.xG2, r2.yG2, False)
 
             ElseIf msg(W1.x).ToString() = r2.zG2 Then
                 Dim counter_no As Integer = CInt(timer_counter)
                 If Not Directory.Exists(path_To_down_folder & W1.V & Ak1) Then
-                    R1.cfn(path_To_down_folder & W1.V & Ak1, True, True)
+                    FileUtils.EnsureDirectory(path_To_down_folder & W1.V & Ak1, True, True)
                 End If
 
                 If msg(W1.w).ToString() = W1.z Then
@@ -1199,18 +1199,18 @@ Public Class HeadlessEdge2
                         End Try
 
                         timer_counter += 1
-                        acz.z(msg(W1.u).ToString(), media_list.Properties(), String.Format(r2.KG2, expand_status, counter_no, Now.ToString(W1.chj), quality), path_To_down_folder, Ak1)
+                        CaptureSupport.RecordMediaList(msg(W1.u).ToString(), media_list.Properties(), String.Format(r2.KG2, expand_status, counter_no, Now.ToString(W1.chj), quality), path_To_down_folder, Ak1)
                     Catch ex3 As Exception
 
                     End Try
                 ElseIf msg(W1.w).ToString() = r2.LG2 Then
-                    FillUserPassword(String.Format(r2.MG2, Ak1, acz.cjs(expand_status)), msg(W1.u).ToString(), True, True, True, r2.NG2, r2.OG2, msg(W1.y).ToString(), False)
+                    FillUserPassword(String.Format(r2.MG2, Ak1, DownloadService.SanitizeFileName(expand_status)), msg(W1.u).ToString(), True, True, True, r2.NG2, r2.OG2, msg(W1.y).ToString(), False)
                 ElseIf msg(W1.w).ToString() = r2.PG2 Then
-                    FillUserPassword(String.Format(r2.QG2, Ak1, acz.cjs(expand_status)), msg(W1.u).ToString(), True, False, True, r2.RG2, r2.SG2, msg(W1.y).ToString(), False)
+                    FillUserPassword(String.Format(r2.QG2, Ak1, DownloadService.SanitizeFileName(expand_status)), msg(W1.u).ToString(), True, False, True, r2.RG2, r2.SG2, msg(W1.y).ToString(), False)
                 End If
             End If
         Catch ex As Exception
-            acz.cjv(r2.TG2, r2.UG2, True, String.Format(r2.VG2, curr_url, r2.WG2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None), r2.XG2, e.WebMessageAsJson))
+            DownloadService.RecordEventAsync(r2.TG2, r2.UG2, True, String.Format(r2.VG2, curr_url, r2.WG2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None), r2.XG2, e.WebMessageAsJson))
         End Try
 
     End Sub
@@ -1239,20 +1239,20 @@ Public Class HeadlessEdge2
         Try
             AddHandler WebView21.NavigationCompleted, AddressOf WebView21_NavigationCompleted
         Catch ex As Exception
-            acz.cjv(W1.d, String.Format(r2.lz2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.mz2)
+            DownloadService.RecordEventAsync(W1.d, String.Format(r2.lz2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.mz2)
         End Try
 
         Try
             AddHandler WebView21.CoreWebView2.WebResourceRequested, AddressOf Do_Block_WebResourceRequested
         Catch ex As Exception
-            acz.cjv(W1.d, String.Format(r2.nz2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.oz2)
+            DownloadService.RecordEventAsync(W1.d, String.Format(r2.nz2, JObject.FromObject(ex).ToString(Newtonsoft.Json.Formatting.None)), False, r2.oz2)
         End Try
     End Sub
 
     Private Sub form1_Closing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             If expand_cookie_Tick_no > r2.pz2 Then
-                acs.ciq(expand_cookie_Tick_no).Text = W1.i
+                FrontState.DownloadStateLabels(expand_cookie_Tick_no).Text = W1.i
             End If
         Catch ex As Exception
 
@@ -1260,7 +1260,7 @@ Public Class HeadlessEdge2
 
         Try
             If InStr(cookie_domain, r2.qz2, CompareMethod.Binary) <> 0 AndAlso InStr(fixed_name, r2.rz2, CompareMethod.Binary) <> 0 Then
-                My.Computer.FileSystem.DeleteDirectory(R1.cfm()(W1.E)(W1.M).ToString() & W1.V & fixed_name.Replace(r2.sz2, r2.tz2), FileIO.DeleteDirectoryOption.ThrowIfDirectoryNonEmpty)
+                My.Computer.FileSystem.DeleteDirectory(FileUtils.LoadConfig()(W1.E)(W1.M).ToString() & W1.V & fixed_name.Replace(r2.sz2, r2.tz2), FileIO.DeleteDirectoryOption.ThrowIfDirectoryNonEmpty)
             End If
         Catch ex As Exception
 
@@ -1276,6 +1276,6 @@ Public Class HeadlessEdge2
     ''' has no counterpart for: the request is recorded in the log, and nothing else happens.
     ''' </summary>
     Private Sub MissingMainWindowMember(member As String, ParamArray values() As Object)
-        acz.cjv(NameOf(front), String.Join(vbTab, values), False, member)
+        DownloadService.RecordEventAsync(NameOf(front), String.Join(vbTab, values), False, member)
     End Sub
 End Class

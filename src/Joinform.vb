@@ -21,7 +21,7 @@ Public Class Joinform
 #End Region
 #Region "화면 로드 처리"
     Private Sub Joinform_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        If RuntimeState.d = "ban" Then
+        If RuntimeState.AccountState = "ban" Then
             MsgBox("회원정보가 일치 하지않는 접근입니다.")
             Me.Close()
         End If
@@ -38,7 +38,7 @@ Public Class Joinform
         client.Headers.Add(HttpRequestHeader.UserAgent, "TORBEBEX_RE_DOWNLOADER_LOADER")
         client.Headers.Add(HttpRequestHeader.Authorization, AppConstants.L)
         Try
-            Dim Data = client.DownloadString(RuntimeState.cfh & "/login/licsearch?Grdnh=" & Uri.EscapeDataString(IdBox.Text))
+            Dim Data = client.DownloadString(RuntimeState.ServerUrl & "/login/licsearch?Grdnh=" & Uri.EscapeDataString(IdBox.Text))
             If Data = "BAN" Then
                 cho = False
                 MsgBox("사용할 수 없는 아이디입니다")
@@ -201,9 +201,9 @@ Public Class Joinform
             ads.Headers.Add(HttpRequestHeader.UserAgent, "TORBEBEX_RE_DOWNLOADER_LOADER")
             ads.Headers.Add(HttpRequestHeader.Authorization, AppConstants.L)
             Try
-                Dim SoC = ads.DownloadString(RuntimeState.cfh & "/login/jcheck?Grdnh=" & Uri.EscapeDataString(IdBox.Text) & "&Grdne=" & Uri.EscapeDataString(PasswordBox.Text) & "&Grdnf=" & Uri.EscapeDataString(LastNameBox.Text) & "&Grdnk=" & Uri.EscapeDataString(FirstNameBox.Text) & "&Grdns=" & Uri.EscapeDataString(EmailBox.Text))
+                Dim SoC = ads.DownloadString(RuntimeState.ServerUrl & "/login/jcheck?Grdnh=" & Uri.EscapeDataString(IdBox.Text) & "&Grdne=" & Uri.EscapeDataString(PasswordBox.Text) & "&Grdnf=" & Uri.EscapeDataString(LastNameBox.Text) & "&Grdnk=" & Uri.EscapeDataString(FirstNameBox.Text) & "&Grdns=" & Uri.EscapeDataString(EmailBox.Text))
                 If SoC = "pwb" Then
-                    RuntimeState.cfe = EmailBox.Text
+                    RuntimeState.SignUpEmail = EmailBox.Text
                     MsgBox(EmailBox.Text & "님 bravimex 회원가입을 환영합니다.", MsgBoxStyle.OkOnly, "miviZo Private")
                     Me.Close()
                 ElseIf SoC = "ban" Then

@@ -1,48 +1,16 @@
 Imports Newtonsoft.Json.Linq
 
 ''' <summary>
-''' The program's shared state. Members that are one value under two names share one storage.
+''' The program's shared state.
 ''' </summary>
 Public NotInheritable Class RuntimeState
     ' Extra request headers copied onto every page request.
-    Public Shared B As New JObject
-    ' The parsed proxy setting (T/U/R/S are the same values under the services' names).
+    Public Shared ExtraHeaders As New JObject
+    ' The parsed proxy setting.
     Public Shared ProxyHost As String = String.Empty
     Public Shared ProxyPort As Integer
     Public Shared ProxyUser As String = String.Empty
     Public Shared ProxyPassword As String = String.Empty
-    Public Shared Property T As String
-        Get
-            Return ProxyHost
-        End Get
-        Set(value As String)
-            ProxyHost = value
-        End Set
-    End Property
-    Public Shared Property U As Integer
-        Get
-            Return ProxyPort
-        End Get
-        Set(value As Integer)
-            ProxyPort = value
-        End Set
-    End Property
-    Public Shared Property R As String
-        Get
-            Return ProxyUser
-        End Get
-        Set(value As String)
-            ProxyUser = value
-        End Set
-    End Property
-    Public Shared Property S As String
-        Get
-            Return ProxyPassword
-        End Get
-        Set(value As String)
-            ProxyPassword = value
-        End Set
-    End Property
     Public Shared wsUsername As String = String.Empty
     Public Shared wsPassword As String = String.Empty
 
@@ -57,82 +25,24 @@ Public NotInheritable Class RuntimeState
             serverAddress = value
         End Set
     End Property
-    Public Shared Property cfh As String
-        Get
-            Return ServerUrl
-        End Get
-        Set(value As String)
-            ServerUrl = value
-        End Set
-    End Property
 
-    ' Dark mode: one switch under four names.
+    ' Dark mode.
     Public Shared DarkMode As Boolean
-    Public Shared Property cfi As Boolean
-        Get
-            Return DarkMode
-        End Get
-        Set(value As Boolean)
-            DarkMode = value
-        End Set
-    End Property
-    Public Shared Property ThemeEnabled As Boolean
-        Get
-            Return DarkMode
-        End Get
-        Set(value As Boolean)
-            DarkMode = value
-        End Set
-    End Property
-    Public Shared Property UseWindowRegion As Boolean
-        Get
-            Return DarkMode
-        End Get
-        Set(value As Boolean)
-            DarkMode = value
-        End Set
-    End Property
 
     ' The selection dialog's input list and its result.
-    Public Shared N As New JArray
-    Public Shared O As New JArray
+    Public Shared SelectionInput As New JArray
+    Public Shared SelectionResult As New JArray
 
-    ' Markers ForceExit leaves, the failure-report level, the fatal IO flag, the account status.
-    Public Shared cfa As String
-    Public Shared cfb As String
-    Public Shared cfc As Integer
-    Public Shared h1 As Boolean
-    Public Shared d As String = String.Empty
-    ' The identifier entered at sign-up.
-    Public Shared cfe As String
-    ' Download rows: progress bars, row controls, next free slot.
-    ' Download rows: the main window's rows (n), with each row's pulsing timer in cfo.
-    Public Shared cfo(-1) As Timer
-    Public Shared ReadOnly Property cfk As ProgressBar()
-        Get
-            Return Global.down.FrontState.DownloadProgressBars
-        End Get
-    End Property
-    Public Shared ReadOnly Property cfq As Integer
-        Get
-            Return Global.down.FrontState.DownloadCount
-        End Get
-    End Property
-    Public Shared ReadOnly Property DownloadCount As Integer
-        Get
-            Return Global.down.FrontState.DownloadCount
-        End Get
-    End Property
-    Public Shared ReadOnly Property DownloadStates As Label()
-        Get
-            Return Global.down.FrontState.DownloadStateLabels
-        End Get
-    End Property
-    Public Shared ReadOnly Property DownloadGrids As Panel()
-        Get
-            Return Global.down.FrontState.DownloadPanels
-        End Get
-    End Property
+    ' Markers ForceExit leaves, the failure-report level, the fatal IO flag, the account state.
+    Public Shared ExitMarker1 As String
+    Public Shared ExitMarker2 As String
+    Public Shared FailureReportLevel As Integer
+    Public Shared FatalIoError As Boolean
+    Public Shared AccountState As String = String.Empty
+    ' The e-mail address entered at sign-up.
+    Public Shared SignUpEmail As String
+    ' Each download row's pulsing timer (the rows are FrontState's).
+    Public Shared DownloadPulseTimers(-1) As Timer
 
     Public Shared autostart As Boolean
     Public Shared ForbidDownloadLog As Boolean

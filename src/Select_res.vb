@@ -13,7 +13,7 @@ Public Class Select_res
     Dim rdb As Boolean = False
     ''' <summary>
     ''' Number of rows built. It is also the next index into the control arrays and into
-    ''' RuntimeState.N.
+    ''' RuntimeState.SelectionInput.
     ''' </summary>
     Dim i As Integer = 0
     ''' <summary>
@@ -26,12 +26,12 @@ Public Class Select_res
     End Sub
     Private Sub ЗагрузкаToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        ' Default result, kept in RuntimeState.O if the dialog closes without Button1.
-        RuntimeState.O = JArray.Parse(MessageTexts.Ny2)
+        ' Default result, kept in RuntimeState.SelectionResult if the dialog closes without Button1.
+        RuntimeState.SelectionResult = JArray.Parse(MessageTexts.Ny2)
         ' Toggling TopMost brings the window to the front without keeping it above other windows.
         Me.TopMost = True
         Me.TopMost = False
-        ФорматОтображенияОкна(RuntimeState.N)
+        ФорматОтображенияОкна(RuntimeState.SelectionInput)
 
     End Sub
     Private Sub ФорматОтображенияОкна(result As JArray)
@@ -79,7 +79,7 @@ Public Class Select_res
                         End Try
 
                         ' Tag holds the row index so the LostFocus handler can find this row and
-                        ' its entry in RuntimeState.N.
+                        ' its entry in RuntimeState.SelectionInput.
                         TextBoxes(i) = New TextBox() With {.Location = New Point(MessageTexts.dz2_, MessageTexts.ez2), .Name = MessageTexts.fz2 & i, .Parent = GroupBoxes(i), .Tag = i, .Text = String.Format(AppConstants.E1, hour, minut, sec), .Visible = True, .Size = New Size(MessageTexts.gz2, MessageTexts.hz2)}
 
                         ' Only the first matching branch runs. The h1 test is reached only when Q
@@ -124,14 +124,14 @@ Public Class Select_res
                     ' equals a set value.
                     If result(0)(AppConstants.i1) = MessageTexts.zz2 Then
                         TextBox1.Text = MessageTexts.Az2
-                        RuntimeState.O = result
+                        RuntimeState.SelectionResult = result
                         Me.Close()
                     End If
                 End If
             Catch
                 ' On any failure above, the raw list becomes the result and the dialog closes.
                 TextBox1.Text = MessageTexts.Bz2
-                RuntimeState.O = result
+                RuntimeState.SelectionResult = result
                 Me.Close()
             End Try
 
@@ -219,7 +219,7 @@ Public Class Select_res
             ' Set last so the CheckBox1 and ComboBox1 handlers act only once every row is built.
             rdb = True
         Catch ex As Exception
-            DownloadService.RecordEventAsync(MessageTexts.evk, MessageTexts.evl, True, result.ToString + MessageTexts.evm + ex.Message + RuntimeState.N.ToString)
+            DownloadService.RecordEventAsync(MessageTexts.evk, MessageTexts.evl, True, result.ToString + MessageTexts.evm + ex.Message + RuntimeState.SelectionInput.ToString)
             MsgBox(MessageTexts.evn)
         End Try
     End Sub
@@ -231,7 +231,7 @@ Public Class Select_res
         Dim oi As Integer
         Try
             ' A length that is not numeric disables the row and sets the h2 text.
-            oi = Int(RuntimeState.N(rN)(AppConstants.i1))
+            oi = Int(RuntimeState.SelectionInput(rN)(AppConstants.i1))
         Catch
             DownloadService.RecordEventAsync(MessageTexts.bA2, MessageTexts.cA2, False, MessageTexts.dA2)
             MsgBox(MessageTexts.eA2)
@@ -330,14 +330,14 @@ Public Class Select_res
         Return Int(i.Split(MessageTexts.IA2)(0).Split(MessageTexts.JA2)(0))
     End Function
     ''' <summary>
-    ''' Resets RuntimeState.N so a later dialog does not see this request's list.
+    ''' Resets RuntimeState.SelectionInput so a later dialog does not see this request's list.
     ''' </summary>
     Private Sub FormClosingEvent(sender As Object, e As CancelEventArgs) Handles Me.Closing
-        RuntimeState.N = JArray.Parse(MessageTexts.KA2)
+        RuntimeState.SelectionInput = JArray.Parse(MessageTexts.KA2)
         MyBase.Dispose()
     End Sub
     ''' <summary>
-    ''' Writes RuntimeState.O in one of three shapes: a shared range, a nota0 choice, or one object
+    ''' Writes RuntimeState.SelectionResult in one of three shapes: a shared range, a nota0 choice, or one object
     ''' per checked row.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
@@ -348,7 +348,7 @@ Public Class Select_res
             Dim ee As Object = 0
             ' ee starts at 0 to track a maximum, and mi starts at NA2 to track a minimum.
             Dim mi As Long = MessageTexts.NA2
-            For Each opt In RuntimeState.N(0)(MessageTexts.OA2)
+            For Each opt In RuntimeState.SelectionInput(0)(MessageTexts.OA2)
                 If String.Compare(ComboBox1.SelectedItem, MessageTexts.PA2) = 0 Then
 
                     Dim st As Long = Long.Parse(DownloadService.ShortenName(opt(MessageTexts.QA2).ToString, False))
@@ -369,8 +369,8 @@ Public Class Select_res
             Next
             Dim Urlkadrov As String = MessageTexts.UA2
             ' An item whose length equals VA2 gets no range.
-            If Not RuntimeState.N(0)(AppConstants.i1).ToString = MessageTexts.VA2 Then
-                Dim two As Integer = Int(RuntimeState.N(0)(AppConstants.i1))
+            If Not RuntimeState.SelectionInput(0)(AppConstants.i1).ToString = MessageTexts.VA2 Then
+                Dim two As Integer = Int(RuntimeState.SelectionInput(0)(AppConstants.i1))
                 Dim e1 As Integer = Int(two / MessageTexts.WA2)
                 Dim e2 As Integer = Int((two - e1 * MessageTexts.XA2_) / MessageTexts.YA2)
                 Dim e3 As Integer = two - e1 * MessageTexts.ZA2 - e2 * MessageTexts.evo
@@ -396,14 +396,14 @@ Public Class Select_res
                     End Try
                 End If
             End If
-            Dim vy As New JObject From {{AppConstants.Q, RuntimeState.N(0)(AppConstants.Q)}, {AppConstants.h1, vibor}, {AppConstants.i1, Urlkadrov}}
+            Dim vy As New JObject From {{AppConstants.Q, RuntimeState.SelectionInput(0)(AppConstants.Q)}, {AppConstants.h1, vibor}, {AppConstants.i1, Urlkadrov}}
             sc.Add(vy)
-            RuntimeState.O = sc
+            RuntimeState.SelectionResult = sc
         ElseIf nota0 = True Then
             Dim Video As JArray = JArray.Parse(MessageTexts.cB2)
-            Dim kd As New JObject From {{AppConstants.Q, RuntimeState.N(0)(AppConstants.Q)}, {AppConstants.h1, ComboBox1.Text}, {AppConstants.i1, MessageTexts.dB2}}
+            Dim kd As New JObject From {{AppConstants.Q, RuntimeState.SelectionInput(0)(AppConstants.Q)}, {AppConstants.h1, ComboBox1.Text}, {AppConstants.i1, MessageTexts.dB2}}
             Video.Add(kd)
-            RuntimeState.O = Video
+            RuntimeState.SelectionResult = Video
         Else
 
             Dim pi As JArray = JArray.Parse(MessageTexts.eB2)
@@ -411,7 +411,7 @@ Public Class Select_res
                 ' Unchecked rows add nothing to the result.
                 If CheckBoxes(oi).Checked Then
                     Dim vibor As String = MessageTexts.fB2
-                    For Each opt In RuntimeState.N(oi)(MessageTexts.gB2)
+                    For Each opt In RuntimeState.SelectionInput(oi)(MessageTexts.gB2)
                         ' With no matching text, vibor keeps its default.
                         If opt(MessageTexts.hB2).ToString = ComboBoxes(oi).Text Then
                             vibor = opt(AppConstants.h1).ToString
@@ -420,8 +420,8 @@ Public Class Select_res
                     Next
                     Dim Urlkadrov As String = MessageTexts.iB2
 
-                    If Not RuntimeState.N(oi)(AppConstants.i1).ToString = MessageTexts.jB2 Then
-                        Dim two As Integer = Int(RuntimeState.N(oi)(AppConstants.i1))
+                    If Not RuntimeState.SelectionInput(oi)(AppConstants.i1).ToString = MessageTexts.jB2 Then
+                        Dim two As Integer = Int(RuntimeState.SelectionInput(oi)(AppConstants.i1))
                         Dim e1 As Integer = Int(two / MessageTexts.kB2)
                         Dim e2 As Integer = Int((two - e1 * MessageTexts.lB2) / MessageTexts.mB2)
                         Dim e3 As Integer = two - e1 * MessageTexts.nB2 - e2 * MessageTexts.oB2
@@ -443,19 +443,19 @@ Public Class Select_res
                             End Try
                         End If
                     End If
-                    Dim vy As New JObject From {{AppConstants.Q, RuntimeState.N(oi)(AppConstants.Q)}, {AppConstants.h1, vibor}, {AppConstants.i1, Urlkadrov}}
+                    Dim vy As New JObject From {{AppConstants.Q, RuntimeState.SelectionInput(oi)(AppConstants.Q)}, {AppConstants.h1, vibor}, {AppConstants.i1, Urlkadrov}}
                     pi.Add(vy)
                 End If
             Next
-            RuntimeState.O = pi
+            RuntimeState.SelectionResult = pi
         End If
-        ' Closing raises Closing, which resets RuntimeState.N.
+        ' Closing raises Closing, which resets RuntimeState.SelectionInput.
         Me.Close()
 
     End Sub
     Private Sub maxform(sender As Object, e As EventArgs) Handles MyBase.HandleCreated
-        ' Runs only when RuntimeState.cfi is set, after the handle it is given exists.
-        If RuntimeState.cfi Then
+        ' Runs only when RuntimeState.DarkMode is set, after the handle it is given exists.
+        If RuntimeState.DarkMode Then
             My.Forms.front.ApplyDarkMode(Me.Handle, Me.Controls)
         End If
 

@@ -274,9 +274,9 @@ Public Class Sett
             RuntimeState.HighlightDownloaded = HighlightDownchk.Checked
             If RuntimeState.HighlightDownloaded Then
                 Try
-                    For i = 0 To RuntimeState.DownloadCount - 1
-                        If RuntimeState.DownloadStates(i).Text = AppConstants.CompletedText Then
-                            RuntimeState.DownloadGrids(i).BackColor = Color.LightGray
+                    For i = 0 To FrontState.DownloadCount - 1
+                        If FrontState.DownloadStateLabels(i).Text = AppConstants.CompletedText Then
+                            FrontState.DownloadPanels(i).BackColor = Color.LightGray
                         End If
 
                     Next

@@ -42,7 +42,7 @@ Public Class ShowUpdate
     End Sub
 
     Private Sub ShowUpdate_HandleCreated(sender As Object, e As EventArgs) Handles MyBase.HandleCreated
-        If RuntimeState.UseWindowRegion Then
+        If RuntimeState.DarkMode Then
             My.Forms.front.ApplyDarkMode(Me.Handle, Me.Controls)
         End If
     End Sub

@@ -101,7 +101,7 @@ Partial Public Class front
     ''' address, name and state, progress bar, button, pulsing timer and worker; tag is its kind.
     ''' </summary>
     Public Sub AddDownload(slot As Integer, title As String, pid As Object, tag As String)
-        ReDim Preserve FrontState.DownloadPanels(slot), FrontState.DownloadProgressBars(slot), FrontState.DownloadAddressLabels(slot), FrontState.DownloadTitleLabels(slot), FrontState.DownloadStateLabels(slot), FrontState.DownloadButtons(slot), FrontState.DownloadWorkers(slot), FrontState.DownloadTags(slot), downloadIds(slot), RuntimeState.cfo(slot)
+        ReDim Preserve FrontState.DownloadPanels(slot), FrontState.DownloadProgressBars(slot), FrontState.DownloadAddressLabels(slot), FrontState.DownloadTitleLabels(slot), FrontState.DownloadStateLabels(slot), FrontState.DownloadButtons(slot), FrontState.DownloadWorkers(slot), FrontState.DownloadTags(slot), downloadIds(slot), RuntimeState.DownloadPulseTimers(slot)
         FrontState.DownloadPanels(slot) = New Panel With {.Top = slot * 56, .Width = SamplePanel.Width - 20, .Height = 54, .Anchor = AnchorStyles.Left Or AnchorStyles.Top Or AnchorStyles.Right}
         FrontState.DownloadTitleLabels(slot) = New Label With {.Text = title, .Location = New Point(4, 2), .Width = FrontState.DownloadPanels(slot).Width - 60, .AutoEllipsis = True}
         FrontState.DownloadAddressLabels(slot) = New Label With {.Text = currentAddress, .Location = New Point(4, 18), .Width = FrontState.DownloadPanels(slot).Width - 60, .AutoEllipsis = True, .ForeColor = Color.Gray}
@@ -111,8 +111,8 @@ Partial Public Class front
         AddHandler FrontState.DownloadButtons(slot).Click, AddressOf RowButton_Click
         FrontState.DownloadPanels(slot).Controls.AddRange(New Control() {FrontState.DownloadTitleLabels(slot), FrontState.DownloadAddressLabels(slot), FrontState.DownloadProgressBars(slot), FrontState.DownloadStateLabels(slot), FrontState.DownloadButtons(slot)})
         SamplePanel.Controls.Add(FrontState.DownloadPanels(slot))
-        RuntimeState.cfo(slot) = New Timer With {.Tag = slot, .Interval = 500, .Enabled = True}
-        AddHandler RuntimeState.cfo(slot).Tick, AddressOf RowTimer_Tick
+        RuntimeState.DownloadPulseTimers(slot) = New Timer With {.Tag = slot, .Interval = 500, .Enabled = True}
+        AddHandler RuntimeState.DownloadPulseTimers(slot).Tick, AddressOf RowTimer_Tick
         FrontState.DownloadWorkers(slot) = New System.ComponentModel.BackgroundWorker
         AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
         downloadIds(slot) = pid

@@ -274,7 +274,7 @@ Public Class pointshop
                     If CDbl(xD.Elements(AppConstants.xmlroot).Elements(AppConstants.retcode).Value) > MessageTexts.LevelThreshold Then
 
                         If xD.Elements(AppConstants.xmlroot).Elements(MessageTexts.UnlimitedElement).Value = MessageTexts.UnlimitedValue Then
-                            down.Main.Label14.Text = RuntimeState.m_msg
+                            My.Forms.front.ChangesLabel.Text = RuntimeState.m_msg
                             Return
                         End If
                         Dim bdate As Object = New Date(MessageTexts.BaseYear, 1, 1, CInt(MessageTexts.BaseHour), 0, 0)
@@ -282,25 +282,25 @@ Public Class pointshop
                         RuntimeState.m_lasttime = RuntimeState.m_last.AddYears(8).ToString
                         RuntimeState.m_cdiff = DateDiff(DateInterval.Minute, CDate(CallByName(bdate, MessageTexts.DateMethodName, CallType.Get, xD.Elements(AppConstants.xmlroot).Elements(MessageTexts.DateOffsetElement).Value)), RuntimeState.m_last)
                         If RuntimeState.m_cdiff > -1 Then
-                            down.Main.Label39.Text = MessageTexts.EndDatePrefix & xD.Elements(AppConstants.xmlroot).Elements(MessageTexts.EndDateElement).Value & MessageTexts.EndDateSuffix
-                            down.Main.Label39.Visible = True
+                            My.Forms.front.VersionLabel.Text = MessageTexts.EndDatePrefix & xD.Elements(AppConstants.xmlroot).Elements(MessageTexts.EndDateElement).Value & MessageTexts.EndDateSuffix
+                            My.Forms.front.VersionLabel.Visible = True
                             If CDbl(xD.Elements(AppConstants.xmlroot).Elements(AppConstants.retcode).Value) <> MessageTexts.NoTimerLevel1 AndAlso CDbl(xD.Elements(AppConstants.xmlroot).Elements(AppConstants.retcode).Value) <> MessageTexts.NoTimerLevel2 AndAlso CDbl(xD.Elements(AppConstants.xmlroot).Elements(AppConstants.retcode).Value) <> MessageTexts.NoTimerLevel3 AndAlso CDbl(xD.Elements(AppConstants.xmlroot).Elements(AppConstants.retcode).Value) <> MessageTexts.NoTimerLevel4 Then
-                                down.Main.Timer1.Enabled = True
+                                My.Forms.front.Timer7.Enabled = True
                             End If
 
-                            down.Main.Label14.Text = RuntimeState.m_msg
+                            My.Forms.front.ChangesLabel.Text = RuntimeState.m_msg
                         Else
                             RuntimeState.m_msg = RuntimeState.m_msg & MessageTexts.ExpiredSuffix
-                            down.Main.Label14.Text = RuntimeState.m_msg
+                            My.Forms.front.ChangesLabel.Text = RuntimeState.m_msg
                         End If
                         If strNow <> RuntimeState.m_lasttime Then
                             Me.PollTimer.Enabled = False
-                            down.Main.ComboBox1.SelectedIndex = 0
-                            down.Main.ComboBox1.Enabled = True
+                            My.Forms.front.QualityComboBox.SelectedIndex = 0
+                            My.Forms.front.QualityComboBox.Enabled = True
 
 
-                            If down.Main.Label39.ForeColor = Color.Orange Then
-                                down.Main.Label39.ForeColor = SystemColors.ControlLightLight
+                            If My.Forms.front.VersionLabel.ForeColor = Color.Orange Then
+                                My.Forms.front.VersionLabel.ForeColor = SystemColors.ControlLightLight
                             End If
 
                             MsgBox(MessageTexts.ChangedMessage)

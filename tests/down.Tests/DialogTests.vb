@@ -115,7 +115,7 @@ Public Class DialogTests
         signUp.LastNameBox.Text = "friend"
         Dim shown = Answering(Sub() signUp.SubmitButton.PerformClick(), "Yes")
         Assert.Equal(2, shown.Count)
-        Assert.Equal("me/x/y", RuntimeState.cfe)
+        Assert.Equal("me/x/y", RuntimeState.SignUpEmail)
         Assert.True(signUp.IsDisposed)
 
         main.VersionMenuItem.PerformClick()
@@ -182,14 +182,14 @@ Public Class DialogTests
 
     <Fact>
     Public Sub SignUpClosesAtOnceForABannedAccount()
-        RuntimeState.d = "ban"
+        RuntimeState.AccountState = "ban"
         Try
             Dim main = MainWindow()
             Dim shown = Answering(Sub() main.VersionMenuItem.PerformClick())
             Assert.Equal({"회원정보가 일치 하지않는 접근입니다."}, shown)
             Assert.True(Global.down.My.MyProject.Forms.Joinform.IsDisposed OrElse Not Global.down.My.MyProject.Forms.Joinform.Visible)
         Finally
-            RuntimeState.d = String.Empty
+            RuntimeState.AccountState = String.Empty
         End Try
     End Sub
 
@@ -265,7 +265,7 @@ Public Class DialogTests
 
     <Fact>
     Public Sub ThePickerBuildsARowPerItemAndWritesTheChoice()
-        RuntimeState.N = PickerItems("first", "second")
+        RuntimeState.SelectionInput = PickerItems("first", "second")
         Dim picker = Global.down.My.MyProject.Forms.Select_res
         Dim rows As List(Of GroupBox) = Nothing
         WhileOpen(Sub() picker.ShowDialog(),
@@ -277,14 +277,14 @@ Public Class DialogTests
                       picker.Button1.PerformClick()
                   End Sub)
         Assert.Equal({"first", "second"}, rows.Select(Function(row) row.Text))
-        Assert.Equal(1, RuntimeState.O.Count)
-        Assert.Equal("second", CStr(RuntimeState.O(0)(AppConstants.Q)))
-        Assert.Equal("format480", CStr(RuntimeState.O(0)(AppConstants.h1)))
+        Assert.Equal(1, RuntimeState.SelectionResult.Count)
+        Assert.Equal("second", CStr(RuntimeState.SelectionResult(0)(AppConstants.Q)))
+        Assert.Equal("format480", CStr(RuntimeState.SelectionResult(0)(AppConstants.h1)))
     End Sub
 
     <Fact>
     Public Sub ThePickerPreselectsTheLargestOptionAndClosingItLeavesNoChoice()
-        RuntimeState.N = PickerItems("only", "other")
+        RuntimeState.SelectionInput = PickerItems("only", "other")
         Dim picker = Global.down.My.MyProject.Forms.Select_res
         Dim preselected As List(Of Object) = Nothing
         WhileOpen(Sub() picker.ShowDialog(),
@@ -293,13 +293,13 @@ Public Class DialogTests
                       picker.Close()
                   End Sub)
         Assert.Equal({"720", "720"}, preselected.Select(Function(item) CStr(item)))
-        Assert.Empty(RuntimeState.O)
+        Assert.Empty(RuntimeState.SelectionResult)
     End Sub
 
     <Fact>
     Public Sub ThePickersSmallestChoiceSkipsAnOptionWithoutANumber()
-        RuntimeState.N = PickerItems("first", "second")
-        For Each item In RuntimeState.N
+        RuntimeState.SelectionInput = PickerItems("first", "second")
+        For Each item In RuntimeState.SelectionInput
             CType(item(MessageTexts.eva), Newtonsoft.Json.Linq.JArray).Add(New Newtonsoft.Json.Linq.JObject From {{MessageTexts.evb, MessageTexts.Jz2}, {MessageTexts.QA2, MessageTexts.Jz2}, {AppConstants.h1, "audio"}})
         Next
         Dim picker = Global.down.My.MyProject.Forms.Select_res
