@@ -34,7 +34,7 @@ Partial Module DownloadService
 
                 RecordEventAsync(MessageTexts.WM2, MessageTexts.XM2, False, MessageTexts.YM2)
             Catch ex As Exception
-                If chk Then m(ex, String.Format(MessageTexts.ZM2, url), MessageTexts.fae, True)
+                If chk Then ShowError(ex, MessageTexts.fae, String.Format(MessageTexts.ZM2, url), True)
                 Return False
             End Try
         ElseIf InStr(kkind, MessageTexts.faf) Then
@@ -178,7 +178,7 @@ Partial Module DownloadService
             Try
                 _CF = w3.DownloadString(inp)
             Catch ex As Exception
-                m(ex, MessageTexts.xN2, MessageTexts.yN2, True)
+                ShowError(ex, MessageTexts.yN2, MessageTexts.xN2, True)
                 ' A failed fetch still returns one entry, built from the J1 template with inp
                 ' substituted, and size 0.
                 Return New Newtonsoft.Json.Linq.JObject From {
@@ -446,7 +446,7 @@ Partial Module DownloadService
                     ' a failure.
                     If Not c33.Start Then Throw New Exception
                 Catch ex1a As Exception
-                    z(String.Format(MessageTexts.UO2, AppConstants.o2, s))
+                    ShowWarning(String.Format(MessageTexts.UO2, AppConstants.o2, s))
 
                 End Try
 

@@ -419,7 +419,7 @@ Partial Module DownloadService
                 End If
 
                 If showMsgbox_in Then
-                    m(exS, String.Format(MessageTexts.cM2, url_arg), MessageTexts.dM2, True)
+                    ShowError(exS, MessageTexts.dM2, String.Format(MessageTexts.cM2, url_arg), True)
 
                 End If
 
@@ -689,11 +689,7 @@ Partial Module DownloadService
         Return True
     End Function
 
-    Private Sub m(ex As Exception, message As String, title As String, show As Boolean)
-        ShowError(ex, title, message, show)
-    End Sub
-
-    Private Sub z(message As String)
+    Private Sub ShowWarning(message As String)
         MsgBox(message, MsgBoxStyle.Exclamation)
     End Sub
 

@@ -471,46 +471,12 @@ Partial Class Edge
         LastLoadTime = DownloadService.UnixSecondsNow()
     End Sub
 
-    ' HeadlessEdge2 comes from a build that named these TaskName, Mode, Delay and
-    ' RetryInitializationAsync (adt, adv, adw, aeq).
-    Public Property adt As String
-        Get
-            Return TaskName
-        End Get
-        Set(value As String)
-            TaskName = value
-        End Set
-    End Property
-    Public Property adv As String
-        Get
-            Return Mode
-        End Get
-        Set(value As String)
-            Mode = value
-        End Set
-    End Property
-    Public Property adw As Double
-        Get
-            Return Delay
-        End Get
-        Set(value As Double)
-            Delay = value
-        End Set
-    End Property
-    Public Sub aeq()
-        RetryInitializationAsync()
-    End Sub
-
     ''' <summary>
-    ''' Opens address in this window: the main window hands on an address it could not read (a), or a
-    ''' page that asks for the browser (b).
+    ''' Opens address in this window: the main window hands on an address it could not read, or a
+    ''' page that asks for the browser.
     ''' </summary>
-    Public Sub a(address As String)
+    Public Sub OpenAddress(address As String)
         TaskName = address
         RetryInitializationAsync()
-    End Sub
-
-    Public Sub b(address As String)
-        a(address)
     End Sub
 End Class

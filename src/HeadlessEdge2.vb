@@ -755,11 +755,11 @@ Public Class HeadlessEdge2
                         MissingMainWindowMember("m6", r2.SC2)
                         Dim tempForm As New Edge()
                         tempForm.Show()
-                        tempForm.adv = W1.e2
-                        tempForm.adw = r2.TC2
+                        tempForm.Mode = W1.e2
+                        tempForm.Delay = r2.TC2
                         tempForm.ShowInTaskbar = False
-                        tempForm.adt = String.Format(r2.UC2, W1.K1, W1.c2, W1.d2)
-                        tempForm.aeq()
+                        tempForm.TaskName = String.Format(r2.UC2, W1.K1, W1.c2, W1.d2)
+                        tempForm.RetryInitializationAsync()
                         Return
                     End If
 
@@ -780,10 +780,10 @@ Public Class HeadlessEdge2
                 If msg(W1.w).ToString() = r2.XC2 Then
                     cookie_domain = r2.YC2
                     expand_url = msg(r2.ZC2).ToString()
-                    Dim tempForm As New Edge With {.adw = r2.eyu}
+                    Dim tempForm As New Edge With {.Delay = r2.eyu}
                     tempForm.Show()
-                    tempForm.adt = msg(r2.eyv).ToString()
-                    tempForm.aeq()
+                    tempForm.TaskName = msg(r2.eyv).ToString()
+                    tempForm.RetryInitializationAsync()
 
                     Me.Close()
                 End If

@@ -589,9 +589,9 @@ Partial Public Class front
                 Dim token As String = p.bpm
 
                 If InStr(response, p.bpn) Then
-                    ' Hands the address, after the cut above, to form b and stops.
+                    ' Hands the address, after the cut above, to Edge and stops.
                     My.Forms.Edge.Show()
-                    My.Forms.Edge.b(currentAddress)
+                    My.Forms.Edge.OpenAddress(currentAddress)
                     Exit Sub
                 ElseIf InStr(currentAddress, p.bpo) Then
                     If InStr(response, p.bpp) Then
@@ -1551,7 +1551,7 @@ Partial Public Class front
             ' Every exception not caught locally lands here. Edge gets currentAddress as it stands at
             ' that point, possibly rewritten.
             My.Forms.Edge.Show()
-            My.Forms.Edge.a(currentAddress)
+            My.Forms.Edge.OpenAddress(currentAddress)
         End Try
 
     End Sub

@@ -108,9 +108,9 @@ Partial Public Class front
                         ' offerPointShop is cleared only after Yes, so answering No lets the prompt
                         ' appear again on a later completion.
                         If Me.offerPointShop AndAlso MsgBox(p.e11, MsgBoxStyle.YesNo, p.f11) = MsgBoxResult.Yes Then
-                            My.Forms.pointshop.ahd = 1
+                            My.Forms.pointshop.PollCount = 1
                             Me.offerPointShop = False
-                            My.Forms.pointshop.c(sender, e)
+                            My.Forms.pointshop.Poll(sender, e)
                         End If
                     End If
                 End Try
@@ -233,9 +233,9 @@ Partial Public Class front
                 Loop
                 If FrontState.AccountCount > 0 Then
                     If MsgBox(p.Z11, MsgBoxStyle.YesNo, p.bxk) = MsgBoxResult.Yes Then
-                        My.Forms.pointshop.ahd = 1
+                        My.Forms.pointshop.PollCount = 1
                         Me.offerPointShop = False
-                        My.Forms.pointshop.c(sender, e)
+                        My.Forms.pointshop.Poll(sender, e)
                     End If
                 End If
             End If

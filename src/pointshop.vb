@@ -399,9 +399,8 @@ Public Class pointshop
     End Sub
 
 
-    ' The main window comes from a build that named the poll counter ahd and the poll c
-    ' (front's row handlers: ahd = 1, then c(sender, e): one poll of the account's state).
-    Friend Property ahd As Integer
+    ' The poll counter and one poll of the account's state, for front's row handlers.
+    Friend Property PollCount As Integer
         Get
             Return intTimerCnt
         End Get
@@ -409,7 +408,7 @@ Public Class pointshop
             intTimerCnt = value
         End Set
     End Property
-    Friend Sub c(sender As Object, e As EventArgs)
+    Friend Sub Poll(sender As Object, e As EventArgs)
         PollTimer_Tick(sender, e)
     End Sub
 End Class

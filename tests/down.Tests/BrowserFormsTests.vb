@@ -113,14 +113,14 @@ Public Class BrowserFormsTests
 
                 shop.Browser.CoreWebView2.RaiseWebResourceRequested(down.MessageTexts.PaymentMarker1, "GET")
                 Assert.True(shop.PollTimer.Enabled)
-                shop.c(shop.PollTimer, EventArgs.Empty)
+                shop.Poll(shop.PollTimer, EventArgs.Empty)
 
                 Assert.Equal(2, down.RuntimeState.m_rcode)
                 Assert.Equal("before", down.RuntimeState.m_msg)
                 Assert.True(shop.PollTimer.Enabled)
 
-                shop.ahd = 5
-                shop.c(shop.PollTimer, EventArgs.Empty)
+                shop.PollCount = 5
+                shop.Poll(shop.PollTimer, EventArgs.Empty)
                 Assert.False(shop.PollTimer.Enabled)
             Finally
                 shop.Close()
