@@ -1,7 +1,7 @@
 Imports System.ComponentModel
 
 Public Class Everify
-    Dim ok As Boolean = False
+    Dim verified As Boolean = False
     Private Sub Everify_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.Focus()
         ' The main window stays disabled until verification succeeds.
@@ -12,11 +12,11 @@ Public Class Everify
     End Sub
 
     ''' <summary>
-    ''' While ok is False, every close is cancelled unless the user answers Yes. Then
+    ''' While verified is False, every close is cancelled unless the user answers Yes. Then
     ''' setting_firstAuthLayer is saved as False before the app restarts.
     ''' </summary>
     Private Sub Everify_Closing(ByVal sender As System.Object, ByVal e As CancelEventArgs) Handles Me.Closing
-        If ok = False Then
+        If verified = False Then
             e.Cancel = True
             If System.Windows.Forms.MessageBox.Show("인증이 완료되지 않았습니다. 그래도 창을 닫으시겠습니까?", "정보", System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.Yes Then
                 e.Cancel = False
@@ -37,9 +37,9 @@ Public Class Everify
         ' Only an exact "Success" reply unlocks the main window. Any other text keeps the dialog open.
         If verifystring = "Success" Then
             My.Forms.front.Enabled = True
-            ' ok must be set before Me.Close, or the Closing handler would cancel this close and
+            ' verified must be set before Me.Close, or the Closing handler would cancel this close and
             ' ask the user to confirm.
-            ok = True
+            verified = True
             MsgBox("인증 성공")
             authHash = ""
             My.Forms.front.IdLabel.Text = "내 정보"

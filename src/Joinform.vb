@@ -1,19 +1,19 @@
 Imports System.Net
 Public Class Joinform
-    Dim cho As Boolean = False
+    Dim idChecked As Boolean = False
 #Region "폼 드래그 이동"
-    Private cur As Point
+    Private dragOffset As Point
 
     Private Sub info_MouseDown(sender As Object, e As MouseEventArgs) Handles TitleBar.MouseDown, TitleLabel.MouseDown
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
-            cur = New Point(Control.MousePosition.X - Me.Left, Control.MousePosition.Y - Me.Top) 'point를 현재 위치로 한다.
+            dragOffset = New Point(Control.MousePosition.X - Me.Left, Control.MousePosition.Y - Me.Top) 'point를 현재 위치로 한다.
         End If
     End Sub
 
     Private Sub info_MouseMove(sender As Object, e As MouseEventArgs) Handles TitleBar.MouseMove, TitleLabel.MouseMove
         If (e.Button And MouseButtons.Left) = MouseButtons.Left Then
-            Me.Left = Control.MousePosition.X - cur.X
-            Me.Top = Control.MousePosition.Y - cur.Y
+            Me.Left = Control.MousePosition.X - dragOffset.X
+            Me.Top = Control.MousePosition.Y - dragOffset.Y
         End If
     End Sub
 
@@ -40,15 +40,15 @@ Public Class Joinform
         Try
             Dim Data = client.DownloadString(RuntimeState.ServerUrl & "/login/licsearch?Grdnh=" & Uri.EscapeDataString(IdBox.Text))
             If Data = "BAN" Then
-                cho = False
+                idChecked = False
                 MsgBox("사용할 수 없는 아이디입니다")
                 IdBox.ForeColor = Color.Red
             Else
-                cho = True
+                idChecked = True
                 MsgBox("사용할 수 있는 아이디입니다.")
             End If
         Catch ex As Exception
-            cho = False
+            idChecked = False
             MsgBox("서버와 연결할 수 없습니다. 서비스 상태를 체크해 주세요.", MsgBoxStyle.Exclamation, "로그인 실패")
         End Try
     End Sub
@@ -160,7 +160,7 @@ Public Class Joinform
             MsgBox("특수문자 제외!")
             Return
         End If
-        If cho = False Then
+        If idChecked = False Then
             MsgBox("중복확인을 해주세요")
             Return
         End If

@@ -10,12 +10,12 @@ Public Class Select_res
     ''' <summary>
     ''' Guards the ComboBox1 and CheckBox1 handlers, which fire during setup.
     ''' </summary>
-    Dim rdb As Boolean = False
+    Dim rowsBuilt As Boolean = False
     ''' <summary>
     ''' Number of rows built. It is also the next index into the control arrays and into
     ''' RuntimeState.SelectionInput.
     ''' </summary>
-    Dim i As Integer = 0
+    Dim rowCount As Integer = 0
     ''' <summary>
     ''' Set when an item's h1 value matches a set value. ComboBox1 then skips its two preset
     ''' entries, and Button1_Click sends ComboBox1.Text as the choice.
@@ -48,16 +48,16 @@ Public Class Select_res
 
                         ' Each pass grows the arrays by one. With no items they stay Nothing,
                         ' which the handlers check.
-                        ReDim Preserve GroupBoxes(i)
-                        ReDim Preserve CheckBoxes(i)
-                        ReDim Preserve ComboBoxes(i)
-                        ReDim Preserve TextBoxes(i)
+                        ReDim Preserve GroupBoxes(rowCount)
+                        ReDim Preserve CheckBoxes(rowCount)
+                        ReDim Preserve ComboBoxes(rowCount)
+                        ReDim Preserve TextBoxes(rowCount)
 
-                        GroupBoxes(i) = New GroupBox With {.Parent = Panel1, .Location = New Point(MessageTexts.Sy2, MessageTexts.Ty2 * i), .BackColor = Color.Transparent, .Name = MessageTexts.Uy2 & i, .Size = New Size(MessageTexts.Vy2, MessageTexts.Wy2), .Text = elem(AppConstants.Q), .Visible = True}
+                        GroupBoxes(rowCount) = New GroupBox With {.Parent = Panel1, .Location = New Point(MessageTexts.Sy2, MessageTexts.Ty2 * rowCount), .BackColor = Color.Transparent, .Name = MessageTexts.Uy2 & rowCount, .Size = New Size(MessageTexts.Vy2, MessageTexts.Wy2), .Text = elem(AppConstants.Q), .Visible = True}
 
-                        CheckBoxes(i) = New CheckBox With {.Location = New Point(MessageTexts.Xy2, MessageTexts.Yy2), .Name = MessageTexts.Zy2 & i, .Parent = GroupBoxes(i), .Text = MessageTexts.euu, .Visible = True, .AutoSize = True, .Checked = True}
+                        CheckBoxes(rowCount) = New CheckBox With {.Location = New Point(MessageTexts.Xy2, MessageTexts.Yy2), .Name = MessageTexts.Zy2 & rowCount, .Parent = GroupBoxes(rowCount), .Text = MessageTexts.euu, .Visible = True, .AutoSize = True, .Checked = True}
 
-                        ComboBoxes(i) = New ComboBox With {.Location = New Point(MessageTexts.euv, MessageTexts.euw), .Name = MessageTexts.eux & i, .Parent = GroupBoxes(i), .Size = New Size(MessageTexts.euy, MessageTexts.euz), .Text = elem(MessageTexts.eva)(0)(MessageTexts.evb).ToString, .Visible = True, .FlatStyle = FlatStyle.Popup}
+                        ComboBoxes(rowCount) = New ComboBox With {.Location = New Point(MessageTexts.euv, MessageTexts.euw), .Name = MessageTexts.eux & rowCount, .Parent = GroupBoxes(rowCount), .Size = New Size(MessageTexts.euy, MessageTexts.euz), .Text = elem(MessageTexts.eva)(0)(MessageTexts.evb).ToString, .Visible = True, .FlatStyle = FlatStyle.Popup}
 
                         Console.WriteLine(DownloadService.ShortenName(elem(AppConstants.i1).ToString, True))
 
@@ -80,7 +80,7 @@ Public Class Select_res
 
                         ' Tag holds the row index so the LostFocus handler can find this row and
                         ' its entry in RuntimeState.SelectionInput.
-                        TextBoxes(i) = New TextBox() With {.Location = New Point(MessageTexts.dz2_, MessageTexts.ez2), .Name = MessageTexts.fz2 & i, .Parent = GroupBoxes(i), .Tag = i, .Text = String.Format(AppConstants.E1, hour, minut, sec), .Visible = True, .Size = New Size(MessageTexts.gz2, MessageTexts.hz2)}
+                        TextBoxes(rowCount) = New TextBox() With {.Location = New Point(MessageTexts.dz2_, MessageTexts.ez2), .Name = MessageTexts.fz2 & rowCount, .Parent = GroupBoxes(rowCount), .Tag = rowCount, .Text = String.Format(AppConstants.E1, hour, minut, sec), .Visible = True, .Size = New Size(MessageTexts.gz2, MessageTexts.hz2)}
 
                         ' Only the first matching branch runs. The h1 test is reached only when Q
                         ' matches none of the values above.
@@ -103,12 +103,12 @@ Public Class Select_res
                             TextBox1.Text = MessageTexts.uz2
                         End If
 
-                        AddHandler TextBoxes(i).LostFocus, AddressOf ПроверкаВведённогоЗначения_Разрешения
+                        AddHandler TextBoxes(rowCount).LostFocus, AddressOf ПроверкаВведённогоЗначения_Разрешения
                         Try
                             ' nt gathers option values from every item for the shared ComboBox1.
                             ' The empty Catch ignores an item without options.
                             For Each el In elem(MessageTexts.vz2)
-                                ComboBoxes(i).Items.Add(el(MessageTexts.wz2))
+                                ComboBoxes(rowCount).Items.Add(el(MessageTexts.wz2))
                                 If (nt.IndexOf(el(MessageTexts.xz2)) = -1) Then
                                     nt.Add(el(MessageTexts.yz2))
                                 End If
@@ -116,7 +116,7 @@ Public Class Select_res
                         Catch
                         End Try
 
-                        i += 1
+                        rowCount += 1
                     Next
 
                 Else
@@ -135,7 +135,7 @@ Public Class Select_res
                 Me.Close()
             End Try
 
-            ' SelectedIndex = 0 raises SelectedIndexChanged while rdb is still False, so the
+            ' SelectedIndex = 0 raises SelectedIndexChanged while rowsBuilt is still False, so the
             ' per-item boxes keep their own preselection.
             If nota0 = False Then
                 ComboBox1.Items.Add(MessageTexts.Cz2)
@@ -168,7 +168,7 @@ Public Class Select_res
             Try
                 ' TextBox1.Enabled decides the shape of the result in Button1_Click. With more
                 ' than one item it is off, so the per-item rows are used.
-                If i > 1 Then
+                If rowCount > 1 Then
                     TextBox1.Enabled = False
                     CheckBox1.Enabled = False
 
@@ -182,7 +182,7 @@ Public Class Select_res
                     Label2.Text = MessageTexts.Pz2
                 Else
                     ' A single row has nothing to toggle, but the shared range stays editable.
-                    If i = 1 Then
+                    If rowCount = 1 Then
                         CheckBox1.Enabled = False
                     End If
                     ' Splits the summed length su into hours, minutes and seconds for the shared
@@ -196,7 +196,7 @@ Public Class Select_res
             End Try
             ' Fixed layouts exist for up to three rows. With more, the designer sizes stay and
             ' Panel1 scrolls.
-            Select Case i
+            Select Case rowCount
                 Case 0
                     Button1.Top = MessageTexts.Vz2_
                     Me.Height = MessageTexts.Wz2_
@@ -217,7 +217,7 @@ Public Class Select_res
             ' Centres the window vertically in the primary screen's working area.
             Me.Top = (Screen.PrimaryScreen.WorkingArea.Height - Me.Height) / MessageTexts.evj
             ' Set last so the CheckBox1 and ComboBox1 handlers act only once every row is built.
-            rdb = True
+            rowsBuilt = True
         Catch ex As Exception
             DownloadService.RecordEventAsync(MessageTexts.evk, MessageTexts.evl, True, result.ToString + MessageTexts.evm + ex.Message + RuntimeState.SelectionInput.ToString)
             MsgBox(MessageTexts.evn)
@@ -269,14 +269,14 @@ Public Class Select_res
             End If
         End If
     End Sub
-    Private Sub cnt(sender As Object, e As CancelEventArgs) Handles MyBase.HelpButtonClicked
+    Private Sub Select_res_HelpButtonClicked(sender As Object, e As CancelEventArgs) Handles MyBase.HelpButtonClicked
         DownloadService.OpenLink(String.Format(MessageTexts.uA2, AppConstants.k3))
         e.Cancel = True
     End Sub
     Private Sub CheckBox1_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox1.CheckedChanged
 
         ' CheckBoxes is Nothing when no rows were built.
-        If rdb AndAlso CheckBoxes IsNot Nothing Then
+        If rowsBuilt AndAlso CheckBoxes IsNot Nothing Then
             For Each CheckBox In CheckBoxes
                 CheckBox.Checked = CheckBox1.Checked
             Next
@@ -289,7 +289,7 @@ Public Class Select_res
     ''' matched by exact text, and with no match the selection stays.
     ''' </summary>
     Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged
-        If rdb = True AndAlso ComboBoxes IsNot Nothing Then
+        If rowsBuilt = True AndAlso ComboBoxes IsNot Nothing Then
             For Each ComboBox In ComboBoxes
                 For Each it In ComboBox.Items
                     If String.Compare(ComboBox1.SelectedItem, MessageTexts.xA2) = 0 Then
@@ -326,8 +326,8 @@ Public Class Select_res
     ''' Takes the text before the first IA2 separator, then before the first JA2 separator, as an
     ''' integer. It throws when that part is not numeric.
     ''' </summary>
-    Private Function Разреш(i As String) As Integer
-        Return Int(i.Split(MessageTexts.IA2)(0).Split(MessageTexts.JA2)(0))
+    Private Function Разреш(rowCount As String) As Integer
+        Return Int(rowCount.Split(MessageTexts.IA2)(0).Split(MessageTexts.JA2)(0))
     End Function
     ''' <summary>
     ''' Resets RuntimeState.SelectionInput so a later dialog does not see this request's list.
@@ -407,7 +407,7 @@ Public Class Select_res
         Else
 
             Dim pi As JArray = JArray.Parse(MessageTexts.eB2)
-            For oi = 0 To i - 1
+            For oi = 0 To rowCount - 1
                 ' Unchecked rows add nothing to the result.
                 If CheckBoxes(oi).Checked Then
                     Dim vibor As String = MessageTexts.fB2
