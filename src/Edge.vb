@@ -34,8 +34,8 @@ Partial Class Edge
     Dim CanRetryInit As Boolean = True
     Dim CertShown As Boolean = False
 
-#Region "PID"
-    Dim PID As UInteger = 0
+#Region "BrowserProcessId"
+    Dim BrowserProcessId As UInteger = 0
 
 #End Region
 
@@ -263,13 +263,13 @@ Partial Class Edge
                 Catch ex As Exception
                 End Try
                 ' After a failed start CoreWebView2 is usually missing. The error is caught and
-                ' PID stays 0 in the report.
+                ' BrowserProcessId stays 0 in the report.
                 Try
-                    PID = WebView21.CoreWebView2.BrowserProcessId
+                    BrowserProcessId = WebView21.CoreWebView2.BrowserProcessId
                 Catch ex As Exception
                 End Try
 
-                DownloadService.RecordEventAsync(AppConstants.r, String.Format(MessageTexts.Y4, alreadyCheckCount), True, String.Format(MessageTexts.Z4, CType(PID, Object), alreadyCheckCount, MessageTexts.cnp, TaskName, MessageTexts.cnq, CVersion, MessageTexts.cnr, JObject.FromObject(e.InitializationException).ToString(Newtonsoft.Json.Formatting.None), MessageTexts.cns))
+                DownloadService.RecordEventAsync(AppConstants.r, String.Format(MessageTexts.Y4, alreadyCheckCount), True, String.Format(MessageTexts.Z4, CType(BrowserProcessId, Object), alreadyCheckCount, MessageTexts.cnp, TaskName, MessageTexts.cnq, CVersion, MessageTexts.cnr, JObject.FromObject(e.InitializationException).ToString(Newtonsoft.Json.Formatting.None), MessageTexts.cns))
             End If
         Catch exl As Exception
             ' Nothing escapes the event handler; any error, including one from a logging call, is

@@ -35,7 +35,7 @@ Partial Class Sett
         Me.VCompress = New System.Windows.Forms.CheckBox()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
         Me.TsNo = New System.Windows.Forms.CheckBox()
-        Me.ts = New System.Windows.Forms.ComboBox()
+        Me.ResolutionComboBox = New System.Windows.Forms.ComboBox()
         Me.TabPage2 = New System.Windows.Forms.TabPage()
         Me.GroupBox9 = New System.Windows.Forms.GroupBox()
         Me.FFmpeg_fullLog = New System.Windows.Forms.CheckBox()
@@ -210,7 +210,7 @@ Partial Class Sett
         'GroupBox2
         '
         Me.GroupBox2.Controls.Add(Me.TsNo)
-        Me.GroupBox2.Controls.Add(Me.ts)
+        Me.GroupBox2.Controls.Add(Me.ResolutionComboBox)
         Me.GroupBox2.Font = New System.Drawing.Font("맑은 고딕", 9.75!)
         Me.GroupBox2.Location = New System.Drawing.Point(264, 63)
         Me.GroupBox2.Name = "GroupBox2"
@@ -232,14 +232,14 @@ Partial Class Sett
         '
         'ts
         '
-        Me.ts.Font = New System.Drawing.Font("맑은 고딕", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.ts.FormattingEnabled = True
-        Me.ts.Items.AddRange(New Object() {"자동", "720p60", "720p", "624p", "540p", "360p"})
-        Me.ts.Location = New System.Drawing.Point(7, 20)
-        Me.ts.Name = "ts"
-        Me.ts.Size = New System.Drawing.Size(160, 23)
-        Me.ts.TabIndex = 2
-        Me.ts.Text = "자동"
+        Me.ResolutionComboBox.Font = New System.Drawing.Font("맑은 고딕", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.ResolutionComboBox.FormattingEnabled = True
+        Me.ResolutionComboBox.Items.AddRange(New Object() {"자동", "720p60", "720p", "624p", "540p", "360p"})
+        Me.ResolutionComboBox.Location = New System.Drawing.Point(7, 20)
+        Me.ResolutionComboBox.Name = "ts"
+        Me.ResolutionComboBox.Size = New System.Drawing.Size(160, 23)
+        Me.ResolutionComboBox.TabIndex = 2
+        Me.ResolutionComboBox.Text = "자동"
         '
         'TabPage2
         '
@@ -707,7 +707,7 @@ Partial Class Sett
     Friend WithEvents GroupBox5 As GroupBox
     Friend WithEvents VCompress As CheckBox
     Friend WithEvents GroupBox2 As GroupBox
-    Friend WithEvents ts As ComboBox
+    Friend WithEvents ResolutionComboBox As ComboBox
     Friend WithEvents TabPage2 As TabPage
     Friend WithEvents dlog As CheckBox
     Friend WithEvents slog As CheckBox

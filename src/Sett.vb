@@ -28,7 +28,7 @@ Public Class Sett
         Try
             FolderBrowser.SelectedPath = settings(AppConstants.SettingKey)(AppConstants.DownloadFolderKey).ToString
             FolderText.Text = FolderBrowser.SelectedPath
-            ts.SelectedIndex = settings(AppConstants.SettingKey)(AppConstants.ResolutionKey)
+            ResolutionComboBox.SelectedIndex = settings(AppConstants.SettingKey)(AppConstants.ResolutionKey)
             GroupBox5.Enabled = False
             Dim jti As JToken = settings(AppConstants.SettingKey)(AppConstants.TsSaveKey)
             Select Case CStr(jti)
@@ -89,10 +89,10 @@ Public Class Sett
 
     End Sub
 
-    Private Sub ts_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ts.SelectedIndexChanged
+    Private Sub ResolutionComboBox_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ResolutionComboBox.SelectedIndexChanged
         If svload Then
-            settings(AppConstants.SettingKey)(AppConstants.ResolutionKey) = ts.SelectedIndex
-            AppConstants.SettingLog.RecordEventAsync(MessageTexts.ResolutionChanged & CStr(ts.SelectedIndex), False, "설정난")
+            settings(AppConstants.SettingKey)(AppConstants.ResolutionKey) = ResolutionComboBox.SelectedIndex
+            AppConstants.SettingLog.RecordEventAsync(MessageTexts.ResolutionChanged & CStr(ResolutionComboBox.SelectedIndex), False, "설정난")
             Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
 
         End If
@@ -108,20 +108,20 @@ Public Class Sett
                 Case 0
                     tsave = AppConstants.TsSaveDeleteOnSuccess
                     GroupBox5.Enabled = True
-                    If ts.SelectedIndex > 3 Then
+                    If ResolutionComboBox.SelectedIndex > 3 Then
                         zw(AppConstants.ResolutionKey) = 0
-                        ts.SelectedIndex = 0
+                        ResolutionComboBox.SelectedIndex = 0
                     End If
                 Case 1
                     tsave = AppConstants.TsSaveDeleteAfterTry
-                    If ts.SelectedIndex > 3 Then
+                    If ResolutionComboBox.SelectedIndex > 3 Then
                         zw(AppConstants.ResolutionKey) = 0
-                        ts.SelectedIndex = 0
+                        ResolutionComboBox.SelectedIndex = 0
                     End If
                 Case 2
                     tsave = AppConstants.TsSaveKeep
                     zw(AppConstants.ResolutionKey) = 5
-                    ts.SelectedIndex = 5
+                    ResolutionComboBox.SelectedIndex = 5
                 Case 3
                     tsave = AppConstants.TsSaveOnly
                 Case 4

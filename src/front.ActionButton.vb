@@ -252,7 +252,7 @@ Partial Public Class front
                         Else
                             ' The index stored in the settings must be inside the list's Items, or
                             ' this throws.
-                            nup = ujsonne & My.Forms.Sett.ts.Items(CInt(json.SelectToken(BasePathKey).SelectToken(BasePathIndex).ToString)).ToString
+                            nup = ujsonne & My.Forms.Sett.ResolutionComboBox.Items(CInt(json.SelectToken(BasePathKey).SelectToken(BasePathIndex).ToString)).ToString
 
                         End If
 
@@ -345,7 +345,7 @@ Partial Public Class front
                             nup = ujsonne & NoAddsA
 
                         Else
-                            nup = ujsonne & My.Forms.Sett.ts.Items(CInt(json.SelectToken(BasePathKeyA).SelectToken(BasePathIndexA).ToString)).ToString
+                            nup = ujsonne & My.Forms.Sett.ResolutionComboBox.Items(CInt(json.SelectToken(BasePathKeyA).SelectToken(BasePathIndexA).ToString)).ToString
 
                         End If
                         DownloadTimer.Enabled = True

@@ -27,7 +27,7 @@ Partial Public Class front
             If title <> p.cco Then output = FrontState.SanitizeFileName(title) & output
             Dim lastError As Exception
             Try
-                If CInt(json.SelectToken(p.ccp).SelectToken(p.ccq).ToString) > 3 Then options += p.ccr & Mid(My.Forms.Sett.ts.Items(json.SelectToken(p.ccs).SelectToken(p.cct).ToString).ToString, 2) & p.af1
+                If CInt(json.SelectToken(p.ccp).SelectToken(p.ccq).ToString) > 3 Then options += p.ccr & Mid(My.Forms.Sett.ResolutionComboBox.Items(json.SelectToken(p.ccs).SelectToken(p.cct).ToString).ToString, 2) & p.af1
             Catch ex As Exception
                 lastError = ex
             End Try
@@ -37,7 +37,7 @@ Partial Public Class front
                 If json.SelectToken(p.ff1).SelectToken(p.gf1).ToString = p.hf1 Then
                     topProcess1.StartInfo.Arguments = p.if1 & json.SelectToken(p.jf1).SelectToken(p.kf1).ToString & p.lf1 & output & p.mf1 & url & options
                 Else
-                    topProcess1.StartInfo.Arguments = p.nf1 & json.SelectToken(p.of1).SelectToken(p.pf1).ToString & p.qf1 & output & My.Forms.Sett.ts.Items(json.SelectToken(p.rf1).SelectToken(p.sf1).ToString).ToString & p.tf1 & url & options
+                    topProcess1.StartInfo.Arguments = p.nf1 & json.SelectToken(p.of1).SelectToken(p.pf1).ToString & p.qf1 & output & My.Forms.Sett.ResolutionComboBox.Items(json.SelectToken(p.rf1).SelectToken(p.sf1).ToString).ToString & p.tf1 & url & options
                 End If
             End If
             If SaveCheckBox.Visible = True Then

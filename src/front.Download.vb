@@ -52,7 +52,7 @@ Partial Public Class front
         Else
             ' This layout adds an item from form i's list, chosen by an index held in settings.
             ' CInt throws if that value is not numeric.
-            engine.StartInfo.Arguments = QuoteArgument(address) & p.Qx & firstSetting & p.Rx & secondSetting & p.Sx & startTime & My.Forms.Sett.ts.Items(CInt(settings.SelectToken(p.Tx).SelectToken(p.Ux).ToString)).ToString & p.Vx & options & p.Yx & FrontState.UserAgent & p.blx
+            engine.StartInfo.Arguments = QuoteArgument(address) & p.Qx & firstSetting & p.Rx & secondSetting & p.Sx & startTime & My.Forms.Sett.ResolutionComboBox.Items(CInt(settings.SelectToken(p.Tx).SelectToken(p.Ux).ToString)).ToString & p.Vx & options & p.Yx & FrontState.UserAgent & p.blx
         End If
         engine.StartInfo.CreateNoWindow = True
         ' Redirecting output requires UseShellExecute to be False. Otherwise Start throws.

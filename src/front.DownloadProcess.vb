@@ -18,7 +18,7 @@ Partial Public Class front
         If CDbl(settings.SelectToken(Global.p.Sd1).SelectToken(Global.p.Td1).ToString()) = Global.p.Ud1 Then
             downloader.StartInfo.Arguments = Global.p.Wd1 & sourceUrl & Global.p.Xd1 & FrontState.UserAgent & Global.p.Yd1 & extraOption & Global.p.Zd1 & settings.SelectToken(Global.p.cca).SelectToken(Global.p.ccb).ToString() & Global.p.ccc & itemName & Now.ToString(Global.p.ccf) & Global.p.cch
         Else
-            downloader.StartInfo.Arguments = Global.p.ccj & sourceUrl & Global.p.ae1 & FrontState.UserAgent & Global.p.be1 & extraOption & Global.p.ce1 & settings.SelectToken(Global.p.de1).SelectToken(Global.p.ee1).ToString() & Global.p.fe1 & itemName & Now.ToString(Global.p.ie1) & My.Forms.Sett.ts.Items(CInt(settings.SelectToken(Global.p.ke1).SelectToken(Global.p.le1).ToString())).ToString() & Global.p.ne1
+            downloader.StartInfo.Arguments = Global.p.ccj & sourceUrl & Global.p.ae1 & FrontState.UserAgent & Global.p.be1 & extraOption & Global.p.ce1 & settings.SelectToken(Global.p.de1).SelectToken(Global.p.ee1).ToString() & Global.p.fe1 & itemName & Now.ToString(Global.p.ie1) & My.Forms.Sett.ResolutionComboBox.Items(CInt(settings.SelectToken(Global.p.ke1).SelectToken(Global.p.le1).ToString())).ToString() & Global.p.ne1
         End If
 
         Console.WriteLine(downloader.StartInfo.Arguments)

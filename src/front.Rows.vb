@@ -36,7 +36,7 @@ Partial Public Class front
                         If CDbl(objJson.SelectToken(p.s01).SelectToken(p.t01).ToString) = p.u01 Then
                             tmpFilename = FrontState.DownloadTitleLabels(index).Text & p.v01
                         Else
-                            tmpFilename = FrontState.DownloadTitleLabels(index).Text & My.Forms.Sett.ts.Items(CInt(objJson.SelectToken(p.w01).SelectToken(p.x01).ToString())).ToString
+                            tmpFilename = FrontState.DownloadTitleLabels(index).Text & My.Forms.Sett.ResolutionComboBox.Items(CInt(objJson.SelectToken(p.w01).SelectToken(p.x01).ToString())).ToString
                         End If
 
                         Dim tmpPath As String = objJson.SelectToken(p.y01).SelectToken(p.z01).ToString
@@ -76,7 +76,7 @@ Partial Public Class front
                     If CDbl(objJson.SelectToken(p.S01).SelectToken(p.T01).ToString) = p.U01 Then
                         tmpFilename = FrontState.DownloadTitleLabels(index).Text & p.V01
                     Else
-                        tmpFilename = FrontState.DownloadTitleLabels(index).Text & My.Forms.Sett.ts.Items(CInt(objJson.SelectToken(p.W01).SelectToken(p.X01).ToString())).ToString
+                        tmpFilename = FrontState.DownloadTitleLabels(index).Text & My.Forms.Sett.ResolutionComboBox.Items(CInt(objJson.SelectToken(p.W01).SelectToken(p.X01).ToString())).ToString
                     End If
                     Dim tmpPath As String = objJson.SelectToken(p.Y01).SelectToken(p.Z01).ToString
                     If FrontState.DownloadTags(index) = p.bxa Then
@@ -202,7 +202,7 @@ Partial Public Class front
                 If CDbl(objJson.SelectToken(p.z11).SelectToken(p.A11).ToString) = p.B11 Then
                     tmpFilename = OldName & p.C11
                 Else
-                    tmpFilename = OldName & My.Forms.Sett.ts.Items(CInt(objJson.SelectToken(p.D11).SelectToken(p.E11).ToString())).ToString
+                    tmpFilename = OldName & My.Forms.Sett.ResolutionComboBox.Items(CInt(objJson.SelectToken(p.D11).SelectToken(p.E11).ToString())).ToString
                 End If
                 Dim oFile As New FileInfo(objJson.SelectToken(p.F11).SelectToken(p.G11).ToString & p.H11 & tmpFilename)
                 Dim tmpPath As String = objJson.SelectToken(p.I11).SelectToken(p.J11).ToString

@@ -40,7 +40,7 @@ Partial Public Class front
                 If settings.SelectToken(p.dW).SelectToken(p.eW).ToString = p.fW Then
                     listText = listText & p.gW & part & p.hW & p.iW
                 Else
-                    listText = listText & p.jW & part & My.Forms.Sett.ts.Items(CInt(settings.SelectToken(p.kW).SelectToken(p.lW).ToString)).ToString & p.mW & p.nW
+                    listText = listText & p.jW & part & My.Forms.Sett.ResolutionComboBox.Items(CInt(settings.SelectToken(p.kW).SelectToken(p.lW).ToString)).ToString & p.mW & p.nW
                 End If
                 StartPartOrConversion(source, slotLines(slot, CInt(part - 1)), part, folder, rowIndex, slot, False)
                 Try
@@ -79,7 +79,7 @@ Partial Public Class front
             If settings.SelectToken(p.xW).SelectToken(p.yW).ToString = p.zW Then
                 merger.StartInfo.Arguments = p.AW & fileName & p.BW
             Else
-                merger.StartInfo.Arguments = p.CW & fileName & My.Forms.Sett.ts.Items(CInt(settings.SelectToken(p.DW).SelectToken(p.EW).ToString)).ToString & p.FW
+                merger.StartInfo.Arguments = p.CW & fileName & My.Forms.Sett.ResolutionComboBox.Items(CInt(settings.SelectToken(p.DW).SelectToken(p.EW).ToString)).ToString & p.FW
             End If
             merger.StartInfo.WorkingDirectory = folder
             merger.StartInfo.CreateNoWindow = True
@@ -104,7 +104,7 @@ Partial Public Class front
                     Try
                         ' The part file name is built the same way as its line in the list file. A
                         ' part that cannot be deleted is skipped without notice.
-                        If settings.SelectToken(p.LW).SelectToken(p.MW).ToString = p.NW Then My.Computer.FileSystem.DeleteFile(folder & p.OW & part & p.PW) Else My.Computer.FileSystem.DeleteFile(folder & p.QW & part & My.Forms.Sett.ts.Items(CInt(settings.SelectToken(p.RW).SelectToken(p.SW).ToString)).ToString)
+                        If settings.SelectToken(p.LW).SelectToken(p.MW).ToString = p.NW Then My.Computer.FileSystem.DeleteFile(folder & p.OW & part & p.PW) Else My.Computer.FileSystem.DeleteFile(folder & p.QW & part & My.Forms.Sett.ResolutionComboBox.Items(CInt(settings.SelectToken(p.RW).SelectToken(p.SW).ToString)).ToString)
                     Catch ex As Exception
                     End Try
                 Next

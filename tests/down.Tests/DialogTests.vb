@@ -31,7 +31,7 @@ Public Class DialogTests
 
         settings.FolderBrowser.SelectedPath = folder
         Answering(Sub() settings.FolderButton.PerformClick(), "OK")
-        settings.ts.SelectedIndex = 2
+        settings.ResolutionComboBox.SelectedIndex = 2
         settings.uimsg.Checked = True
         settings.Twitch_proxy.Text = AppConstants.ProxyOffText
         settings.Close()
@@ -40,7 +40,7 @@ Public Class DialogTests
         Dim reopened = Global.down.My.MyProject.Forms.Sett
         Assert.NotSame(settings, reopened)
         Assert.Equal(folder, reopened.FolderText.Text)
-        Assert.Equal(2, reopened.ts.SelectedIndex)
+        Assert.Equal(2, reopened.ResolutionComboBox.SelectedIndex)
         Assert.True(reopened.uimsg.Checked)
         Assert.False(main.ToolTip1.Active)
         Assert.Equal(AppConstants.ProxyOffText, reopened.Twitch_proxy.Text)
