@@ -1,9 +1,9 @@
 Imports System.Linq.Expressions
 
 Public Class Form8
-    Dim latestVerion As String
+    Dim latestVersion As String
     Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        DownloadService.OpenLink(latestVerion)
+        DownloadService.OpenLink(latestVersion)
     End Sub
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Me.Close()
@@ -24,7 +24,7 @@ Public Class Form8
         temp = str.Split(W1.W)
         Dim thisVer As String() = temp(2).Split(r2.TS)
         ' Stored before the early exit so both links still get the full version text.
-        latestVerion = str
+        latestVersion = str
         LinkLabel1.Text = r2.US & str
         ' With fewer than two parts only the group title changes: Label1 keeps its designer text
         ' and the resizing below is skipped.
@@ -80,6 +80,6 @@ Public Class Form8
     End Sub
 
     Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
-        DownloadService.OpenLink(String.Format(r2.kT, W1.p2) + latestVerion)
+        DownloadService.OpenLink(String.Format(r2.kT, W1.p2) + latestVersion)
     End Sub
 End Class

@@ -387,8 +387,8 @@ Public Class HeadlessEdge2
         End Try
     End Function
 
-    Private Sub ShowMessage(aa As String, Optional bb As MsgBoxStyle = MsgBoxStyle.OkOnly, Optional cc As Object = Nothing, Optional dd As System.Action = Nothing)
-        MsgBox(aa, bb, cc)
+    Private Sub ShowMessage(prompt As String, Optional buttons As MsgBoxStyle = MsgBoxStyle.OkOnly, Optional title As Object = Nothing, Optional dd As System.Action = Nothing)
+        MsgBox(prompt, buttons, title)
     End Sub
 
     Private Sub Do_Block_WebResourceRequested(sender As Object, e As CoreWebView2WebResourceRequestedEventArgs)
@@ -723,9 +723,9 @@ Public Class HeadlessEdge2
         Me.Close()
     End Sub
 
-    Private Sub SendAndScheduleClose(aa As String, bb As String)
+    Private Sub SendAndScheduleClose(url As String, title As String)
 
-        My.Forms.Front.Awaiter(aa, bb, r2.hz2)
+        My.Forms.Front.Awaiter(url, title, r2.hz2)
 
         CloseTimer.Enabled = False
         CloseTimer.Interval = r2.iz2

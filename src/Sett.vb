@@ -249,7 +249,7 @@ Public Class Sett
         End If
     End Sub
 
-    Private Sub Form6_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
+    Private Sub Sett_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         String.Format(AppConstants.HelpPageFormat, AppConstants.WikiServer).OpenLink()
         e.Cancel = True
     End Sub
@@ -483,7 +483,7 @@ Public Class Sett
         RuntimeState.ToolBusy = False
     End Sub
 
-    Private Sub Form6_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Sett_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         e.Cancel = True
         Try
             If FFcheck.IsBusy Then

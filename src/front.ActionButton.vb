@@ -8,7 +8,7 @@ Partial Public Class front
 
 
 
-    Private Sub OpenExe(ByVal aa As System.Object, ByVal ab As System.EventArgs)
+    Private Sub OpenExe(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' The button caption works as the state: the error caption opens the report, the resting
         ' caption stops or resumes the merge, and any other caption starts a new download.
         If ActionButton.Text = U2Err Then
@@ -376,8 +376,8 @@ Partial Public Class front
         End If
     End Sub
 
-    Private Sub DirGetWorker_DoWork(ByVal aa As Object, ByVal ab As DoWorkEventArgs)
-        Dim hi As DownloadJob = CType(ab.Argument, DownloadJob)
+    Private Sub DirGetWorker_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
+        Dim hi As DownloadJob = CType(e.Argument, DownloadJob)
 
         Dim kmax As String = hi.ItemKey
         Dim nym As Integer = hi.RowIndex

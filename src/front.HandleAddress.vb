@@ -10,7 +10,7 @@ Partial Public Class front
     ''' fills the detail fields and either shows the panel or queues a recording job. Exceptions
     ''' not caught inside a branch end in the final Catch.
     ''' </summary>
-    Private Sub HandleAddress(ByVal aa As Object, ByVal ab As EventArgs)
+    Private Sub HandleAddress(ByVal sender As Object, ByVal e As EventArgs)
         ' While FrontState.SuppressAddressInput is set, nothing else runs and no state is changed.
         If FrontState.SuppressAddressInput Then
             MsgBox(p.PA)

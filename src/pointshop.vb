@@ -31,13 +31,13 @@ Public Class pointshop
 
             End Try
 
-            webLoad2()
+            InitializeBrowser()
 
         End If
 
     End Sub
 
-    Private Async Sub webLoad2()
+    Private Async Sub InitializeBrowser()
 
         Dim _environmentOptions As CoreWebView2EnvironmentOptions = New CoreWebView2EnvironmentOptions(Nothing, Nothing, Nothing, False, Nothing)
 
