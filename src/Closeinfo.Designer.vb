@@ -22,7 +22,7 @@ Partial Class Closeinfo
     '코드 편집기를 사용하여 수정하지 마십시오.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.Label1 = New WebHelpers.StatusLabel()
+        Me.Label1 = New System.Windows.Forms.Label()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
@@ -66,6 +66,6 @@ Partial Class Closeinfo
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents Label1 As WebHelpers.StatusLabel
+    Friend WithEvents Label1 As Label
     Friend WithEvents Button1 As System.Windows.Forms.Button
 End Class

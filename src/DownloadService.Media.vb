@@ -10,7 +10,7 @@ Partial Module DownloadService
     ''' </summary>
     Public Function DownloadPlaylist(ByVal url As String, ByVal path As String, Optional chk As Boolean = True, Optional kkind As String = "-", Optional coo As String = "", Optional pv As String = "") As Boolean
         If kkind = MessageTexts.PM2 Then
-            Dim w3 As New WebHelpers.ExtendedWebClient
+            Dim w3 As New System.Net.WebClient
             w3.Headers.Add(CType(MessageTexts.QM2, Net.HttpRequestHeader), MessageTexts.RM2)
             If coo <> MessageTexts.SM2 Then w3.Headers.Add(CType(MessageTexts.TM2, Net.HttpRequestHeader), coo)
             If pv <> MessageTexts.UM2 Then w3.Headers.Add(CType(MessageTexts.VM2, Net.HttpRequestHeader), pv)
@@ -140,7 +140,7 @@ Partial Module DownloadService
     Function FetchMediaInfo(ByVal inp As String, Optional replacedel As String = "", Optional kind As String = "", Optional pv As String = "", Optional pageText As String = "", Optional enOC As Boolean = False) As Newtonsoft.Json.Linq.JObject
         Dim del As String = MessageTexts.lN2
 
-        Dim w3 As New WebHelpers.ExtendedWebClient
+        Dim w3 As New System.Net.WebClient
         w3.Headers.Add(CType(MessageTexts.mN2, Net.HttpRequestHeader), MessageTexts.nN2)
 
 

@@ -325,7 +325,7 @@ Partial Module DownloadService
         ' The same key tags every later record of this call.
         RecordEventAsync(_CONNECT_UNIQUE_KEY, String.Format(MessageTexts.FL2, url_arg), False, MessageTexts.GL2)
 
-        Dim webClient As New WebHelpers.ExtendedWebClient()
+        Dim webClient As New WebClient()
 
         '' 헤더추가
         webClient.Headers.Add(CType(MessageTexts.HL2, HttpRequestHeader), MessageTexts.IL2)
@@ -674,7 +674,7 @@ Partial Module DownloadService
     ''' GETs the text at url; a failure throws to the caller.
     ''' </summary>
     Public Function StartQ(url As String) As String
-        Using client As New WebHelpers.ExtendedWebClient With {.Encoding = System.Text.Encoding.UTF8}
+        Using client As New WebClient With {.Encoding = System.Text.Encoding.UTF8}
             client.Headers.Add(HttpRequestHeader.UserAgent, AppConstants.UserAgent)
             Return client.DownloadString(url)
         End Using
@@ -710,7 +710,7 @@ Partial Module DownloadService
         Task.Run(
             Sub()
                 Try
-                    Using output As New System.IO.FileStream(outPath, System.IO.FileMode.Create), client As New WebHelpers.ExtendedWebClient
+                    Using output As New System.IO.FileStream(outPath, System.IO.FileMode.Create), client As New WebClient
                         For index = 0 To segmentUrls.Count - 1
                             Dim data = client.DownloadData(CStr(segmentUrls(index)))
                             output.Write(data, 0, data.Length)

@@ -22,7 +22,7 @@ Partial Class Everify
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me.Label1 = New WebHelpers.StatusLabel()
+        Me.Label1 = New System.Windows.Forms.Label()
         Me.TextBox1 = New System.Windows.Forms.TextBox()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
@@ -73,7 +73,7 @@ Partial Class Everify
 
     End Sub
 
-    Friend WithEvents Label1 As WebHelpers.StatusLabel
+    Friend WithEvents Label1 As Label
     Friend WithEvents TextBox1 As TextBox
     Friend WithEvents Button1 As Button
 End Class

@@ -32,46 +32,46 @@ Partial Public Class Form4
     Friend WithEvents TabPage6 As TabPage
     Friend WithEvents TabControl2 As TabControl
     Friend WithEvents TabPage3 As TabPage
-    Friend WithEvents Label8 As WebHelpers.StatusLabel
-    Friend WithEvents Label7 As WebHelpers.StatusLabel
-    Friend WithEvents Label6 As WebHelpers.StatusLabel
-    Friend WithEvents Label5 As WebHelpers.StatusLabel
-    Friend WithEvents Label4 As WebHelpers.StatusLabel
+    Friend WithEvents Label8 As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Label4 As Label
     Friend WithEvents GroupBox3 As GroupBox
     Friend WithEvents 素材変換_Label As Button
     Friend WithEvents パソコン_ProgressBar As ProgressBar
     Friend WithEvents GroupBox2 As GroupBox
     Friend WithEvents ComboBox4 As ComboBox
     Friend WithEvents ComboBox1 As ComboBox
-    Friend WithEvents Label3 As WebHelpers.StatusLabel
-    Friend WithEvents Label24 As WebHelpers.StatusLabel
-    Friend WithEvents Label2 As WebHelpers.StatusLabel
-    Friend WithEvents Label1 As WebHelpers.StatusLabel
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label24 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label1 As Label
     Friend WithEvents SecondsUpDown As NumericUpDown
     Friend WithEvents MinutesUpDown As NumericUpDown
     Friend WithEvents NumericUpDown3 As NumericUpDown
     Friend WithEvents HoursUpDown As NumericUpDown
     Friend WithEvents NumericUpDown2 As NumericUpDown
     Friend WithEvents NumericUpDown1 As NumericUpDown
-    Friend WithEvents Label15 As WebHelpers.StatusLabel
+    Friend WithEvents Label15 As Label
     Friend WithEvents GroupBox1 As GroupBox
     Friend WithEvents FolderText As TextBox
     Friend WithEvents FolderButton As Button
     Friend WithEvents TabPage4 As TabPage
-    Friend WithEvents Label9 As WebHelpers.StatusLabel
-    Friend WithEvents Label13 As WebHelpers.StatusLabel
-    Friend WithEvents Label14 As WebHelpers.StatusLabel
-    Friend WithEvents Label16 As WebHelpers.StatusLabel
+    Friend WithEvents Label9 As Label
+    Friend WithEvents Label13 As Label
+    Friend WithEvents Label14 As Label
+    Friend WithEvents Label16 As Label
     Friend WithEvents GroupBox6 As GroupBox
     Friend WithEvents Button4 As Button
     Friend WithEvents TextBox1 As TextBox
-    Friend WithEvents Label11 As WebHelpers.StatusLabel
+    Friend WithEvents Label11 As Label
     Friend WithEvents Button5 As Button
     Friend WithEvents ComboBox2 As ComboBox
-    Friend WithEvents Label12 As WebHelpers.StatusLabel
-    Friend WithEvents Label10 As WebHelpers.StatusLabel
+    Friend WithEvents Label12 As Label
+    Friend WithEvents Label10 As Label
     Friend WithEvents GroupBox4 As GroupBox
-    Friend WithEvents LinkLabel1 As WebHelpers.HyperLinkLabel
+    Friend WithEvents LinkLabel1 As LinkLabel
     Friend WithEvents Filelists As ListBox
     Friend WithEvents Button6 As Button
     Friend WithEvents Button3 As Button
@@ -80,13 +80,13 @@ Partial Public Class Form4
     Friend WithEvents GroupBox9 As GroupBox
     Friend WithEvents AudioNewFile As ComboBox
     Friend WithEvents ComboBox3 As ComboBox
-    Friend WithEvents Label17 As WebHelpers.StatusLabel
-    Friend WithEvents Label18 As WebHelpers.StatusLabel
-    Friend WithEvents Label19 As WebHelpers.StatusLabel
-    Friend WithEvents Label20 As WebHelpers.StatusLabel
-    Friend WithEvents Label21 As WebHelpers.StatusLabel
-    Friend WithEvents Label22 As WebHelpers.StatusLabel
-    Friend WithEvents Label23 As WebHelpers.StatusLabel
+    Friend WithEvents Label17 As Label
+    Friend WithEvents Label18 As Label
+    Friend WithEvents Label19 As Label
+    Friend WithEvents Label20 As Label
+    Friend WithEvents Label21 As Label
+    Friend WithEvents Label22 As Label
+    Friend WithEvents Label23 As Label
     Friend WithEvents GroupBox8 As GroupBox
     Friend WithEvents Button9 As Button
     Friend WithEvents ProgressBar2 As ProgressBar
@@ -96,11 +96,11 @@ Partial Public Class Form4
     Friend WithEvents GroupBox5 As GroupBox
     Friend WithEvents TextBox2 As TextBox
     Friend WithEvents Button7 As Button
-    Friend WithEvents Label25 As WebHelpers.StatusLabel
+    Friend WithEvents Label25 As Label
     Friend WithEvents TextBox4 As TextBox
     Friend WithEvents TextBox5 As TextBox
-    Friend WithEvents Label28 As WebHelpers.StatusLabel
-    Friend WithEvents Label26 As WebHelpers.StatusLabel
+    Friend WithEvents Label28 As Label
+    Friend WithEvents Label26 As Label
     Friend WithEvents TabPage7 As TabPage
     Friend WithEvents GroupBox10 As GroupBox
     Friend WithEvents Button10 As Button
@@ -113,17 +113,17 @@ Partial Public Class Form4
     ''' These labels are not declared WithEvents, so Handles clauses cannot name them. Any handler
     ''' for their events has to be attached with AddHandler.
     ''' </summary>
-    Friend _infoLabel1 As WebHelpers.StatusLabel
-    Friend _infoLabel2 As WebHelpers.StatusLabel
+    Friend _infoLabel1 As Label
+    Friend _infoLabel2 As Label
     Friend WithEvents GroupBox12 As GroupBox
     Friend WithEvents TextBox8 As TextBox
     Friend WithEvents Button11 As Button
     Friend WithEvents Label27 As Label
-    Friend _infoLabel3 As WebHelpers.StatusLabel
-    Friend _infoLabel4 As WebHelpers.StatusLabel
-    Friend _infoLabel5 As WebHelpers.StatusLabel
-    Friend _infoLabel6 As WebHelpers.StatusLabel
-    Friend _infoLabel7 As WebHelpers.StatusLabel
+    Friend _infoLabel3 As Label
+    Friend _infoLabel4 As Label
+    Friend _infoLabel5 As Label
+    Friend _infoLabel6 As Label
+    Friend _infoLabel7 As Label
     Friend WithEvents CheckBox1 As CheckBox
     Friend WithEvents url As DataGridViewTextBoxColumn
     Friend WithEvents host As DataGridViewTextBoxColumn
@@ -208,7 +208,7 @@ Partial Public Class Form4
         Me.TextBox1 = New System.Windows.Forms.TextBox()
         Me.ComboBox2 = New System.Windows.Forms.ComboBox()
         Me.Button4 = New System.Windows.Forms.Button()
-        Me.Label10 = New WebHelpers.StatusLabel()
+        Me.Label10 = New System.Windows.Forms.Label()
         Me.GroupBox5 = New System.Windows.Forms.GroupBox()
         Me.GroupBox7 = New System.Windows.Forms.GroupBox()
         Me.AudioNewFile = New System.Windows.Forms.ComboBox()

@@ -22,14 +22,14 @@ Partial Class Form8
     '코드 편집기를 사용하여 수정하지 마십시오.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me.LinkLabel1 = New WebHelpers.HyperLinkLabel()
+        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.Label1 = New WebHelpers.StatusLabel()
+        Me.Label1 = New System.Windows.Forms.Label()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.Button2 = New System.Windows.Forms.Button()
-        Me.LinkLabel2 = New WebHelpers.HyperLinkLabel()
+        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
         Me.Button3 = New System.Windows.Forms.Button()
-        Me.KeyStatusLabel = New WebHelpers.StatusLabel()
+        Me.KeyStatusLabel = New System.Windows.Forms.Label()
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -137,12 +137,12 @@ Partial Class Form8
 
     End Sub
 
-    Friend WithEvents LinkLabel1 As WebHelpers.HyperLinkLabel
+    Friend WithEvents LinkLabel1 As LinkLabel
     Friend WithEvents GroupBox1 As GroupBox
     Friend WithEvents Button1 As Button
     Friend WithEvents Button2 As Button
-    Friend WithEvents Label1 As WebHelpers.StatusLabel
-    Friend WithEvents LinkLabel2 As WebHelpers.HyperLinkLabel
+    Friend WithEvents Label1 As Label
+    Friend WithEvents LinkLabel2 As LinkLabel
     Friend WithEvents Button3 As Button
-    Friend WithEvents KeyStatusLabel As WebHelpers.StatusLabel
+    Friend WithEvents KeyStatusLabel As Label
 End Class

@@ -287,7 +287,7 @@ Public Class HeadlessEdge2
             Try
                 If Not cookie_domain = r2.YA2 Then
                     AddHandler WebView21.CoreWebView2.WebMessageReceived, AddressOf CoreWebView2_WebMessageReceived
-                    Dim web_client As New WebHelpers.ExtendedWebClient()
+                    Dim web_client As New WebClient()
                     web_client.Encoding = Encoding.UTF8
                     Dim js_name As String = cookie_domain.Replace(r2.ZA2, r2.eya)
                     Dim js_must As String = web_client.DownloadString(String.Format(r2.eyb, W1.n2, js_name))
@@ -548,8 +548,7 @@ Public Class HeadlessEdge2
 
     Private Async Function get_response_body(res As CoreWebView2WebResourceResponseView) As Task(Of String)
         Dim sdd As Task(Of Stream) = res.GetContentAsync()
-        Dim bodys As String = Await GetContentFromStreamTask(sdd)
-        Return bodys
+        Return Await GetContentFromStreamTask(sdd)
     End Function
 
     Private Async Function GetContentFromStreamTask(stream As Task(Of Stream)) As Task(Of String)
@@ -1217,7 +1216,7 @@ Public Class HeadlessEdge2
 
     Private Sub CoreWebView2_FrameCreated(sender As Object, e As CoreWebView2FrameCreatedEventArgs)
         If Not cookie_domain = r2.jz2 Then
-            Dim web_client As New WebHelpers.ExtendedWebClient()
+            Dim web_client As New WebClient()
             Dim inner_src As String = web_client.DownloadString(String.Format(r2.kz2, W1.n2, cookie_domain))
             AddHandler e.Frame.WebMessageReceived, AddressOf CoreWebView2_WebMessageReceived
             AddHandler e.Frame.NavigationCompleted,

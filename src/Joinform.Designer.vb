@@ -27,7 +27,7 @@ Partial Class Joinform
         Me.PasswordBox = New System.Windows.Forms.TextBox()
         Me.IdBox = New System.Windows.Forms.TextBox()
         Me.TitleBar = New System.Windows.Forms.Panel()
-        Me.TitleLabel = New WebHelpers.StatusLabel()
+        Me.TitleLabel = New System.Windows.Forms.Label()
         Me.CloseButton = New System.Windows.Forms.Button()
         Me.MinimizeButton = New System.Windows.Forms.Button()
         Me.Divider = New System.Windows.Forms.Panel()
@@ -43,8 +43,8 @@ Partial Class Joinform
         Me.SuccessIconBox = New System.Windows.Forms.PictureBox()
         Me.FirstIconBox = New System.Windows.Forms.PictureBox()
         Me.LogoBox = New System.Windows.Forms.PictureBox()
-        Me.ErrorLabel = New WebHelpers.StatusLabel()
-        Me.InfoLabel = New WebHelpers.StatusLabel()
+        Me.ErrorLabel = New System.Windows.Forms.Label()
+        Me.InfoLabel = New System.Windows.Forms.Label()
         Me.TitleBar.SuspendLayout()
         CType(Me.LoadingIconBox, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.SuccessIconBox, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -300,7 +300,7 @@ Partial Class Joinform
     Friend WithEvents PasswordBox As System.Windows.Forms.TextBox
     Friend WithEvents IdBox As System.Windows.Forms.TextBox
     Friend WithEvents TitleBar As System.Windows.Forms.Panel
-    Friend WithEvents TitleLabel As WebHelpers.StatusLabel
+    Friend WithEvents TitleLabel As Label
     Friend WithEvents CloseButton As System.Windows.Forms.Button
     Friend WithEvents MinimizeButton As System.Windows.Forms.Button
     Friend WithEvents Divider As System.Windows.Forms.Panel
@@ -316,6 +316,6 @@ Partial Class Joinform
     Friend WithEvents SuccessIconBox As System.Windows.Forms.PictureBox
     Friend WithEvents LoadingIconBox As System.Windows.Forms.PictureBox
     Friend WithEvents LogoBox As System.Windows.Forms.PictureBox
-    Friend WithEvents ErrorLabel As WebHelpers.StatusLabel
-    Friend WithEvents InfoLabel As WebHelpers.StatusLabel
+    Friend WithEvents ErrorLabel As Label
+    Friend WithEvents InfoLabel As Label
 End Class

@@ -23,9 +23,9 @@ Partial Class Select_res
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.Label3 = New WebHelpers.StatusLabel()
-        Me.Label2 = New WebHelpers.StatusLabel()
-        Me.Label1 = New WebHelpers.StatusLabel()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
         Me.TextBox1 = New System.Windows.Forms.TextBox()
         Me.ComboBox1 = New System.Windows.Forms.ComboBox()
         Me.CheckBox1 = New System.Windows.Forms.CheckBox()
@@ -153,12 +153,12 @@ Partial Class Select_res
     End Sub
 
     Friend WithEvents GroupBox1 As GroupBox
-    Friend WithEvents Label1 As WebHelpers.StatusLabel
+    Friend WithEvents Label1 As Label
     Friend WithEvents TextBox1 As TextBox
     Friend WithEvents ComboBox1 As ComboBox
     Friend WithEvents CheckBox1 As CheckBox
-    Friend WithEvents Label3 As WebHelpers.StatusLabel
-    Friend WithEvents Label2 As WebHelpers.StatusLabel
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label2 As Label
     Friend WithEvents Panel1 As Panel
     Friend WithEvents Button1 As Button
 End Class

@@ -40,8 +40,8 @@ Partial Class Sett
         Me.GroupBox9 = New System.Windows.Forms.GroupBox()
         Me.FFmpeg_fullLog = New System.Windows.Forms.CheckBox()
         Me.FFmpeg_segments = New System.Windows.Forms.CheckBox()
-        Me.LinkLabel2 = New WebHelpers.HyperLinkLabel()
-        Me.LinkLabel1 = New WebHelpers.HyperLinkLabel()
+        Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
+        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
         Me.logsave = New System.Windows.Forms.CheckBox()
         Me.Button2 = New System.Windows.Forms.Button()
         Me.Button1 = New System.Windows.Forms.Button()
@@ -723,8 +723,8 @@ Partial Class Sett
     Friend WithEvents uimsg As CheckBox
     Friend WithEvents uinotify As CheckBox
     Friend WithEvents logsave As CheckBox
-    Friend WithEvents LinkLabel2 As WebHelpers.HyperLinkLabel
-    Friend WithEvents LinkLabel1 As WebHelpers.HyperLinkLabel
+    Friend WithEvents LinkLabel2 As LinkLabel
+    Friend WithEvents LinkLabel1 As LinkLabel
     Friend WithEvents HighlightDownchk As CheckBox
     Friend WithEvents TabPage4 As TabPage
     Friend WithEvents UseOldModule As CheckBox

@@ -22,9 +22,9 @@ Partial Class ShowUpdate
     '코드 편집기를 사용하여 수정하지 마십시오.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.Label1 = New WebHelpers.StatusLabel()
-        Me.Label2 = New WebHelpers.StatusLabel()
-        Me.Label3 = New WebHelpers.StatusLabel()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.Button2 = New System.Windows.Forms.Button()
         Me.SuspendLayout()
@@ -104,9 +104,9 @@ Partial Class ShowUpdate
 
     End Sub
 
-    Friend WithEvents Label1 As WebHelpers.StatusLabel
-    Friend WithEvents Label2 As WebHelpers.StatusLabel
-    Friend WithEvents Label3 As WebHelpers.StatusLabel
+    Friend WithEvents Label1 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label3 As Label
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Button2 As System.Windows.Forms.Button
 End Class
