@@ -724,7 +724,7 @@ Public Class HeadlessEdge2
 
     Private Sub SendAndScheduleClose(url As String, title As String)
 
-        My.Forms.Front.Awaiter(url, title, r2.hz2)
+        My.Forms.Front.CaptureAddress(url, title, r2.hz2)
 
         CloseTimer.Enabled = False
         CloseTimer.Interval = r2.iz2

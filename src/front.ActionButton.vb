@@ -170,7 +170,7 @@ Partial Public Class front
                 DownloadTimer.Enabled = True
                 Dim nso As String = currentAddress
                 Dim ccr As Integer = FrontState.DownloadCount
-                Awaiter(nso, ContentTitleLabel.Text, False)
+                CaptureAddress(nso, ContentTitleLabel.Text, False)
 
                 Dim hi As New DownloadJob
                 hi.ItemKey = nso
@@ -211,7 +211,7 @@ Partial Public Class front
                                 Dim dupUrl As String = currentAddress
                                 Try
                                     Dim kk As Integer = FrontState.DownloadCount
-                                    Awaiter(currentAddress, ContentTitleLabel.Text, False)
+                                    CaptureAddress(currentAddress, ContentTitleLabel.Text, False)
                                     ActionButton.Text = DupDoneText
                                     FrontState.DownloadStateLabels(kk).Text = DupDoneBtn
                                     FrontState.DownloadTitleLabels(kk).Text = DupDoneBtn2
@@ -301,7 +301,7 @@ Partial Public Class front
                         If captureWhole Then
                             DownloadProgressBar.Maximum = CInt(DupliMax)
                             ActionButton.Text = Downloading
-                            Awaiter(currentAddress, ContentTitleLabel.Text, False)
+                            CaptureAddress(currentAddress, ContentTitleLabel.Text, False)
                             DownloadTimer.Enabled = True
                             Exit Sub
                         End If

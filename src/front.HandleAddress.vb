@@ -1434,7 +1434,7 @@ Partial Public Class front
                     ' The slot is read once, so the job and the handler swap use the same
                     ' worker.
                     Dim slot As Integer = FrontState.DownloadCount
-                    Awaiter(currentAddress, p.MR, True)
+                    CaptureAddress(currentAddress, p.MR, True)
                     Dim job As New DownloadJob With {.ItemKey = currentAddress, .RowIndex = slot}
                     Try
                         ' Swaps the worker's DoWork from S to P before starting it.
@@ -1459,7 +1459,7 @@ Partial Public Class front
             ElseIf siteKind = p.NR Or InStr(currentAddress, p.OR) Then
                 If MessageBox.Show(p.PR, p.QR, MessageBoxButtons.YesNo, p.RR) = DialogResult.Yes Then
                     Dim slot As Integer = FrontState.DownloadCount
-                    Awaiter(currentAddress, p.SR, True)
+                    CaptureAddress(currentAddress, p.SR, True)
                     Dim job As New DownloadJob With {.ItemKey = currentAddress, .RowIndex = slot}
                     Try
                         RemoveHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
@@ -1479,7 +1479,7 @@ Partial Public Class front
             ElseIf siteKind = p.TR Then
                 If MessageBox.Show(p.UR, p.VR, MessageBoxButtons.YesNo, p.WR) = DialogResult.Yes Then
                     Dim slot As Integer = FrontState.DownloadCount
-                    Awaiter(currentAddress, p.XR, True)
+                    CaptureAddress(currentAddress, p.XR, True)
                     Dim job As New DownloadJob With {.ItemKey = currentAddress, .RowIndex = slot}
                     Try
                         RemoveHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
@@ -1500,7 +1500,7 @@ Partial Public Class front
                 If MessageBox.Show(p.ZR, p.bto, MessageBoxButtons.YesNo, p.btp) = DialogResult.Yes Then
                     Me.SamplePanel.Visible = True
                     Dim slot As Integer = FrontState.DownloadCount
-                    Awaiter(currentAddress, p.btq, True)
+                    CaptureAddress(currentAddress, p.btq, True)
                     Dim job As New DownloadJob With {.ItemKey = currentAddress, .RowIndex = slot}
                     Try
                         RemoveHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
@@ -1521,7 +1521,7 @@ Partial Public Class front
                 If MessageBox.Show(p.bts, p.btt, MessageBoxButtons.YesNo, p.btu) = DialogResult.Yes Then
                     Me.SamplePanel.Visible = True
                     Dim slot As Integer = FrontState.DownloadCount
-                    Awaiter(currentAddress, p.btv, True)
+                    CaptureAddress(currentAddress, p.btv, True)
                     Dim job As New DownloadJob With {.ItemKey = currentAddress, .RowIndex = slot}
                     Try
                         RemoveHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork

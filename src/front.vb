@@ -173,10 +173,10 @@ Partial Public Class front
     End Sub
 
     ''' <summary>
-    ''' Addresses of the family HandleAddress hands on whole are captured by Awaiter under the shown title.
+    ''' Addresses of the family HandleAddress hands on whole are captured by CaptureAddress under the shown title.
     ''' </summary>
     Private Sub CaptureCurrentAddress()
-        Awaiter(currentAddress, ContentTitleLabel.Text, False)
+        CaptureAddress(currentAddress, ContentTitleLabel.Text, False)
     End Sub
 
     ''' <summary>

@@ -4,7 +4,7 @@ Imports System.Threading
 Partial Public Class front
     Inherits Form
 
-    Friend Async Sub Awaiter(url As String, title As String, useTitle As Boolean)
+    Friend Async Sub CaptureAddress(url As String, title As String, useTitle As Boolean)
         Dim topProcess1 = New Process()
 
         If My.Computer.FileSystem.FileExists(Application.StartupPath & p.Ne1) = False Then
