@@ -151,36 +151,36 @@ Partial Public Class front
             End If
 
             AddDownload(FrontState.DownloadCount, ContentTitleLabel.Text, -1, Subs_1)
-            Dim tnc As Integer = FrontState.DownloadCount - 1
+            Dim row As Integer = FrontState.DownloadCount - 1
             ' The slot index is copied into lastJobRow and into the job, so later changes to FrontState.DownloadCount do not
             ' redirect this download.
-            lastJobRow = tnc
+            lastJobRow = row
             OptionsPanel.Visible = False
             SamplePanel.Visible = True
             HistoryPanel.Visible = False
             ListPanel.Visible = False
             ArrangePanels()
             Me.OnClientSizeChanged(EventArgs.Empty)
-            Dim wowowowowlolol As New DownloadJob With {.Source = ts, .ItemKey = linkname, .RowIndex = tnc, .Settings = json, .Folder = teng_flile, .FileName = sub_lang_num, .SlotOrTag = CStr(codenumm), .PartCount = videocode, .PostProcess = False}
-            FrontState.DownloadWorkers(tnc).RunWorkerAsync(wowowowowlolol)
+            Dim job As New DownloadJob With {.Source = ts, .ItemKey = linkname, .RowIndex = row, .Settings = json, .Folder = teng_flile, .FileName = sub_lang_num, .SlotOrTag = CStr(codenumm), .PartCount = videocode, .PostProcess = False}
+            FrontState.DownloadWorkers(row).RunWorkerAsync(job)
         Else
             If FrontState.GetRegistrableHost(currentAddress) = DirKey Then
                 DownloadProgressBar.Maximum = CInt(Box1)
                 ActionButton.Text = GetDirectory
                 DownloadTimer.Enabled = True
-                Dim nso As String = currentAddress
-                Dim ccr As Integer = FrontState.DownloadCount
-                CaptureAddress(nso, ContentTitleLabel.Text, False)
+                Dim address As String = currentAddress
+                Dim slot As Integer = FrontState.DownloadCount
+                CaptureAddress(address, ContentTitleLabel.Text, False)
 
-                Dim hi As New DownloadJob
-                hi.ItemKey = nso
-                hi.RowIndex = ccr
+                Dim job As New DownloadJob
+                job.ItemKey = address
+                job.RowIndex = slot
                 Try
                     ' RowWorker_DoWork is removed first, so only DirGetWorker_DoWork runs on this worker. Failures are
                     ' swallowed so that the layout updates below still run.
-                    RemoveHandler FrontState.DownloadWorkers(ccr).DoWork, AddressOf RowWorker_DoWork
-                    AddHandler FrontState.DownloadWorkers(ccr).DoWork, AddressOf DirGetWorker_DoWork
-                    FrontState.DownloadWorkers(ccr).RunWorkerAsync(hi)
+                    RemoveHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf RowWorker_DoWork
+                    AddHandler FrontState.DownloadWorkers(slot).DoWork, AddressOf DirGetWorker_DoWork
+                    FrontState.DownloadWorkers(slot).RunWorkerAsync(job)
                 Catch ex As Exception
 
                 End Try
@@ -231,11 +231,11 @@ Partial Public Class front
                         End If
 
                         Dim uurl As String = currentAddress
-                        Dim uds As String = contentCategory
-                        Dim bsn As String = ContentTitleLabel.Text
+                        Dim category As String = contentCategory
+                        Dim title As String = ContentTitleLabel.Text
                         Dim ulast As Boolean = needsConversion
                         Dim ucur As Integer = FrontState.DownloadCount
-                        Dim ujsonne As String = StartDownload(currentAddress, teng_ds, bsn, VideoKind, -1)
+                        Dim ujsonne As String = StartDownload(currentAddress, teng_ds, title, VideoKind, -1)
                         ' aot's unknown result aborts before any folder is created.
                         If ujsonne = UnknownVideoData Then Exit Sub
                         Dim dse_2 As String = Mid(FrontState.GetRegistrableHost(currentAddress), 1, InStr(FrontState.GetRegistrableHost(currentAddress), FileBoxV) - 1)
@@ -282,21 +282,21 @@ Partial Public Class front
                         FrontState.DownloadProgressBars(un).Maximum = DownloadProgressBar.Maximum
                         ActionButton.Text = VideoLoading
 
-                        If uds = ProcessingType Then
+                        If category = ProcessingType Then
                             nwf = json.SelectToken(Tag_1_J).SelectToken(BSPaths).ToString & BSPath_1 & dse_2
 
                             If Not IO.Directory.Exists(nwf) Then
                                 IO.Directory.CreateDirectory(nwf)
                             End If
                         Else
-                            nwf = json.SelectToken(Tag_2_J).SelectToken(MBaseMPath).ToString & Mbsp_1 & dse_2 & Mbsp_2 & FrontState.SanitizePathName(uds)
+                            nwf = json.SelectToken(Tag_2_J).SelectToken(MBaseMPath).ToString & Mbsp_1 & dse_2 & Mbsp_2 & FrontState.SanitizePathName(category)
                             If Not IO.Directory.Exists(nwf) Then
                                 IO.Directory.CreateDirectory(nwf)
                             End If
                         End If
 
-                        Dim hi As New DownloadJob With {.Source = ujsonne, .ItemKey = uurl, .RowIndex = un, .Settings = json, .Folder = nwf, .FileName = nup, .SlotOrTag = bsn, .PartCount = 0, .PostProcess = ulast}
-                        FrontState.DownloadWorkers(un).RunWorkerAsync(hi)
+                        Dim job As New DownloadJob With {.Source = ujsonne, .ItemKey = uurl, .RowIndex = un, .Settings = json, .Folder = nwf, .FileName = nup, .SlotOrTag = title, .PartCount = 0, .PostProcess = ulast}
+                        FrontState.DownloadWorkers(un).RunWorkerAsync(job)
                     Else
                         If captureWhole Then
                             DownloadProgressBar.Maximum = CInt(DupliMax)
@@ -305,8 +305,8 @@ Partial Public Class front
                             DownloadTimer.Enabled = True
                             Exit Sub
                         End If
-                        Dim uds As String = contentCategory
-                        Dim bsn = ContentTitleLabel.Text
+                        Dim category As String = contentCategory
+                        Dim title = ContentTitleLabel.Text
                         Dim uurl = currentAddress
                         Dim ulast As Boolean = needsConversion
                         Dim sel As Integer = QualityComboBox.SelectedIndex
@@ -317,9 +317,9 @@ Partial Public Class front
                         ' including -1 for no selection, fetches Wav from 0.
                         Select Case sel
                             Case 2
-                                ujsonne = StartDownload(uurl, FirstGetNum, bsn, M4a, -1)
+                                ujsonne = StartDownload(uurl, FirstGetNum, title, M4a, -1)
                             Case Else
-                                ujsonne = StartDownload(uurl, 0, bsn, Wav, -1)
+                                ujsonne = StartDownload(uurl, 0, title, Wav, -1)
                         End Select
 
                         If ujsonne = UnknownAudioData Then Exit Sub
@@ -353,23 +353,23 @@ Partial Public Class front
 
                         Dim nwf As String = json.SelectToken(M4_1_J).SelectToken(M4_1_2_J).ToString
 
-                        If uds = ProcessingTypeA Then
+                        If category = ProcessingTypeA Then
                             nwf = json.SelectToken(M4_2_J).SelectToken(M4_2_2_J).ToString & M4_2_Path & dse_2
 
                             If Not IO.Directory.Exists(nwf) Then
                                 IO.Directory.CreateDirectory(nwf)
                             End If
                         Else
-                            nwf = json.SelectToken(M4_3_J).SelectToken(M4_3_2_J).ToString & M4_3_Path & dse_2 & M4_3_Path2 & FrontState.SanitizePathName(uds)
+                            nwf = json.SelectToken(M4_3_J).SelectToken(M4_3_2_J).ToString & M4_3_Path & dse_2 & M4_3_Path2 & FrontState.SanitizePathName(category)
 
                             If Not IO.Directory.Exists(nwf) Then
                                 IO.Directory.CreateDirectory(nwf)
                             End If
                         End If
 
-                        Dim hi As New DownloadJob With {.Source = ujsonne, .ItemKey = uurl, .RowIndex = un, .Settings = json, .Folder = nwf, .FileName = nup, .SlotOrTag = bsn, .PartCount = sel, .PostProcess = ulast}
+                        Dim job As New DownloadJob With {.Source = ujsonne, .ItemKey = uurl, .RowIndex = un, .Settings = json, .Folder = nwf, .FileName = nup, .SlotOrTag = title, .PartCount = sel, .PostProcess = ulast}
 
-                        FrontState.DownloadWorkers(un).RunWorkerAsync(hi)
+                        FrontState.DownloadWorkers(un).RunWorkerAsync(job)
                     End If
                 End If
             End If
@@ -377,14 +377,14 @@ Partial Public Class front
     End Sub
 
     Private Sub DirGetWorker_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
-        Dim hi As DownloadJob = CType(e.Argument, DownloadJob)
+        Dim job As DownloadJob = CType(e.Argument, DownloadJob)
 
-        Dim kmax As String = hi.ItemKey
-        Dim nym As Integer = hi.RowIndex
+        Dim itemKey As String = job.ItemKey
+        Dim rowIndex As Integer = job.RowIndex
         Try
             ' The loop polls until the process whose id is stored for this slot exits. If that
             ' process is already gone, GetProcessById throws, and the wait ends straight away.
-            Using slotProcess As Process = Diagnostics.Process.GetProcessById(CInt(downloadIds(nym)))
+            Using slotProcess As Process = Diagnostics.Process.GetProcessById(CInt(downloadIds(rowIndex)))
                 Do Until slotProcess.HasExited
                     Application.DoEvents()
                     Thread.Sleep(WaitBeMs)
@@ -396,15 +396,15 @@ Partial Public Class front
         ' The row and the main bar are set on the window's own thread.
         Invoke(Sub()
                    ActionButton.Text = DirGetEnd
-                   FrontState.DownloadStateLabels(nym).Text = DirGetEndBtn
-                   FrontState.DownloadTitleLabels(nym).Text = DirGetEndBtn2
-                   FrontState.DownloadProgressBars(nym).Value = FrontState.DownloadProgressBars(nym).Maximum
+                   FrontState.DownloadStateLabels(rowIndex).Text = DirGetEndBtn
+                   FrontState.DownloadTitleLabels(rowIndex).Text = DirGetEndBtn2
+                   FrontState.DownloadProgressBars(rowIndex).Value = FrontState.DownloadProgressBars(rowIndex).Maximum
                    ' DownloadProgressBar is filled only if the form still shows the URL this job started with.
-                   If kmax = currentAddress Then
+                   If itemKey = currentAddress Then
                        DownloadProgressBar.Value = DownloadProgressBar.Maximum
                    End If
                End Sub)
-        FrontState.DownloadWorkers(nym).Dispose()
+        FrontState.DownloadWorkers(rowIndex).Dispose()
 
     End Sub
     ' The hidden texts and numbers this part of front reads by name: each name stands for itself; numbers come from their callers.
