@@ -118,8 +118,8 @@ Partial Public Class front
             End If
             Dim pbi As ProcessBasicInfo
             Dim returnLength As Integer
-            Dim csv As Boolean
-            csv = RangePanel.Visible
+            Dim rangeWasVisible As Boolean
+            rangeWasVisible = RangePanel.Visible
             RangePanel.Visible = False
 
 
@@ -132,8 +132,8 @@ Partial Public Class front
                     NtQueryInformationProcess(Process.GetProcessesByName(p.cdb)(i2).Handle, CUInt(0), pbi, pbi.Size(), returnLength)
 
                     If pbi.InheritedFromUniqueProcessId.ToString = topProcess1.Id Then
-                        Dim rv = Process.GetProcesses()
-                        For Each proc As Object In rv
+                        Dim processes = Process.GetProcesses()
+                        For Each proc As Object In processes
                             If CallByName(proc, p.cdc, CallType.Get) = p.cdd And CallByName(proc, p.ag1, CallType.Get) = pbi.UniqueProcessId.ToString Then
 
                                 aaml = False
@@ -203,7 +203,7 @@ Partial Public Class front
                     Console.WriteLine(p.vg1)
                 End Try
 
-                RangePanel.Visible = csv
+                RangePanel.Visible = rangeWasVisible
                 SamplePanel.Visible = True
                 OptionsPanel.Visible = False
                 ArrangeLayout()
@@ -229,29 +229,29 @@ Partial Public Class front
 
                 Dim rowIndex As Integer = FrontState.DownloadCount - 1
                 FrontState.DownloadTitleLabels(rowIndex).Text = p.Ag1
-                Dim aa = p.Bg1
+                Dim outputLine = p.Bg1
                 DownloadProgressBar.Maximum = p.Cg1
                 FrontState.DownloadProgressBars(rowIndex).Maximum = p.Dg1
 
                 If SaveCheckBox.Checked = True Then
-                    RangePanel.Visible = csv
+                    RangePanel.Visible = rangeWasVisible
                     FrontState.DownloadButtons(rowIndex).Enabled = False
                     DownloadTimer.Enabled = False
-                    Dim sc = p.Eg1
-                    Dim sd = p.Fg1
+                    Dim done = p.Eg1
+                    Dim total = p.Fg1
 
                     Try
                         While (topProcess1.HasExited = False)
-                            aa = Await reader.ReadLineAsync()
+                            outputLine = Await reader.ReadLineAsync()
 
-                            If InStr(aa, p.Gg1) Then
-                                If InStr(aa, p.Hg1) Then
-                                    sc = Mid(aa, InStr(aa, p.Ig1) + p.Jg1)
-                                    sc = Mid(sc, 1, InStr(sc, p.Kg1) - 1).Trim
-                                    sd = Mid(aa, InStr(aa, p.Lg1) + 3).Trim
-                                    FrontState.DownloadProgressBars(rowIndex).Value = p.Mg1 / sd
+                            If InStr(outputLine, p.Gg1) Then
+                                If InStr(outputLine, p.Hg1) Then
+                                    done = Mid(outputLine, InStr(outputLine, p.Ig1) + p.Jg1)
+                                    done = Mid(done, 1, InStr(done, p.Kg1) - 1).Trim
+                                    total = Mid(outputLine, InStr(outputLine, p.Lg1) + 3).Trim
+                                    FrontState.DownloadProgressBars(rowIndex).Value = p.Mg1 / total
 
-                                    If mode = currentAddress Then DownloadProgressBar.Value = p.Ng1 / sd
+                                    If mode = currentAddress Then DownloadProgressBar.Value = p.Ng1 / total
                                     Exit While
                                 End If
                             End If
@@ -262,20 +262,20 @@ Partial Public Class front
                         Console.WriteLine(p.Og1 & ex.Message)
                     End Try
 
-                    Dim ads = 0
+                    Dim linesRead = 0
                     Do
                         Try
-                            aa = Await reader.ReadLineAsync()
-                            If aa = p.Pg1 Then
-                                ads += 1
+                            outputLine = Await reader.ReadLineAsync()
+                            If outputLine = p.Pg1 Then
+                                linesRead += 1
                             End If
 
-                            If ads < p.Qg1 Then
-                                If InStr(aa, p.Rg1) Then
-                                    If InStr(aa, p.Sg1) Then
-                                        sc = Mid(aa, InStr(aa, p.Tg1) + p.Ug1)
-                                        sc = Mid(sc, 1, InStr(sc, p.Vg1) - 1)
-                                        sd = Mid(aa, InStr(aa, p.Wg1) + 3).Trim
+                            If linesRead < p.Qg1 Then
+                                If InStr(outputLine, p.Rg1) Then
+                                    If InStr(outputLine, p.Sg1) Then
+                                        done = Mid(outputLine, InStr(outputLine, p.Tg1) + p.Ug1)
+                                        done = Mid(done, 1, InStr(done, p.Vg1) - 1)
+                                        total = Mid(outputLine, InStr(outputLine, p.Wg1) + 3).Trim
                                     End If
                                 End If
                             Else
@@ -285,44 +285,44 @@ Partial Public Class front
                             Console.WriteLine(p.Xg1 & ex.Message)
                         End Try
 
-                        If sc <> p.Yg1 Then
-                            If sc <> p.Zg1 And sd <> p.cde Then
-                                FrontState.DownloadProgressBars(rowIndex).Value = CInt(sc) / CInt(sd) * p.cdf
+                        If done <> p.Yg1 Then
+                            If done <> p.Zg1 And total <> p.cde Then
+                                FrontState.DownloadProgressBars(rowIndex).Value = CInt(done) / CInt(total) * p.cdf
                                 If mode = currentAddress Then DownloadProgressBar.Value = FrontState.DownloadProgressBars(rowIndex).Value
-                                If Not CInt(sc) < CInt(sd) Then Exit Do
+                                If Not CInt(done) < CInt(total) Then Exit Do
                             End If
                         End If
                     Loop
 
                     Try
                         While topProcess1.HasExited = False
-                            aa = Await reader.ReadLineAsync()
-                            If InStr(aa, p.cdh) Then Exit While
+                            outputLine = Await reader.ReadLineAsync()
+                            If InStr(outputLine, p.cdh) Then Exit While
                         End While
                     Catch ex As Exception
                         Console.WriteLine(p.cdi & ex.Message)
                     End Try
 
                 Else
-                    RangePanel.Visible = csv
+                    RangePanel.Visible = rangeWasVisible
 
                     Try
                         While topProcess1.HasExited = False
-                            aa = Await reader.ReadLineAsync()
+                            outputLine = Await reader.ReadLineAsync()
 
                             If useTitle Then
-                                If InStr(aa, p.cdm) Then
+                                If InStr(outputLine, p.cdm) Then
                                     Dim fileName As String
-                                    If InStr(aa, p.cdn) Then
-                                        fileName = Mid(aa, InStrRev(aa, p.ah1) + 1)
+                                    If InStr(outputLine, p.cdn) Then
+                                        fileName = Mid(outputLine, InStrRev(outputLine, p.ah1) + 1)
                                         fileName = Mid(fileName, 1, InStr(fileName, p.bh1) - 1)
                                     Else
-                                        fileName = Mid(aa, p.ch1, InStr(aa, p.dh1) - p.eh1)
+                                        fileName = Mid(outputLine, p.ch1, InStr(outputLine, p.dh1) - p.eh1)
                                     End If
                                     FrontState.DownloadAddressLabels(rowIndex).Text = fileName
                                 End If
                             End If
-                            If InStr(aa, p.fh1) Then
+                            If InStr(outputLine, p.fh1) Then
                                 FrontState.DownloadButtons(rowIndex).Enabled = False
                                 DownloadTimer.Enabled = False
                                 Exit While
@@ -334,8 +334,8 @@ Partial Public Class front
 
                     Try
                         While topProcess1.HasExited = False
-                            aa = Await reader.ReadLineAsync()
-                            Dim percent As Integer = Int(Mid(aa, p.kh1, InStr(aa, p.lh1) - p.mh1).Trim)
+                            outputLine = Await reader.ReadLineAsync()
+                            Dim percent As Integer = Int(Mid(outputLine, p.kh1, InStr(outputLine, p.lh1) - p.mh1).Trim)
                             FrontState.DownloadProgressBars(rowIndex).Value = percent
                             If mode = currentAddress Then DownloadProgressBar.Value = percent
                             If percent = p.nh1 Then Exit While
@@ -346,8 +346,8 @@ Partial Public Class front
 
                     Try
                         While topProcess1.HasExited = False
-                            aa = Await reader.ReadLineAsync()
-                            If InStr(aa, p.sh1) Then Exit While
+                            outputLine = Await reader.ReadLineAsync()
+                            If InStr(outputLine, p.sh1) Then Exit While
                         End While
                     Catch ex As Exception
                         Console.WriteLine(p.th1 & ex.Message)
