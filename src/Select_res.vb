@@ -247,9 +247,9 @@ Public Class Select_res
             If Not Regex.Match(TextBoxes(rN).Text, MessageTexts.kA2).Success Then
                 TextBoxes(rN).Text = String.Format(AppConstants.E1, Hour, Minut, sec)
             End If
-            Dim ls = TextBoxes(rN).Text.Split(MessageTexts.lA2)
-            Dim textBoxH = ls(0).Split(MessageTexts.nA2)
-            Dim textBoxM = ls(1).Split(MessageTexts.pA2)
+            Dim rangeParts = TextBoxes(rN).Text.Split(MessageTexts.lA2)
+            Dim textBoxH = rangeParts(0).Split(MessageTexts.nA2)
+            Dim textBoxM = rangeParts(1).Split(MessageTexts.pA2)
             Dim h_1 = textBoxH(0)
             Dim m_1 = textBoxH(1)
             Dim s_1 = textBoxH(2)
@@ -258,8 +258,8 @@ Public Class Select_res
             Dim s_2 As Integer = textBoxM(2)
             ' Range length in seconds, end minus start. A range longer than the item, ending before
             ' its start or ending past the item is reset.
-            Dim fine_s1_2 As Integer = (h_2 - h_1) * MessageTexts.qA2_ + (m_2 - m_1) * MessageTexts.rA2_ + (s_2 - s_1)
-            If fine_s1_2 > oi OrElse fine_s1_2 < 0 OrElse h_2 * MessageTexts.qA2_ + m_2 * MessageTexts.rA2_ + s_2 > oi Then
+            Dim rangeSeconds As Integer = (h_2 - h_1) * MessageTexts.qA2_ + (m_2 - m_1) * MessageTexts.rA2_ + (s_2 - s_1)
+            If rangeSeconds > oi OrElse rangeSeconds < 0 OrElse h_2 * MessageTexts.qA2_ + m_2 * MessageTexts.rA2_ + s_2 > oi Then
                 TextBoxes(rN).Text = String.Format(AppConstants.E1, Hour, Minut, sec)
                 Exit Sub
             End If
@@ -370,25 +370,25 @@ Public Class Select_res
             Dim Urlkadrov As String = MessageTexts.UA2
             ' An item whose length equals VA2 gets no range.
             If Not RuntimeState.SelectionInput(0)(AppConstants.i1).ToString = MessageTexts.VA2 Then
-                Dim two As Integer = Int(RuntimeState.SelectionInput(0)(AppConstants.i1))
-                Dim e1 As Integer = Int(two / MessageTexts.WA2)
-                Dim e2 As Integer = Int((two - e1 * MessageTexts.XA2_) / MessageTexts.YA2)
-                Dim e3 As Integer = two - e1 * MessageTexts.ZA2 - e2 * MessageTexts.evo
+                Dim lengthSeconds As Integer = Int(RuntimeState.SelectionInput(0)(AppConstants.i1))
+                Dim hours As Integer = Int(lengthSeconds / MessageTexts.WA2)
+                Dim minutes As Integer = Int((lengthSeconds - hours * MessageTexts.XA2_) / MessageTexts.YA2)
+                Dim seconds As Integer = lengthSeconds - hours * MessageTexts.ZA2 - minutes * MessageTexts.evo
                 ' A range is sent only when the text differs from the full-length default.
-                If Not TextBox1.Text = String.Format(AppConstants.E1, e1, e2, e3) Then
+                If Not TextBox1.Text = String.Format(AppConstants.E1, hours, minutes, seconds) Then
                     Try
-                        Dim ls = TextBox1.Text.Split(MessageTexts.evp)
-                        Dim two1 = ls(0).Split(MessageTexts.evr)
-                        Dim two2 = ls(1).Split(MessageTexts.evt)
-                        Dim ef1 As Integer = two1(0)
-                        Dim ef2 As Integer = two1(1)
-                        Dim ef3 As Integer = two1(2)
-                        Dim ft1 As Integer = two2(0)
-                        Dim ft2 As Integer = two2(1)
-                        Dim ft3 As Integer = two2(2)
-                        Dim fine_s1_2 As Integer = (ft1 - ef1) * MessageTexts.evu + (ft2 - ef2) * MessageTexts.evv + (ft3 - ef3)
+                        Dim rangeParts = TextBox1.Text.Split(MessageTexts.evp)
+                        Dim startParts = rangeParts(0).Split(MessageTexts.evr)
+                        Dim endParts = rangeParts(1).Split(MessageTexts.evt)
+                        Dim startHours As Integer = startParts(0)
+                        Dim startMinutes As Integer = startParts(1)
+                        Dim startSeconds As Integer = startParts(2)
+                        Dim endHours As Integer = endParts(0)
+                        Dim endMinutes As Integer = endParts(1)
+                        Dim endSeconds As Integer = endParts(2)
+                        Dim rangeSeconds As Integer = (endHours - startHours) * MessageTexts.evu + (endMinutes - startMinutes) * MessageTexts.evv + (endSeconds - startSeconds)
                         ' The result is the start text, a separator, then the length in seconds.
-                        Urlkadrov = TextBox1.Text.Split(MessageTexts.evw)(0) + MessageTexts.evx + CStr(fine_s1_2)
+                        Urlkadrov = TextBox1.Text.Split(MessageTexts.evw)(0) + MessageTexts.evx + CStr(rangeSeconds)
                     Catch
                         ' On malformed text Urlkadrov keeps its default, and the dialog still
                         ' closes.
@@ -421,23 +421,23 @@ Public Class Select_res
                     Dim Urlkadrov As String = MessageTexts.iB2
 
                     If Not RuntimeState.SelectionInput(oi)(AppConstants.i1).ToString = MessageTexts.jB2 Then
-                        Dim two As Integer = Int(RuntimeState.SelectionInput(oi)(AppConstants.i1))
-                        Dim e1 As Integer = Int(two / MessageTexts.kB2)
-                        Dim e2 As Integer = Int((two - e1 * MessageTexts.lB2) / MessageTexts.mB2)
-                        Dim e3 As Integer = two - e1 * MessageTexts.nB2 - e2 * MessageTexts.oB2
-                        If Not TextBoxes(oi).Text = String.Format(AppConstants.E1, e1, e2, e3) Then
+                        Dim lengthSeconds As Integer = Int(RuntimeState.SelectionInput(oi)(AppConstants.i1))
+                        Dim hours As Integer = Int(lengthSeconds / MessageTexts.kB2)
+                        Dim minutes As Integer = Int((lengthSeconds - hours * MessageTexts.lB2) / MessageTexts.mB2)
+                        Dim seconds As Integer = lengthSeconds - hours * MessageTexts.nB2 - minutes * MessageTexts.oB2
+                        If Not TextBoxes(oi).Text = String.Format(AppConstants.E1, hours, minutes, seconds) Then
                             Try
-                                Dim ls = TextBoxes(oi).Text.Split(MessageTexts.pB2)
-                                Dim two1 = ls(0).Split(MessageTexts.rB2)
-                                Dim two2 = ls(1).Split(MessageTexts.tB2)
-                                Dim ef1 As Integer = two1(0)
-                                Dim ef2 As Integer = two1(1)
-                                Dim ef3 As Integer = two1(2)
-                                Dim ft1 As Integer = two2(0)
-                                Dim ft2 As Integer = two2(1)
-                                Dim ft3 As Integer = two2(2)
-                                Dim fine_s1_2 As Integer = (ft1 - ef1) * MessageTexts.uB2 + (ft2 - ef2) * MessageTexts.vB2 + (ft3 - ef3)
-                                Urlkadrov = TextBoxes(oi).Text.Split(MessageTexts.wB2)(0) + MessageTexts.xB2 + CStr(fine_s1_2)
+                                Dim rangeParts = TextBoxes(oi).Text.Split(MessageTexts.pB2)
+                                Dim startParts = rangeParts(0).Split(MessageTexts.rB2)
+                                Dim endParts = rangeParts(1).Split(MessageTexts.tB2)
+                                Dim startHours As Integer = startParts(0)
+                                Dim startMinutes As Integer = startParts(1)
+                                Dim startSeconds As Integer = startParts(2)
+                                Dim endHours As Integer = endParts(0)
+                                Dim endMinutes As Integer = endParts(1)
+                                Dim endSeconds As Integer = endParts(2)
+                                Dim rangeSeconds As Integer = (endHours - startHours) * MessageTexts.uB2 + (endMinutes - startMinutes) * MessageTexts.vB2 + (endSeconds - startSeconds)
+                                Urlkadrov = TextBoxes(oi).Text.Split(MessageTexts.wB2)(0) + MessageTexts.xB2 + CStr(rangeSeconds)
                             Catch
                                 MsgBox(MessageTexts.yB2, MessageTexts.zB2)
                             End Try

@@ -30,8 +30,8 @@ Public Class Sett
             FolderText.Text = FolderBrowser.SelectedPath
             ResolutionComboBox.SelectedIndex = settings(AppConstants.SettingKey)(AppConstants.ResolutionKey)
             GroupBox5.Enabled = False
-            Dim jti As JToken = settings(AppConstants.SettingKey)(AppConstants.TsSaveKey)
-            Select Case CStr(jti)
+            Dim tsSave As JToken = settings(AppConstants.SettingKey)(AppConstants.TsSaveKey)
+            Select Case CStr(tsSave)
                 Case AppConstants.TsSaveDeleteOnSuccess
                     Combores.SelectedIndex = 0
                     GroupBox5.Enabled = True
@@ -102,32 +102,32 @@ Public Class Sett
         If svload Then
             Dim tsave As String = AppConstants.TsSaveDefault
             GroupBox5.Enabled = False
-            Dim zw As JObject = settings(AppConstants.SettingKey)
+            Dim section As JObject = settings(AppConstants.SettingKey)
             AppConstants.SettingLog.RecordEventAsync(MessageTexts.TsSaveChanged & CStr(Combores.SelectedIndex), False, MessageTexts.SettingTitle)
             Select Case Combores.SelectedIndex
                 Case 0
                     tsave = AppConstants.TsSaveDeleteOnSuccess
                     GroupBox5.Enabled = True
                     If ResolutionComboBox.SelectedIndex > 3 Then
-                        zw(AppConstants.ResolutionKey) = 0
+                        section(AppConstants.ResolutionKey) = 0
                         ResolutionComboBox.SelectedIndex = 0
                     End If
                 Case 1
                     tsave = AppConstants.TsSaveDeleteAfterTry
                     If ResolutionComboBox.SelectedIndex > 3 Then
-                        zw(AppConstants.ResolutionKey) = 0
+                        section(AppConstants.ResolutionKey) = 0
                         ResolutionComboBox.SelectedIndex = 0
                     End If
                 Case 2
                     tsave = AppConstants.TsSaveKeep
-                    zw(AppConstants.ResolutionKey) = 5
+                    section(AppConstants.ResolutionKey) = 5
                     ResolutionComboBox.SelectedIndex = 5
                 Case 3
                     tsave = AppConstants.TsSaveOnly
                 Case 4
                     tsave = AppConstants.TsSaveExtra
             End Select
-            zw(AppConstants.TsSaveKey) = tsave
+            section(AppConstants.TsSaveKey) = tsave
             Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
         End If
     End Sub
@@ -292,8 +292,8 @@ Public Class Sett
 
     Private Sub UseOldModule_CheckedChanged(sender As Object, e As EventArgs) Handles UseOldModule.CheckedChanged
         If svload Then
-            Dim zw As JObject = settings(AppConstants.SettingKey)
-            zw(AppConstants.OldModuleKey) = UseOldModule.Checked
+            Dim section As JObject = settings(AppConstants.SettingKey)
+            section(AppConstants.OldModuleKey) = UseOldModule.Checked
             If UseOldModule.Checked Then
                 Call $"{Application.StartupPath}{AppConstants.OldModuleFolder}".EnsureDirectory(True, True)
                 If MsgBox(MessageTexts.OldModuleConfirm, MsgBoxStyle.OkCancel) = MsgBoxResult.Ok Then
@@ -309,7 +309,7 @@ Public Class Sett
                         Catch ex2 As Exception
                             AppConstants.DownloadLog.RecordEventAsync(String.Format(MessageTexts.ModuleDownloadFailedLog, AppConstants.AppName), False, MessageTexts.OldModuleTitle)
                             UseOldModule.Checked = False
-                            zw(AppConstants.OldModuleKey) = UseOldModule.Checked
+                            section(AppConstants.OldModuleKey) = UseOldModule.Checked
                             MsgBox(MessageTexts.OldModuleFailed)
                             RuntimeState.ToolBusy = False
                             client.Dispose()
@@ -332,7 +332,7 @@ Public Class Sett
                         AppConstants.DownloadLog.RecordEventAsync(String.Format(MessageTexts.ModuleDownloadFailedLog, AppConstants.AppName), False, MessageTexts.OldModuleTitle)
                         RuntimeState.ToolBusy = False
                         UseOldModule.Checked = False
-                        zw(AppConstants.OldModuleKey) = UseOldModule.Checked
+                        section(AppConstants.OldModuleKey) = UseOldModule.Checked
                         MsgBox(MessageTexts.OldModuleFailed)
                         Exit Sub
                     End Try
@@ -365,17 +365,17 @@ Public Class Sett
             DirectCast(sender, TabControl).DrawMode = TabDrawMode.OwnerDrawFixed
             DirectCast(sender, TabControl).SizeMode = TabSizeMode.Fixed
 
-            Dim cfb As TabPage = DirectCast(sender, TabControl).TabPages(e.Index)
-            Dim rec1 As Rectangle = DirectCast(sender, TabControl).GetTabRect(e.Index)
+            Dim page As TabPage = DirectCast(sender, TabControl).TabPages(e.Index)
+            Dim tabRect As Rectangle = DirectCast(sender, TabControl).GetTabRect(e.Index)
 
-            Dim skb As Color = System.Drawing.Color.FromArgb(32, 37, 41)
-            Dim bshier As SolidBrush = New SolidBrush(skb)
-            Dim bshier2 As SolidBrush = New SolidBrush(Color.White)
-            Dim fm As StringFormat = New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
+            Dim darkColor As Color = System.Drawing.Color.FromArgb(32, 37, 41)
+            Dim backBrush As SolidBrush = New SolidBrush(darkColor)
+            Dim textBrush As SolidBrush = New SolidBrush(Color.White)
+            Dim textFormat As StringFormat = New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
             If Convert.ToBoolean(e.State And DrawItemState.Selected) Then
-                bshier.Color = System.Drawing.Color.FromArgb(48, 125, 189)
-                bshier2.Color = Color.White
-                rec1.Inflate(2, 2)
+                backBrush.Color = System.Drawing.Color.FromArgb(48, 125, 189)
+                textBrush.Color = Color.White
+                tabRect.Inflate(2, 2)
             End If
             If DirectCast(sender, TabControl).Alignment = TabAlignment.Left OrElse DirectCast(sender, TabControl).Alignment = TabAlignment.Right Then
                 Dim angle0 As Single = 90
@@ -385,20 +385,20 @@ Public Class Sett
 
                 End If
 
-                Dim width_halftab As Single = rec1.Width / 2
-                Dim height_halftab As Single = rec1.Height / 2
-                Dim prect As PointF = New PointF(rec1.Left + width_halftab, rec1.Top + height_halftab)
+                Dim width_halftab As Single = tabRect.Width / 2
+                Dim height_halftab As Single = tabRect.Height / 2
+                Dim prect As PointF = New PointF(tabRect.Left + width_halftab, tabRect.Top + height_halftab)
 
                 e.Graphics.TranslateTransform(prect.X, prect.Y)
                 e.Graphics.RotateTransform(angle0)
-                rec1 = New Rectangle(CInt(-(height_halftab)), CInt(-(width_halftab)), rec1.Height, rec1.Width)
+                tabRect = New Rectangle(CInt(-(height_halftab)), CInt(-(width_halftab)), tabRect.Height, tabRect.Width)
             End If
-            e.Graphics.FillRectangle(bshier, rec1)
-            e.Graphics.DrawString(cfb.Text, e.Font, bshier2, rec1, fm)
+            e.Graphics.FillRectangle(backBrush, tabRect)
+            e.Graphics.DrawString(page.Text, e.Font, textBrush, tabRect, textFormat)
             e.Graphics.ResetTransform()
-            bshier.Dispose()
-            bshier2.Dispose()
-            fm.Dispose()
+            backBrush.Dispose()
+            textBrush.Dispose()
+            textFormat.Dispose()
         End If
 
     End Sub
@@ -498,14 +498,14 @@ Public Class Sett
 
     Private Sub Twitch_proxy_LostFocus(sender As Object, e As EventArgs) Handles Twitch_proxy.LostFocus
         If svload Then
-            Dim zzz As JObject = settings(AppConstants.SettingKey)
-            Dim rak As Match = Regex.Match(Twitch_proxy.Text, AppConstants.ProxyPattern)
-            If rak.Success Then
-                If rak.Groups(1).ToString = AppConstants.DefaultProxyAuth Then
+            Dim section As JObject = settings(AppConstants.SettingKey)
+            Dim proxyMatch As Match = Regex.Match(Twitch_proxy.Text, AppConstants.ProxyPattern)
+            If proxyMatch.Success Then
+                If proxyMatch.Groups(1).ToString = AppConstants.DefaultProxyAuth Then
                     RuntimeState.ProxyUser = AppConstants.DefaultProxyUser
                     RuntimeState.ProxyPassword = AppConstants.DefaultProxyPassword
                 Else
-                    Dim p As String() = rak.Groups(1).ToString.Split(":")
+                    Dim p As String() = proxyMatch.Groups(1).ToString.Split(":")
                     RuntimeState.ProxyUser = p(0)
                     If p.Length >= 2 Then
                         RuntimeState.ProxyPassword = p(1).Substring(0, (p(1).Length) - 1)
@@ -513,9 +513,9 @@ Public Class Sett
 
                 End If
 
-                RuntimeState.ProxyHost = rak.Groups(2).ToString
-                RuntimeState.ProxyPort = Int(rak.Groups(3).ToString)
-                zzz(AppConstants.ProxyKey) = TextCodec.Encrypt(Twitch_proxy.Text, AppConstants.CryptKey)
+                RuntimeState.ProxyHost = proxyMatch.Groups(2).ToString
+                RuntimeState.ProxyPort = Int(proxyMatch.Groups(3).ToString)
+                section(AppConstants.ProxyKey) = TextCodec.Encrypt(Twitch_proxy.Text, AppConstants.CryptKey)
                 Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
             Else
                 If Twitch_proxy.Text = AppConstants.TwitchTypeNone Then
@@ -529,23 +529,23 @@ Public Class Sett
 
     Private Sub Twitch_proxy_TextChanged(sender As Object, e As EventArgs) Handles Twitch_proxy.TextChanged
         If svload Then
-            Dim zzz As JObject = settings(AppConstants.SettingKey)
-            Dim rak As Match = Regex.Match(Twitch_proxy.Text, AppConstants.ProxyInputPattern)
-            If rak.Success Then
-                If rak.Groups(1).ToString = AppConstants.SimpleProxyAuth Then
+            Dim section As JObject = settings(AppConstants.SettingKey)
+            Dim proxyMatch As Match = Regex.Match(Twitch_proxy.Text, AppConstants.ProxyInputPattern)
+            If proxyMatch.Success Then
+                If proxyMatch.Groups(1).ToString = AppConstants.SimpleProxyAuth Then
                     RuntimeState.ProxyUser = AppConstants.SimpleProxyUser
                     RuntimeState.ProxyPassword = AppConstants.SimpleProxyPassword
                 Else
-                    Dim p As String() = rak.Groups(1).ToString.Split(":")
+                    Dim p As String() = proxyMatch.Groups(1).ToString.Split(":")
                     RuntimeState.ProxyUser = p(0)
                     If p.Length >= 2 Then
                         RuntimeState.ProxyPassword = p(1).Substring(0, (p(1).Length) - 1)
                     End If
 
                 End If
-                RuntimeState.ProxyHost = rak.Groups(2).ToString
-                RuntimeState.ProxyPort = Int(rak.Groups(3).ToString)
-                zzz(AppConstants.ProxyKey) = TextCodec.Encrypt(Twitch_proxy.Text, AppConstants.CryptKey)
+                RuntimeState.ProxyHost = proxyMatch.Groups(2).ToString
+                RuntimeState.ProxyPort = Int(proxyMatch.Groups(3).ToString)
+                section(AppConstants.ProxyKey) = TextCodec.Encrypt(Twitch_proxy.Text, AppConstants.CryptKey)
                 Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
             Else
                 If Twitch_proxy.Text = AppConstants.ProxyOffText Then
@@ -553,7 +553,7 @@ Public Class Sett
                     RuntimeState.ProxyPassword = AppConstants.ProxyOffPassword
                     RuntimeState.ProxyHost = AppConstants.ProxyOffHost
                     RuntimeState.ProxyPort = 0
-                    zzz(AppConstants.ProxyKey) = TextCodec.Encrypt(Twitch_proxy.Text, AppConstants.CryptKey)
+                    section(AppConstants.ProxyKey) = TextCodec.Encrypt(Twitch_proxy.Text, AppConstants.CryptKey)
                     Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
                 End If
 
@@ -608,9 +608,9 @@ Public Class Sett
 
     Private Sub darkmode_CheckBox_CheckedChanged(sender As Object, e As EventArgs) Handles darkmode_CheckBox.CheckedChanged
         If svload Then
-            Dim zw As JObject = settings(AppConstants.SettingKey)
+            Dim section As JObject = settings(AppConstants.SettingKey)
             RuntimeState.DarkMode = darkmode_CheckBox.Checked
-            zw(AppConstants.DarkModeKey) = RuntimeState.DarkMode
+            section(AppConstants.DarkModeKey) = RuntimeState.DarkMode
             Call $"{Application.StartupPath}{AppConstants.SettingFilePath}".TryWriteFile(settings.ToString, True)
             MsgBox(MessageTexts.DarkModeRestart)
 
