@@ -5,14 +5,6 @@ Imports Newtonsoft.Json.Linq
 ''' </summary>
 Friend NotInheritable Class CaptureSupport
     ''' <summary>
-    ''' The short notice some account levels get when a download starts (StartDownload
-    ''' shows it for three levels the same way).
-    ''' </summary>
-    Public Shared Sub ShowDownloadNotice()
-        My.Forms.DownloadNotice.Show()
-    End Sub
-
-    ''' <summary>
     ''' An address the page script gave, made whole against the page's address (a relative one is
     ''' completed, a whole one stays); kept as given when either is not an address.
     ''' </summary>

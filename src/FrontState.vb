@@ -50,28 +50,4 @@ Public NotInheritable Class FrontState
         End Set
     End Property
     Public Shared AccountCount As Integer = -1
-
-    ' The maker's server.
-    Public Shared ReadOnly Property ServerUrl As String
-        Get
-            Return RuntimeState.ServerUrl
-        End Get
-    End Property
-
-    Public Shared Function SanitizeFileName(text As String) As String
-        Return DownloadService.SanitizeFileName(text)
-    End Function
-
-    Public Shared Function SanitizePathName(text As String) As String
-        Return DownloadService.SanitizePathName(text)
-    End Function
-
-    ' The site an address belongs to.
-    Public Shared Function GetRegistrableHost(url As String) As String
-        Return DownloadService.GetRegistrableHost(url)
-    End Function
-
-    Public Shared Function DecodeUnicodeEscapes(text As String) As String
-        Return DownloadService.DecodeUnicodeEscapes(text)
-    End Function
 End Class

@@ -531,7 +531,7 @@ Public Class HeadlessEdge2
                 If RuntimeState.m_level = r2.exg OrElse RuntimeState.m_level = r2.exh OrElse RuntimeState.m_level = r2.exi Then
                     strc &= r2.exj
                     DownloadService.RecordEventAsync(W1.y1, r2.exk, False, r2.exl)
-                    CaptureSupport.ShowDownloadNotice()
+                    My.Forms.DownloadNotice.Show()
                 End If
 
                 My.Forms.Front.QueueEntry(callback_str, exec, target_path, strc & myNmVal, False, r2.exm, r2.exn, r2.exo, r2.exp, r2.az2)

@@ -86,11 +86,11 @@ Partial Public Class front
         If InStr(currentAddress, DummyFileDirectory) Then
             Dim pla As Boolean = True
             Dim subs As String = contentCategory
-            ' Cleared before aoy and FrontState.SanitizeFileName run, so the check below sees only a value set during
+            ' Cleared before aoy and DownloadService.SanitizeFileName run, so the check below sees only a value set during
             ' this click.
             engineBusy = False
             Dim videocode As Integer = RVersion(currentAddress)
-            Dim sub_lang_num As String = FrontState.SanitizeFileName(ContentTitleLabel.Text)
+            Dim sub_lang_num As String = DownloadService.SanitizeFileName(ContentTitleLabel.Text)
             Dim linkname As String = currentAddress
             Dim codenumm As Integer = currentSlot
 
@@ -127,9 +127,9 @@ Partial Public Class front
             End If
 
             Dim teng_flile As String = json.SelectToken(SubsConfigKey).SelectToken(SubsConfigPath).ToString
-            ' FrontState.GetRegistrableHost(currentAddress) must contain FileBox. Without it, InStr gives 0 and Mid gets a length of
+            ' DownloadService.GetRegistrableHost(currentAddress) must contain FileBox. Without it, InStr gives 0 and Mid gets a length of
             ' -1, which throws.
-            Dim subs_filename As String = Mid(FrontState.GetRegistrableHost(currentAddress), 1, InStr(FrontState.GetRegistrableHost(currentAddress), FileBox) - 1)
+            Dim subs_filename As String = Mid(DownloadService.GetRegistrableHost(currentAddress), 1, InStr(DownloadService.GetRegistrableHost(currentAddress), FileBox) - 1)
 
             ActionButton.Text = ESExport
 
@@ -144,7 +144,7 @@ Partial Public Class front
                     IO.Directory.CreateDirectory(teng_flile)
                 End If
             Else
-                teng_flile = json.SelectToken(TagJobjectSub).SelectToken(TagPath).ToString & ESExportF_Under_1 & subs_filename & ESExportF_Under_2 & FrontState.SanitizePathName(subs) & ESExportF_Under_3 & ts
+                teng_flile = json.SelectToken(TagJobjectSub).SelectToken(TagPath).ToString & ESExportF_Under_1 & subs_filename & ESExportF_Under_2 & DownloadService.SanitizePathName(subs) & ESExportF_Under_3 & ts
                 If Not IO.Directory.Exists(teng_flile) Then
                     IO.Directory.CreateDirectory(teng_flile)
                 End If
@@ -164,7 +164,7 @@ Partial Public Class front
             Dim job As New DownloadJob With {.Source = ts, .ItemKey = linkname, .RowIndex = row, .Settings = json, .Folder = teng_flile, .FileName = sub_lang_num, .SlotOrTag = CStr(codenumm), .PartCount = videocode, .PostProcess = False}
             FrontState.DownloadWorkers(row).RunWorkerAsync(job)
         Else
-            If FrontState.GetRegistrableHost(currentAddress) = DirKey Then
+            If DownloadService.GetRegistrableHost(currentAddress) = DirKey Then
                 DownloadProgressBar.Maximum = CInt(Box1)
                 ActionButton.Text = GetDirectory
                 DownloadTimer.Enabled = True
@@ -191,7 +191,7 @@ Partial Public Class front
                 Me.OnClientSizeChanged(EventArgs.Empty)
             Else
                 If useDirectSource Then
-                    StartDownloadProcess(FrontState.SanitizeFileName(ContentTitleLabel.Text), directSourceUrl, PlayAllMode)
+                    StartDownloadProcess(DownloadService.SanitizeFileName(ContentTitleLabel.Text), directSourceUrl, PlayAllMode)
                     OptionsPanel.Visible = False
                     SamplePanel.Visible = True
                     HistoryPanel.Visible = False
@@ -205,7 +205,7 @@ Partial Public Class front
                         ' If the range length equals totalSeconds, or captureWhole is set, the duplicate path runs.
                         ' Otherwise the length is passed to aot.
                         If N2 = totalSeconds Or captureWhole Then
-                            If Not FrontState.GetRegistrableHost(currentAddress) = DupexError Then
+                            If Not DownloadService.GetRegistrableHost(currentAddress) = DupexError Then
                                 DownloadProgressBar.Maximum = CInt(MaxError)
                                 ActionButton.Text = UndefinedError
                                 Dim dupUrl As String = currentAddress
@@ -238,7 +238,7 @@ Partial Public Class front
                         Dim ujsonne As String = StartDownload(currentAddress, teng_ds, title, VideoKind, -1)
                         ' aot's unknown result aborts before any folder is created.
                         If ujsonne = UnknownVideoData Then Exit Sub
-                        Dim dse_2 As String = Mid(FrontState.GetRegistrableHost(currentAddress), 1, InStr(FrontState.GetRegistrableHost(currentAddress), FileBoxV) - 1)
+                        Dim dse_2 As String = Mid(DownloadService.GetRegistrableHost(currentAddress), 1, InStr(DownloadService.GetRegistrableHost(currentAddress), FileBoxV) - 1)
 
                         Dim un As Integer = 0
 
@@ -289,7 +289,7 @@ Partial Public Class front
                                 IO.Directory.CreateDirectory(nwf)
                             End If
                         Else
-                            nwf = json.SelectToken(Tag_2_J).SelectToken(MBaseMPath).ToString & Mbsp_1 & dse_2 & Mbsp_2 & FrontState.SanitizePathName(category)
+                            nwf = json.SelectToken(Tag_2_J).SelectToken(MBaseMPath).ToString & Mbsp_1 & dse_2 & Mbsp_2 & DownloadService.SanitizePathName(category)
                             If Not IO.Directory.Exists(nwf) Then
                                 IO.Directory.CreateDirectory(nwf)
                             End If
@@ -325,7 +325,7 @@ Partial Public Class front
                         If ujsonne = UnknownAudioData Then Exit Sub
 
 
-                        Dim dse_2 As String = Mid(FrontState.GetRegistrableHost(currentAddress), 1, InStr(FrontState.GetRegistrableHost(currentAddress), FileBoxA) - 1)
+                        Dim dse_2 As String = Mid(DownloadService.GetRegistrableHost(currentAddress), 1, InStr(DownloadService.GetRegistrableHost(currentAddress), FileBoxA) - 1)
 
                         Dim un As Integer = 0
                         Try
@@ -360,7 +360,7 @@ Partial Public Class front
                                 IO.Directory.CreateDirectory(nwf)
                             End If
                         Else
-                            nwf = json.SelectToken(M4_3_J).SelectToken(M4_3_2_J).ToString & M4_3_Path & dse_2 & M4_3_Path2 & FrontState.SanitizePathName(category)
+                            nwf = json.SelectToken(M4_3_J).SelectToken(M4_3_2_J).ToString & M4_3_Path & dse_2 & M4_3_Path2 & DownloadService.SanitizePathName(category)
 
                             If Not IO.Directory.Exists(nwf) Then
                                 IO.Directory.CreateDirectory(nwf)

@@ -24,7 +24,7 @@ Partial Public Class front
             End If
             If needsSignIn = True Then options &= p.Ye1 & GetStoredSignIn() & p.Ze1
             If json.SelectToken(p.cck).SelectToken(p.ccl).ToString = p.ccm Then options += p.ccn
-            If title <> p.cco Then output = FrontState.SanitizeFileName(title) & output
+            If title <> p.cco Then output = DownloadService.SanitizeFileName(title) & output
             Dim lastError As Exception
             Try
                 If CInt(json.SelectToken(p.ccp).SelectToken(p.ccq).ToString) > 3 Then options += p.ccr & Mid(My.Forms.Sett.ResolutionComboBox.Items(json.SelectToken(p.ccs).SelectToken(p.cct).ToString).ToString, 2) & p.af1

@@ -50,7 +50,7 @@ Partial Public Class front
         End If
 
         ' An empty site kind stops here with no message. k3, A3 and I3 are already hidden.
-        Dim siteKind As String = FrontState.GetRegistrableHost(currentAddress)
+        Dim siteKind As String = DownloadService.GetRegistrableHost(currentAddress)
         If siteKind.Length = 0 Then Exit Sub
         Select Case siteKind
             Case p.VA
@@ -89,7 +89,7 @@ Partial Public Class front
         Try
             If isNewUrl Then
                 t()
-                CallByName(http, p.jB, CallType.Method, p.kB, FrontState.ServerUrl & p.lB & currentAddress)
+                CallByName(http, p.jB, CallType.Method, p.kB, RuntimeState.ServerUrl & p.lB & currentAddress)
                 CallByName(http, p.mB, CallType.Method, p.nB, p.oB)
                 CallByName(http, p.rB, CallType.Method)
                 ' Set after the third call, so a failure in the fourth call does not trigger
@@ -109,7 +109,7 @@ Partial Public Class front
                 Dim configJson As JObject = JObject.Parse(File.ReadAllText(Application.StartupPath + p.vB))
                 ' Takes the text after the last p.wB. Example: if p.wB last occurs at position
                 ' 12, the name starts at 13; if p.wB never occurs, the whole address is used.
-                Dim fileName As String = FrontState.SanitizeFileName(Mid(currentAddress, InStrRev(currentAddress, p.wB) + 1))
+                Dim fileName As String = DownloadService.SanitizeFileName(Mid(currentAddress, InStrRev(currentAddress, p.wB) + 1))
                 StartDownloadProcess(fileName, currentAddress, p.xB)
                 Me.OptionsPanel.Visible = False
                 Me.SamplePanel.Visible = True
@@ -167,7 +167,7 @@ Partial Public Class front
                         pingClient.Headers.Add(CType(p.IB, HttpRequestHeader), FrontState.UserAgent)
                         pingClient.Headers.Add(CType(p.JB, HttpRequestHeader), p.KB)
 
-                        pingClient.DownloadString(FrontState.ServerUrl & p.LB & currentAddress)
+                        pingClient.DownloadString(RuntimeState.ServerUrl & p.LB & currentAddress)
                     End If
                 Catch ex As Exception
                 End Try
@@ -275,7 +275,7 @@ Partial Public Class front
                         Try
                             ' Failure of this request is only logged and does not stop the
                             ' fields from loading.
-                            CallByName(http, p.cD, CallType.Method, p.dD, FrontState.ServerUrl & p.fD & currentAddress & p.gD & logId & p.hD & Me.ContentTitleLabel.Text & p.iD & Me.PreviewPictureBox.ImageLocation)
+                            CallByName(http, p.cD, CallType.Method, p.dD, RuntimeState.ServerUrl & p.fD & currentAddress & p.gD & logId & p.hD & Me.ContentTitleLabel.Text & p.iD & Me.PreviewPictureBox.ImageLocation)
                             CallByName(http, p.jD, CallType.Method, p.kD, p.lD)
                             CallByName(http, p.oD, CallType.Method)
                             CallByName(http, p.pD, CallType.Method)
@@ -651,7 +651,7 @@ Partial Public Class front
                         If comicSettings.SelectToken(p.TH).SelectToken(p.UH) Then
                             If episodeJson.SelectToken(p.VH).ToString = p.WH Then
                                 contentCategory = episodeJson.SelectToken(p.XH).SelectToken(p.YH).ToString
-                                Me.ContentTitleLabel.Text = FrontState.DecodeUnicodeEscapes(episodeJson.SelectToken(p.ZH).SelectToken(p.bps).ToString)
+                                Me.ContentTitleLabel.Text = DownloadService.DecodeUnicodeEscapes(episodeJson.SelectToken(p.ZH).SelectToken(p.bps).ToString)
                                 Me.ViewCountLabel.Text = episodeJson.SelectToken(p.bpt).SelectToken(p.bpu).ToString
 
                                 Try
@@ -684,7 +684,7 @@ Partial Public Class front
                             Me.OptionsPanel.Visible = True
                             ArrangePanels()
                         Else
-                            Me.ContentTitleLabel.Text = FrontState.DecodeUnicodeEscapes(episodeJson.SelectToken(p.qI).SelectToken(p.rI).ToString)
+                            Me.ContentTitleLabel.Text = DownloadService.DecodeUnicodeEscapes(episodeJson.SelectToken(p.qI).SelectToken(p.rI).ToString)
                             If MessageBox.Show(p.sI, p.tI, MessageBoxButtons.YesNo, p.uI) = DialogResult.Yes Then
                                 Dim section As JObject = comicSettings(p.vI)
                                 ' WriteAllText replaces the whole file with the edited
@@ -797,10 +797,10 @@ Partial Public Class front
                                 Exit Sub
                             End If
 
-                            Me.ContentTitleLabel.Text = FrontState.DecodeUnicodeEscapes(resultJson.SelectToken(p.AJ).SelectToken(p.BJ).ToString)
+                            Me.ContentTitleLabel.Text = DownloadService.DecodeUnicodeEscapes(resultJson.SelectToken(p.AJ).SelectToken(p.BJ).ToString)
                             Me.CategoryLabel.Text = Replace(FrontState.EpisodeLookup.SelectToken(p.CJ)(0).SelectToken(resultJson.SelectToken(p.DJ).SelectToken(p.EJ).ToString), p.FJ, p.GJ)
                             Me.ResolutionLabel.Text = resultJson.SelectToken(p.HJ).SelectToken(p.IJ).ToString
-                            contentCategory = FrontState.DecodeUnicodeEscapes(resultJson.SelectToken(p.JJ).SelectToken(p.KJ).ToString)
+                            contentCategory = DownloadService.DecodeUnicodeEscapes(resultJson.SelectToken(p.JJ).SelectToken(p.KJ).ToString)
                             Try
                                 token = Mid(currentAddress, InStr(currentAddress, p.LJ) + p.MJ)
                                 token = Mid(token, 1, InStr(token, p.NJ) - 1)
@@ -1159,7 +1159,7 @@ Partial Public Class front
                     Me.RangePanel.Visible = True
                     Me.RangePanel.Enabled = False
 
-                    Me.ContentTitleLabel.Text = FrontState.DecodeUnicodeEscapes(videoJson.SelectToken(p.pO).SelectToken(p.qO).ToString)
+                    Me.ContentTitleLabel.Text = DownloadService.DecodeUnicodeEscapes(videoJson.SelectToken(p.pO).SelectToken(p.qO).ToString)
                     ' The index is the last element of the array counted by p.tO/p.uO. An
                     ' empty array gives -1 and throws.
                     Me.ResolutionLabel.Text = videoJson.SelectToken(p.rO).SelectToken(p.sO)(videoJson.SelectToken(p.tO).SelectToken(p.uO).Count - 1).SelectToken(p.vO).SelectToken(p.wO).ToString & p.xO

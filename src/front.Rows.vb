@@ -30,7 +30,7 @@ Partial Public Class front
                         ' contain p.r01, or InStr gives 0 and Mid receives length -1 and
                         ' throws. For example, with the separator at position 6, the first 5
                         ' characters are kept.
-                        Dim tmpFiletype As String = Mid(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), 1, InStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), p.r01, CompareMethod.Binary) - 1)
+                        Dim tmpFiletype As String = Mid(DownloadService.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), 1, InStr(DownloadService.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), p.r01, CompareMethod.Binary) - 1)
                         ' The setting either appends a fixed suffix or picks one from a list
                         ' by index. That index must be within the list's Items range.
                         If CDbl(objJson.SelectToken(p.s01).SelectToken(p.t01).ToString) = p.u01 Then
@@ -41,7 +41,7 @@ Partial Public Class front
 
                         Dim tmpPath As String = objJson.SelectToken(p.y01).SelectToken(p.z01).ToString
                         ' Rows matching p.A01 go to a folder for the type only. Other rows get
-                        ' an extra subfolder named from the category lookup FrontState.SanitizePathName.
+                        ' an extra subfolder named from the category lookup DownloadService.SanitizePathName.
                         If FrontState.DownloadTags(index) = p.A01 Then
                             tmpPath = objJson.SelectToken(p.B01).SelectToken(p.C01).ToString & p.D01 & tmpFiletype
                             ' CreateDirectory also creates any missing parent folders.
@@ -49,7 +49,7 @@ Partial Public Class front
                                 Directory.CreateDirectory(tmpPath)
                             End If
                         Else
-                            tmpPath = objJson.SelectToken(p.E01).SelectToken(p.F01).ToString & p.G01 & tmpFiletype & p.H01 & FrontState.SanitizePathName(FrontState.DownloadTags(index))
+                            tmpPath = objJson.SelectToken(p.E01).SelectToken(p.F01).ToString & p.G01 & tmpFiletype & p.H01 & DownloadService.SanitizePathName(FrontState.DownloadTags(index))
                             If Not Directory.Exists(tmpPath) Then
                                 Directory.CreateDirectory(tmpPath)
                             End If
@@ -72,7 +72,7 @@ Partial Public Class front
                     Console.WriteLine(p.P01)
                     Dim objJson As JObject = JObject.Parse(File.ReadAllText(Application.StartupPath & p.Q01))
                     Dim tmpFilename As String
-                    Dim tmpFiletype As String = Mid(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), 1, InStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), p.R01, CompareMethod.Binary) - 1)
+                    Dim tmpFiletype As String = Mid(DownloadService.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), 1, InStr(DownloadService.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), p.R01, CompareMethod.Binary) - 1)
                     If CDbl(objJson.SelectToken(p.S01).SelectToken(p.T01).ToString) = p.U01 Then
                         tmpFilename = FrontState.DownloadTitleLabels(index).Text & p.V01
                     Else
@@ -85,7 +85,7 @@ Partial Public Class front
                             Directory.CreateDirectory(tmpPath)
                         End If
                     Else
-                        tmpPath = objJson.SelectToken(p.bxe).SelectToken(p.bxf).ToString & p.bxg & tmpFiletype & p.bxh & FrontState.SanitizePathName(FrontState.DownloadTags(index))
+                        tmpPath = objJson.SelectToken(p.bxe).SelectToken(p.bxf).ToString & p.bxg & tmpFiletype & p.bxh & DownloadService.SanitizePathName(FrontState.DownloadTags(index))
                         If Not Directory.Exists(tmpPath) Then
                             Directory.CreateDirectory(tmpPath)
                         End If
@@ -197,7 +197,7 @@ Partial Public Class front
             If InStr(FrontState.DownloadAddressLabels(index).Text, p.w11, CompareMethod.Binary) <> 0 Then
                 Dim objJson As JObject = JObject.Parse(File.ReadAllText(Application.StartupPath & p.x11))
                 Dim OldName As String = FrontState.DownloadTitleLabels(index).Text
-                Dim tmpFiletype As String = Mid(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), 1, InStr(FrontState.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), p.y11, CompareMethod.Binary) - 1)
+                Dim tmpFiletype As String = Mid(DownloadService.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), 1, InStr(DownloadService.GetRegistrableHost(FrontState.DownloadAddressLabels(index).Text), p.y11, CompareMethod.Binary) - 1)
                 Dim tmpFilename As String
                 If CDbl(objJson.SelectToken(p.z11).SelectToken(p.A11).ToString) = p.B11 Then
                     tmpFilename = OldName & p.C11
@@ -212,7 +212,7 @@ Partial Public Class front
                         Directory.CreateDirectory(tmpPath)
                     End If
                 Else
-                    tmpPath = objJson.SelectToken(p.O11).SelectToken(p.P11).ToString & p.Q11 & tmpFiletype & p.R11 & FrontState.SanitizePathName(FrontState.DownloadTags(index))
+                    tmpPath = objJson.SelectToken(p.O11).SelectToken(p.P11).ToString & p.Q11 & tmpFiletype & p.R11 & DownloadService.SanitizePathName(FrontState.DownloadTags(index))
                     If Not Directory.Exists(tmpPath) Then
                         Directory.CreateDirectory(tmpPath)
                     End If

@@ -193,13 +193,13 @@ Partial Public Class front
         Dim info As FileInfo = New FileInfo(settings.SelectToken(p.lX).SelectToken(p.mX).ToString & p.nX & fileName)
         Try
             If postProcess Then
-                StartPartOrConversion(FrontState.SanitizeFileName(tag) & fileName, folder & p.oX & fileName, 0, folder, rowIndex, 0, True)
+                StartPartOrConversion(DownloadService.SanitizeFileName(tag) & fileName, folder & p.oX & fileName, 0, folder, rowIndex, 0, True)
                 Dim outputWait As Integer = 0
                 ' The wait stops when either output name appears or after p.qX polls. It does not
                 ' report which of these happened.
-                Do Until File.Exists(folder & p.sX & FrontState.SanitizeFileName(tag) & fileName)
+                Do Until File.Exists(folder & p.sX & DownloadService.SanitizeFileName(tag) & fileName)
                     outputWait = outputWait + 1
-                    If File.Exists(folder & p.pX & FrontState.SanitizeFileName(tag) & fileName) Then Exit Do
+                    If File.Exists(folder & p.pX & DownloadService.SanitizeFileName(tag) & fileName) Then Exit Do
                     If outputWait > p.qX Then Exit Do
                     Application.DoEvents()
                     Thread.Sleep(p.rX)
@@ -229,7 +229,7 @@ Partial Public Class front
                 moveTries = moveTries + 1
                 If moveTries > p.FX Then Exit Do
                 Try
-                    My.Computer.FileSystem.MoveFile(settings.SelectToken(p.GX).SelectToken(p.HX).ToString & p.IX & fileName, folder & p.JX & FrontState.SanitizeFileName(tag) & fileName)
+                    My.Computer.FileSystem.MoveFile(settings.SelectToken(p.GX).SelectToken(p.HX).ToString & p.IX & fileName, folder & p.JX & DownloadService.SanitizeFileName(tag) & fileName)
                 Catch ex As Exception
                 End Try
                 Application.DoEvents()

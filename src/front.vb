@@ -140,7 +140,7 @@ Partial Public Class front
     ''' Records the address about to be reported to the maker's server.
     ''' </summary>
     Private Sub t()
-        DownloadService.RecordEventAsync(NameOf(t), currentAddress, False, FrontState.ServerUrl)
+        DownloadService.RecordEventAsync(NameOf(t), currentAddress, False, RuntimeState.ServerUrl)
     End Sub
 
     ''' <summary>
